@@ -1,0 +1,12 @@
+Namespace Data
+    ''' <summary>
+    ''' Values are implicit, 0 to 4 in declaration order; reordering members changes them.
+    ''' </summary>
+    Public Enum CustomOptionInputType
+        DropDownList
+        RadioButton
+        CheckBox
+        TextBox_SingleLine
+        TextBox_MultiLine
+    End Enum
+End Namespace

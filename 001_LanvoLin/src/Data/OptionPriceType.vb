@@ -1,0 +1,9 @@
+Namespace Data
+    ''' <summary>
+    ''' Fixed is 0, so an unset price type reads as Fixed.
+    ''' </summary>
+    Public Enum OptionPriceType
+        Fixed
+        Percent
+    End Enum
+End Namespace
