@@ -12,7 +12,7 @@ Public Class MembershipService
             Using sda As New Core.SQLDataAccess()
                 With sda.cmd
                     .CommandText = "SELECT COUNT(ID) FROM [Customers].[Customer] WHERE [Login] = @LOGIN;"
-                    .CommandType = Data.CommandType.Text
+                    .CommandType = CommandType.Text
                     .Parameters.Clear()
                     .Parameters.AddWithValue("@LOGIN", strUserLogin)
                     sda.cnOpen()
@@ -34,7 +34,7 @@ Public Class MembershipService
             Using sda As New Core.SQLDataAccess()
                 With sda.cmd
                     .CommandText = "[Customers].[sp_ChangePassword]"
-                    .CommandType = Data.CommandType.StoredProcedure
+                    .CommandType = CommandType.StoredProcedure
                     .Parameters.AddWithValue("@CustomerID", id)
                     .Parameters.AddWithValue("@Password", password)
                     sda.cnOpen()

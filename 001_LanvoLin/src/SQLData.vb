@@ -19,7 +19,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Catalog].[sp_GetProductCategoryID]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@ProductID", ProductID)
             End With
@@ -45,7 +45,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Catalog].[sp_GetProductPhotoDescription]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@ProductPhotoID", ProductPhotoID)
                 conn.Open()
@@ -90,7 +90,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Catalog].[sp_InsertFlagProduct]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 ' With CommandType.StoredProcedure, parameters are bound by name, so their order
                 ' here need not match the procedure. Failures are logged and swallowed, and the
                 ' caller is not told whether the flag was set.
@@ -114,7 +114,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Catalog].[sp_DeleteFlagProduct]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@ProductID", ProductID)
                 .ExecuteNonQuery()
             End With
@@ -136,7 +136,7 @@ Public Class SQLData
                 With cmd
                     .Connection = conn
                     .CommandText = "[Order].[sp_GetChangeOrderStatus]"
-                    .CommandType = Data.CommandType.StoredProcedure
+                    .CommandType = CommandType.StoredProcedure
                     .Parameters.AddWithValue("@OrderID", OrderID)
                     .Parameters.AddWithValue("@OrderStatusID", StatusID)
                     .ExecuteNonQuery()
@@ -167,7 +167,7 @@ Public Class SQLData
                 With cmd
                     .Connection = conn
                     .CommandText = "[Customers].[sp_GetCountryISO3ByName]"
-                    .CommandType = Data.CommandType.StoredProcedure
+                    .CommandType = CommandType.StoredProcedure
                     .Parameters.AddWithValue("@Country", Country)
                     res = .ExecuteScalar()
                 End With
@@ -196,7 +196,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Customers].[sp_GetCountryISO2ByName]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@Country", Country)
                 res = .ExecuteScalar()
             End With
@@ -218,7 +218,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Order].[sp_DeleteTEMPOrder]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@CustomerID", CustomerID)
                 .Parameters.AddWithValue("@ProductID", ProductID)
                 .ExecuteNonQuery()
@@ -239,7 +239,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Customers].[sp_DeleteCustomer]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@CustomerID", CustomerID)
                 .ExecuteNonQuery()
             End With
@@ -259,7 +259,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Customers].[sp_ChangeCustomerBaseContact]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@CustomerID", CustomerID)
                 ' An empty BaseContactID is sent as NULL, not as an empty string.
                 If BaseContactID = "" Then
@@ -285,7 +285,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Customers].[sp_DeleteCustomerContact]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@ContactID", BaseContactID)
                 .ExecuteNonQuery()
             End With
@@ -898,7 +898,7 @@ Public Class SQLData
             With cmd
                 .Connection = conn
                 .CommandText = "[Customers].[sp_InsertCustomer]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@CustomerGroupID", CustomerGroupID)
                 .Parameters.AddWithValue("@Login", Login)
@@ -924,7 +924,7 @@ Public Class SQLData
                 .ExecuteNonQuery()
 
                 .CommandText = "[Customers].[sp_GetCustomerID]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@Login", Login)
                 .Parameters.AddWithValue("@RegistrationDateTime", date1)

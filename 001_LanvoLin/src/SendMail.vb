@@ -67,7 +67,7 @@ Public Class SendMail
         End Try
         Return True
     End Function
-    Public Shared Function v(ByVal strTo As String, ByVal strSubject As String, ByVal strText As String, ByVal IsBodyHtml As Boolean, ByVal setSMTPServer As String, ByVal setPort As Integer, ByVal setLogin As String, ByVal setPassword As String, ByVal setEmailFrom As String) As String
+    Public Shared Function SendMail(ByVal strTo As String, ByVal strSubject As String, ByVal strText As String, ByVal IsBodyHtml As Boolean, ByVal setSMTPServer As String, ByVal setPort As Integer, ByVal setLogin As String, ByVal setPassword As String, ByVal setEmailFrom As String) As String
 
         Dim _strTo As String = strTo
         Dim _strSubject As String = strSubject
@@ -83,8 +83,8 @@ Public Class SendMail
         Return "True"
     End Function
 
-    Public Shared Function v(ByVal strTo As String, ByVal strSubject As String, ByVal strText As String, ByVal IsBodyHtml As Boolean) As String
-        Return v(strTo, strSubject, strText, IsBodyHtml, _
+    Public Shared Function SendMail(ByVal strTo As String, ByVal strSubject As String, ByVal strText As String, ByVal IsBodyHtml As Boolean) As String
+        Return SendMail(strTo, strSubject, strText, IsBodyHtml, _
                  Mail.SMTP, _
                  Mail.Port, _
                  Mail.Login, _

@@ -615,7 +615,7 @@ Public Class Settings
                 ' until SaveCommonSettings runs. An unknown key changes nothing and returns False.
                 If key = objXr.Define(ix).Key Then
                     objXr.Define(ix).Value = value
-                    Cache.InsertXml(Cache.CacheNames.GetXmlSettingsCacheObjectName(), objXr)
+                    Core.Cache.InsertXml(Core.Cache.CacheNames.GetXmlSettingsCacheObjectName(), objXr)
                     Return True
                 End If
             Next
@@ -632,7 +632,7 @@ Public Class Settings
             ' There is no duplicate check. Adding an existing key appends a second entry, and
             ' GetDataFromObjByKey keeps returning the value of the first one.
             objXr.Define.Add(defRes)
-            Cache.InsertXml(Cache.CacheNames.GetXmlSettingsCacheObjectName(), objXr)
+            Core.Cache.InsertXml(Core.Cache.CacheNames.GetXmlSettingsCacheObjectName(), objXr)
         End Sub
 
         Public Shared Function GetItemDefByKey(ByVal key As String) As defaultSettingsItem
@@ -652,7 +652,7 @@ Public Class Settings
             ' Matches the key exactly, so its case must be the same as the stored key.
             defRes = GetItemDefByKey(key)
             objXr.Define.Remove(defRes)
-            Cache.InsertXml(Cache.CacheNames.GetXmlSettingsCacheObjectName(), objXr)
+            Core.Cache.InsertXml(Core.Cache.CacheNames.GetXmlSettingsCacheObjectName(), objXr)
         End Sub
 
         ''' <summary>

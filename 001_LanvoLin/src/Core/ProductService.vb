@@ -1593,10 +1593,10 @@ Namespace Core
                         .Parameters.Clear()
                         .Parameters.AddWithValue("@OrderID", id)
                         reader = .ExecuteReader()
-                        Dim orderItems As New List(Of OrderItem)
-                        Dim orderItem As OrderItem
+                        Dim orderItems As New List(Of Data.OrderItem)
+                        Dim orderItem As Data.OrderItem
                         While reader.Read()
-                            orderItem = New OrderItem()
+                            orderItem = New Data.OrderItem()
                             With orderItem
                                 .Id = SQLDataHelper.GetInt(reader, "OrderedCartID")
                                 .Name = SQLDataHelper.GetString(reader, "Name")
@@ -1636,7 +1636,7 @@ Namespace Core
                         ' Options are read one item at a time, and only after the items reader is
                         ' closed, because the same connection cannot keep that reader open while
                         ' these queries run.
-                        For Each item As OrderItem In orderItems
+                        For Each item As Data.OrderItem In orderItems
                             .Parameters.Clear()
                             .Parameters.AddWithValue("@OrderedCartItemId", item.Id)
 

@@ -9,7 +9,7 @@ Public Class SQLDataAccess
     Public cmd As SqlClient.SqlCommand
 
     Sub New()
-        cn = New SqlClient.SqlConnection(LanvoLin.Core.Connection.GetConnectionString)
+        cn = New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString)
         cmd = New SqlClient.SqlCommand
         cmd.Connection = cn
     End Sub

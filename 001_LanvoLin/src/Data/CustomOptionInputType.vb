@@ -8,5 +8,6 @@ Namespace Data
         CheckBox
         TextBox_SingleLine
         TextBox_MultiLine
+        TextBox = TextBox_SingleLine
     End Enum
 End Namespace

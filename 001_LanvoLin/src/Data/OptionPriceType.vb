@@ -5,5 +5,6 @@ Namespace Data
     Public Enum OptionPriceType
         Fixed
         Percent
+        Absolute = Fixed
     End Enum
 End Namespace

@@ -119,7 +119,7 @@ Namespace Helpers
 		''' Defaults are filled in before variable substitution, so defaults may also contain
 		''' variable keys. A meta that is passed in is changed in place.
 		''' </summary>
-		Public Shared Function GetPageMetaInfo(ByVal meta As Data.MetaInfo) As Data.MetaInfo
+		Public Shared Function GetPageMetaInfo(Optional ByVal meta As Data.MetaInfo = Nothing) As Data.MetaInfo
 			If meta Is Nothing Then
 				meta = New Data.MetaInfo()
 				meta.Title = Settings.DefaultTitle

@@ -1,0 +1,9 @@
+Namespace Controls
+    Public Class OrangeRoundedButton
+        Inherits SelnoviaButton
+
+        Public Sub New()
+            ButtonType = RoundedButtonType.Orange
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+# Shared settings of the start, stop and test scripts (sourced).
+ROOT=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
+VAR=$ROOT/var
+RUN=$VAR/run
+: "${DB_PORT:=3307}" "${SQL_PORT:=1433}" "${SMTP_PORT:=2525}" "${WEB_PORT:=8080}"
+export DB_PORT SQL_PORT SMTP_PORT WEB_PORT MONO_IOMAP=all
+SOCK=$RUN/mysqld.sock

@@ -1,0 +1,33 @@
+#!/usr/bin/env bash
+# Builds the shop, lays a fresh database under var/ from db/ and starts MariaDB, the SQL Server stand-in
+# and the SMTP sink on 127.0.0.1.
+set -euo pipefail
+source "$(dirname "$0")/env.sh"
+cd "$ROOT"
+tools/stop.sh
+dotnet build Shop.sln -nologo -v q
+dotnet build stubs/SqlServer -nologo -v q -o stubs/SqlServer/bin
+dotnet build stubs/Smtp -nologo -v q -o stubs/Smtp/bin
+
+rm -rf "$VAR/db"
+mkdir -p "$VAR/db" "$RUN" "$VAR/mail" "$VAR/log"
+DBOPTS=(--no-defaults --user=root --datadir="$VAR/db" --lower-case-table-names=1
+  --character-set-server=utf8mb4 --collation-server=utf8mb4_general_ci
+  --sql-mode=STRICT_TRANS_TABLES,ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION,NO_AUTO_VALUE_ON_ZERO,NO_BACKSLASH_ESCAPES)
+mariadb-install-db "${DBOPTS[@]}" --auth-root-authentication-method=normal --skip-test-db > "$VAR/log/install-db.log"
+setsid mariadbd "${DBOPTS[@]}" --socket="$SOCK" --port="$DB_PORT" --bind-address=127.0.0.1 \
+  --pid-file="$RUN/mariadb.pid" --log-error="$VAR/log/mariadb.log" < /dev/null &
+for _ in $(seq 60); do mariadb-admin -uroot --socket="$SOCK" ping >/dev/null 2>&1 && break; sleep 0.5; done
+for f in db/*.sql; do mariadb -uroot --socket="$SOCK" < "$f"; done
+
+start() { # name, port, command...
+  local name=$1 port=$2; shift 2
+  setsid "$@" > "$VAR/log/$name.log" 2>&1 < /dev/null &
+  echo $! > "$RUN/$name.pid"
+  for _ in $(seq 60); do (exec 3<>"/dev/tcp/127.0.0.1/$port") 2>/dev/null && return; sleep 0.5; done
+  echo "$name did not start, see var/log/$name.log" >&2; return 1
+}
+start sqlserver "$SQL_PORT" dotnet stubs/SqlServer/bin/SqlServer.dll "$SQL_PORT" \
+  "Server=$SOCK;Protocol=Unix;User ID=root;Database=dbo"
+start smtp "$SMTP_PORT" dotnet stubs/Smtp/bin/Smtp.dll "$SMTP_PORT" "$VAR/mail"
+echo "Database: SQL Server stand-in on 127.0.0.1:$SQL_PORT, mail goes to var/mail"
