@@ -49,14 +49,15 @@ sealed partial class Session
                 {
                     if ((status & 0x18) != 0 && txn != 0) { Exec("ROLLBACK"); txn = 0; }
                     var r = new BinaryReader(new MemoryStream(m), Encoding.Unicode);
-                    if (type is 0x01 or 0x03 or 0x0E) r.BaseStream.Position = r.ReadInt32(); // ALL_HEADERS
+                    int at = type is 0x01 or 0x03 or 0x0E ? r.ReadInt32() : 0; // past ALL_HEADERS
+                    r.BaseStream.Position = at;
                     switch (type)
                     {
                         case 0x12: PreLogin(); break;
-                        case 0x10: Login(m); break;
-                        case 0x01: Batch(Encoding.Unicode.GetString(m, (int)r.BaseStream.Position, m.Length - (int)r.BaseStream.Position)); break;
-                        case 0x03: Rpc(r); break;
-                        case 0x0E: Transaction(r); break;
+                        case 0x10: Guard(0xFD, () => Login(m)); break;
+                        case 0x01: Guard(0xFD, () => { Text(Encoding.Unicode.GetString(m, at, m.Length - at), null, 0xFD); o.Done(0xFD, 0, 0, 0); }); break;
+                        case 0x03: Guard(0xFE, () => Rpc(r)); break;
+                        case 0x0E: Guard(0xFD, () => Transaction(r)); break;
                         case 0x06: o.Done(0xFD, 0x20, 0, 0); break;
                         default: return;
                     }
@@ -125,25 +126,22 @@ sealed partial class Session
     void Transaction(BinaryReader r)
     {
         int request = r.ReadUInt16();
-        Guard(0xFD, () =>
+        if (request == 5)
         {
-            if (request == 5)
-            {
-                int level = r.ReadByte();
-                if (level is > 0 and < 5)
-                    Exec("SET TRANSACTION ISOLATION LEVEL " + new[] { "READ UNCOMMITTED", "READ COMMITTED", "REPEATABLE READ", "SERIALIZABLE" }[level - 1]);
-                Exec("START TRANSACTION");
-                txn = ++txns;
-                o.Env(8, BitConverter.GetBytes(txn), Array.Empty<byte>());
-            }
-            else if (request is 7 or 8)
-            {
-                Exec(request == 7 ? "COMMIT" : "ROLLBACK");
-                o.Env(request + 2, Array.Empty<byte>(), BitConverter.GetBytes(txn));
-                txn = 0;
-            }
-            o.Done(0xFD, 0, 0, 0);
-        });
+            int level = r.ReadByte();
+            if (level is > 0 and < 5)
+                Exec("SET TRANSACTION ISOLATION LEVEL " + new[] { "READ UNCOMMITTED", "READ COMMITTED", "REPEATABLE READ", "SERIALIZABLE" }[level - 1]);
+            Exec("START TRANSACTION");
+            txn = ++txns;
+            o.Env(8, BitConverter.GetBytes(txn), Array.Empty<byte>());
+        }
+        else if (request is 7 or 8)
+        {
+            Exec(request == 7 ? "COMMIT" : "ROLLBACK");
+            o.Env(request + 2, Array.Empty<byte>(), BitConverter.GetBytes(txn));
+            txn = 0;
+        }
+        o.Done(0xFD, 0, 0, 0);
     }
 
     void Rpc(BinaryReader r)
@@ -159,26 +157,21 @@ sealed partial class Session
             p.Value = p.Type.ReadValue(r);
             ps.Add(p);
         }
-        Guard(0xFE, () =>
-        {
-            int status = 0;
-            if (procId == 10) Text((string)ps[0].Value, ps.GetRange(2, ps.Count - 2), 0xFF);
-            else if (proc != null) status = Call(proc, ps);
-            else throw new NotSupportedException($"system procedure {procId} is not supported");
-            o.Byte(0x79); o.Int(status);
-            for (int i = 0; i < ps.Count; i++)
-                if (ps[i].Output) o.ReturnValue(i, ps[i].Name, ps[i].Type.Out(), ps[i].Value);
-            o.Done(0xFE, 0, 0, 0);
-        });
+        int status = 0;
+        if (procId == 10) Text((string)ps[0].Value, ps.GetRange(2, ps.Count - 2), 0xFF);
+        else if (proc != null) status = Call(proc, ps);
+        else throw new NotSupportedException($"system procedure {procId} is not supported");
+        o.Byte(0x79); o.Int(status);
+        for (int i = 0; i < ps.Count; i++)
+            if (ps[i].Output) o.ReturnValue(i, ps[i].Name, ps[i].Type.Out(), ps[i].Value);
+        o.Done(0xFE, 0, 0, 0);
     }
-
-    void Batch(string sql) => Guard(0xFD, () => { Text(sql, null, 0xFD); o.Done(0xFD, 0, 0, 0); });
 
     // Runs a request; a failure becomes an ERROR token and a final DONE with the error bit.
     void Guard(int done, Action a)
     {
         try { a(); }
-        catch (Exception e) when (e is not IOException)
+        catch (Exception e)
         {
             if (log) Console.Error.WriteLine(e.Message);
             int n = (e as MySqlException)?.Number ?? 0;

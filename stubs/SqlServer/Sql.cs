@@ -96,8 +96,7 @@ sealed partial class Session
                 for (; r.Read(); rows++)
                 {
                     r.GetValues(values);
-                    long at = o.Length;
-                    try { o.Row(cols, values); } catch { o.Length = at; throw; }
+                    o.Row(cols, values);
                 }
                 o.Done(done, 0x11, 0xC1, rows);
             } while (r.NextResult());

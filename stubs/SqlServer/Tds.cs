@@ -14,13 +14,11 @@ sealed class Col
     public byte Type, Prec, Scale;
     public int Len;
     public string Name = "";
-    public bool Null = true;
 
     public const byte IntN = 0x26, BitN = 0x68, DecN = 0x6A, FltN = 0x6D, DateN = 0x6F, GuidN = 0x24, NVarChar = 0xE7, VarBin = 0xA5;
-    static readonly byte[] collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
-    public static byte[] Collation => collation;
+    public static readonly byte[] Collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
 
-    Col(byte type, int len, string name = "") { Type = type; Len = len; Name = name; }
+    Col(byte type, int len) { Type = type; Len = len; }
 
     // Maps a MariaDB result column to the SQL Server type the readers expect.
     public static Col From(DbColumn d)
@@ -37,7 +35,6 @@ sealed class Col
         c.Prec = (byte)Math.Min(38, d.NumericPrecision ?? 38);
         c.Scale = (byte)Math.Min(c.Prec, d.NumericScale ?? 0);
         c.Name = d.ColumnName.Length > 128 ? d.ColumnName[..128] : d.ColumnName;
-        c.Null = d.AllowDBNull != false;
         return c;
     }
 
@@ -74,7 +71,7 @@ sealed class Col
     // Reads a parameter value of this type; null for NULL.
     public object ReadValue(BinaryReader r)
     {
-        if (Type is 0x63 or 0x23 or 0x22 || (Type is NVarChar or 0xEF or 0xA7 or 0xAF or VarBin or 0xAD))
+        if (Type is 0x63 or 0x23 or 0x22 or NVarChar or 0xEF or 0xA7 or 0xAF or VarBin or 0xAD)
         {
             byte[] data;
             if (Type is 0x63 or 0x23 or 0x22) { int n = r.ReadInt32(); data = n < 0 ? null : r.ReadBytes(n); }
@@ -158,12 +155,12 @@ sealed class TdsOut
 
     public void Done(int token, int status, int cmd, long count) { Byte(token); Short(status); Short(cmd); w.Write(count); }
 
-    public void Error(int number, string message, string proc = "") => Token(0xAA, () =>
+    public void Error(int number, string message) => Token(0xAA, () =>
     {
         Int(number); Byte(1); Byte(16);
         if (message.Length > 4000) message = message[..4000];
         Short(message.Length); Bytes(Encoding.Unicode.GetBytes(message));
-        BVarChar("127.0.0.1"); BVarChar(proc.Length > 128 ? proc[..128] : proc); Int(1);
+        BVarChar("127.0.0.1"); BVarChar(""); Int(1);
     });
 
     public void TypeInfo(Col c)
@@ -177,18 +174,25 @@ sealed class TdsOut
     public void ColMetaData(List<Col> cols)
     {
         Byte(0x81); Short(cols.Count);
-        foreach (var c in cols) { Int(0); Short(c.Null ? 1 : 0); TypeInfo(c); BVarChar(c.Name); }
+        foreach (var c in cols) { Int(0); Short(1); TypeInfo(c); BVarChar(c.Name); } // always nullable: the N types carry a length
     }
 
-    public void Row(List<Col> cols, object[] values)
+    public void Row(List<Col> cols, object[] values) => Whole(() =>
     {
         Byte(0xD1);
         for (int i = 0; i < cols.Count; i++) Value(cols[i], values[i]);
-    }
+    });
 
-    public void ReturnValue(int ordinal, string name, Col c, object v)
+    public void ReturnValue(int ordinal, string name, Col c, object v) => Whole(() =>
     {
         Byte(0xAC); Short(ordinal); BVarChar(name); Byte(1); Int(0); Short(1); TypeInfo(c); Value(c, v);
+    });
+
+    // Writes a whole token or, when a value does not convert, nothing.
+    void Whole(Action body)
+    {
+        long at = Length;
+        try { body(); } catch { Length = at; throw; }
     }
 
     public void Value(Col c, object v)

@@ -1,7 +1,7 @@
 Namespace Configuration
     ''' <summary>
     ''' Per-module storage of the product feeds: settings in [Settings].[ExportFeedSettings]
-    ''' (ModuleName, SettingKey, SettingValue) and the selections in
+    ''' (ModuleName, SettingName, SettingValue) and the selections in
     ''' [Settings].[ExportFeedSelectedProducts] and [Settings].[ExportFeedSelectedCategories].
     ''' Errors are logged; a setting that cannot be read is Nothing.
     ''' </summary>
@@ -16,13 +16,13 @@ Namespace Configuration
         End Sub
 
         Public Shared Sub RefreshModuleSetting(ByVal moduleName As String, ByVal key As String, ByVal value As String)
-            Store("ExportFeedSettings", "SettingKey", moduleName, key, value, True)
+            Store("ExportFeedSettings", "SettingName", moduleName, key, value, True)
         End Sub
 
         Public Shared Function GetModuleSetting(ByVal moduleName As String, ByVal key As String) As String
             Try
                 Using db As New Core.SQLDataAccess()
-                    db.cmd.CommandText = "SELECT [SettingValue] FROM [Settings].[ExportFeedSettings] WHERE [ModuleName] = @ModuleName AND [SettingKey] = @Key"
+                    db.cmd.CommandText = "SELECT [SettingValue] FROM [Settings].[ExportFeedSettings] WHERE [ModuleName] = @ModuleName AND [SettingName] = @Key"
                     db.cmd.Parameters.AddWithValue("@ModuleName", moduleName)
                     db.cmd.Parameters.AddWithValue("@Key", key)
                     db.cnOpen()
