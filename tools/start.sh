@@ -13,7 +13,7 @@ rm -rf "$VAR/db"
 mkdir -p "$VAR/db" "$RUN" "$VAR/mail" "$VAR/log"
 DBOPTS=(--no-defaults --user=root --datadir="$VAR/db" --lower-case-table-names=1
   --character-set-server=utf8mb4 --collation-server=utf8mb4_general_ci
-  --sql-mode=STRICT_TRANS_TABLES,ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION,NO_AUTO_VALUE_ON_ZERO,NO_BACKSLASH_ESCAPES)
+  --sql-mode=STRICT_TRANS_TABLES,ERROR_FOR_DIVISION_BY_ZERO,NO_ENGINE_SUBSTITUTION,NO_AUTO_VALUE_ON_ZERO)
 mariadb-install-db "${DBOPTS[@]}" --auth-root-authentication-method=normal --skip-test-db > "$VAR/log/install-db.log"
 setsid mariadbd "${DBOPTS[@]}" --socket="$SOCK" --port="$DB_PORT" --bind-address=127.0.0.1 \
   --pid-file="$RUN/mariadb.pid" --log-error="$VAR/log/mariadb.log" < /dev/null &
