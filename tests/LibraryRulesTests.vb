@@ -1,6 +1,11 @@
 Imports LanvoLin.Data
 
 Public Class LibraryRulesTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        HttpContext.Current = Nothing
+    End Sub
 
     <Fact>
     Public Sub FieldFiltersBuildTheirSqlConditions()
