@@ -4,7 +4,7 @@ Public Class LibraryRulesTests
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        HttpContext.Current = Nothing
+        EndSession()
     End Sub
 
     <Fact>

@@ -15,6 +15,15 @@ Public Module TestSite
         Return dir
     End Function
 
+    Private ReadOnly ConfigSystem As Reflection.FieldInfo = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+    Private ReadOnly AppConfig As Object = ConfigSystem.GetValue(Nothing)
+
+    ''' <summary>Ends the request context; System.Web swapped in its own config system, which lacks the test config.</summary>
+    Public Sub EndSession()
+        HttpContext.Current = Nothing
+        ConfigSystem.SetValue(Nothing, AppConfig)
+    End Sub
+
     Public Function NewSession(ParamArray values() As Object) As HttpSessionStateBase
         Dim context As New HttpContext(New HttpRequest("", "http://127.0.0.1/", ""), New HttpResponse(New StringWriter()))
         SessionStateUtility.AddHttpSessionStateToContext(context, New HttpSessionStateContainer("test", New SessionStateItemCollection(),
