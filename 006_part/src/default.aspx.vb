@@ -285,6 +285,10 @@ Partial Class _Default
     ''' current view gets the "o" image and no hover handlers. The other buttons get the "g" image
     ''' and swap to "b" on hover. Without a theme, no images are set.
     ''' </summary>
+    Protected Function GetTemplateResource(ByVal fileName As String) As String
+        Return ResolveUrl(String.Format("~/themes/{0}/{1}", GetTheme().Folder, fileName))
+    End Function
+
     Public Sub renderTips()
         Dim currentTheme As Theme = GetTheme()
 

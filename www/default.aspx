@@ -1,7 +1,7 @@
-<%@ Page Language="vb" AutoEventWireup="false" CodeFile="default.aspx.vb" Inherits="_Default" %>
+<%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/MasterPage.master" Inherits="_Default, Part006" %>
 
-<%@ Register Src="UserControls/ProductView.ascx" TagName="ProductView" TagPrefix="uc1" %>
-<asp:Content ID="Content1" ContentPlaceHolderID="cphMasterBody" runat="server">
+<%@ Register Src="~/UserControls/ProductView.ascx" TagName="ProductView" TagPrefix="uc1" %>
+<asp:Content ID="Content1" ContentPlaceHolderID="cphMain" runat="server">
     <asp:Panel runat="server" ID="pnlSpecOffer">
         <h1 style="background:url('<%=GetTemplateResource("specialoffers.jpg") %>') no-repeat left top; height:112px; width:741px;">
             <img alt="" style="float:left" src="<%=ResolveUrl("~/images/picture.gif") %>" />
@@ -20,18 +20,15 @@
             <div class="TemplatesDiv-Content">
                 <asp:ImageButton ID="ibTiles" runat="server" name="ibTiles"
                     ToolTip="<%$ Resources:Resource, Admin_Product_TilesView%>"
-                    AlternateText="<%$ Resources:Resource, Admin_Product_TilesView%>"
-                    OnClick="ibTiles_Click">                            
+                    AlternateText="<%$ Resources:Resource, Admin_Product_TilesView%>">                            
                 </asp:ImageButton><br />
                 <asp:ImageButton ID="ibList" runat="server" name="ibList"
                     ToolTip="<%$ Resources:Resource, Admin_Product_ListView%>"
-                    AlternateText="<%$ Resources:Resource, Admin_Product_ListView%>"
-                    OnClick="ibList_Click">                            
+                    AlternateText="<%$ Resources:Resource, Admin_Product_ListView%>">                            
                 </asp:ImageButton><br />
                 <asp:ImageButton ID="ibTable" runat="server" name="ibTable"
                     ToolTip="<%$ Resources:Resource, Admin_Product_TableView%>"
-                    AlternateText="<%$ Resources:Resource, Admin_Product_TableView%>"
-                    OnClick="ibTable_Click">                            
+                    AlternateText="<%$ Resources:Resource, Admin_Product_TableView%>">                            
                 </asp:ImageButton><br /> 
             </div>
     </asp:Panel>

@@ -1,0 +1,48 @@
+Imports System.Diagnostics
+
+''' <summary>Jobs A1-A4: the started site, its home page, its error pages and its error log.</summary>
+Public Class SiteStartTests
+
+    <Fact>
+    Public Sub HomePageShowsSpecialOffersInTheSessionCurrency()
+        Dim html = New Browser().Open("")
+        Assert.Contains("Наушники", html)
+        Assert.Contains("990,00руб.", html)
+    End Sub
+
+    <Fact>
+    Public Sub NewSessionWithoutDatabaseLandsOnSessionError()
+        Dim pid = File.ReadAllText(Path.Combine(Root, "var", "run", "sqlserver.pid")).Trim()
+        Process.Start("kill", pid).WaitForExit()
+        Try
+            Dim browser As New Browser()
+            Dim html = browser.Open("")
+            Assert.EndsWith("/info/SessionError.aspx", browser.Url.AbsolutePath)
+            Assert.Contains("The database is not available at session start.", html)
+        Finally
+            Process.Start("bash", Path.Combine(Root, "tools", "start.sh") & " sqlserver").WaitForExit()
+            For i = 1 To 3
+                Call New Browser().Open("")
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnknownAddressGetsTheNotFoundPage()
+        Dim browser As New Browser()
+        Dim html = browser.Open("no-such-page.aspx")
+        Assert.EndsWith("/err404.aspx", browser.Url.AbsolutePath)
+        Assert.Contains("Страница не найдена", html)
+    End Sub
+
+    <Fact>
+    Public Sub SiteErrorsAreLoggedForTheBugTracker()
+        Dim browser As New Browser()
+        browser.Open("")
+        browser.PostBack("", "__VIEWSTATE", "broken")
+        Dim log = Path.Combine(Root, "www", "App_Data", "errlog", "Log_Err500.xml")
+        Dim data As New DataSet()
+        data.ReadXml(log)
+        Assert.Contains(data.Tables("Error").Rows.Cast(Of DataRow)(), Function(r) CStr(r("Message")).Contains("viewstate"))
+    End Sub
+End Class
