@@ -21,6 +21,7 @@ Public Class SiteStartTests
             Assert.Contains("The database is not available at session start.", html)
         Finally
             Process.Start("bash", Path.Combine(Root, "tools", "start.sh") & " sqlserver").WaitForExit()
+            SqlClient.SqlConnection.ClearAllPools()
             For i = 1 To 3
                 Call New Browser().Open("")
             Next
@@ -43,6 +44,6 @@ Public Class SiteStartTests
         Dim log = Path.Combine(Root, "www", "App_Data", "errlog", "Log_Err500.xml")
         Dim data As New DataSet()
         data.ReadXml(log)
-        Assert.Contains(data.Tables("Error").Rows.Cast(Of DataRow)(), Function(r) CStr(r("Message")).Contains("viewstate"))
+        Assert.Contains(data.Tables("Error").Rows.Cast(Of DataRow)(), Function(r) CStr(r("InerExceptionMessage")).Contains("Base-64"))
     End Sub
 End Class
