@@ -1,6 +1,6 @@
 -- Seed data: settings, reference lists, an admin account and a small catalogue.
 INSERT INTO Settings.Settings (Name, Value) VALUES
-('ShopName','Магазин'),('ShopURL','http://127.0.0.1:8080/'),('ProductsPerPage','10'),('DefaultCurrencyISO3','RUB'),('DefaultCustomerGroupID','1'),
+('ShopName','Магазин'),('ShopURL','http://127.0.0.1:8080'),('ProductsPerPage','10'),('DefaultCurrencyISO3','RUB'),('DefaultCustomerGroupID','1'),
 ('QRUserID','5f0c2b7e-8d4a-4c1e-9b36-2a7d1e0f4c58'),('AmountLimitation','True'),('DecrementProductsCount','True'),('FootMenuSiteMap','True'),('FootMenuCatalog','True'),
 ('DefaultTitle','Магазин'),('DefaultMetaKeywords','магазин, каталог, товары'),('DefaultMetaDescription','Интернет-магазин'),('DesignTheme','Default'),('Language','Russian'),('AdminDateFormat','dd.MM.yyyy'),
 ('NewsMetaTitle','Новости'),('NewsMetaKeywords','новости магазина'),('NewsMetaDescription','Новости магазина'),('UseFakeBestSellers','False'),('MainPageLogoFileName',''),('MainPageImage',''),('ImageAltText','Магазин'),
@@ -72,7 +72,7 @@ INSERT INTO Settings.MailFormat (FormatName, FormatText, FormatType, SortOrder, 
 ('Новый заказ','<p>Заказ № #ORDER_ID#</p><p>Покупатель: #CUSTOMERCONTACTS#<br/>E-mail: #EMAIL#</p><p>Доставка: #SHIPPINGMETHOD#<br/>Оплата: #PAYMENTTYPE#</p>#ORDERTABLE#<p>Итого: #TOTALPRICE# #CURRENTCURRENCYCODE#</p><p>Комментарий: #COMMENTS#</p>',4,0,1,'2026-12-01','2026-12-01'),
 ('Статус заказа','<p>Статус заказа № #ORDERID#: #ORDERSTATUS#</p>',5,0,1,'2026-12-01','2026-12-01'),
 ('Подтверждение e-mail покупателя','<p>Чтобы подтвердить адрес, перейдите по ссылке: <a href="#LINK#">#LINK#</a></p>',6,0,1,'2026-12-01','2026-12-01'),
-('Подтверждение e-mail подписчика','<p>Чтобы подтвердить подписку на новости, перейдите по ссылке: <a href="#LINK#">#LINK#</a></p>',7,0,1,'2026-12-01','2026-12-01'),
+('Подтверждение e-mail подписчика','<p>Чтобы отписаться от новостей, перейдите по ссылке: #LINK#</p>',7,0,1,'2026-12-01','2026-12-01'),
 ('Сообщение с сайта','<p>Сообщение с сайта #SHOPNAME# (#SHOPURL#)</p><p>От: #USERNAME# (#USEREMAIL#)<br/>Тема: #SUBJECTMESSAGE#</p><p>#TEXTMESSAGE#</p>',8,0,1,'2026-12-01','2026-12-01'),
 ('Совет другу','<p>Здравствуйте, #TO#!</p><p>#FROM# советует вам посмотреть: <a href="#URL#">#URL#</a></p>',9,0,1,'2026-12-01','2026-12-01'),
 ('Отзыв о товаре','<p>Отзыв о товаре <a href="#PRODUCTLINK#">#PRODUCTNAME#</a> (артикул #SKU#)</p><p>#AUTHOR#, #DATE#:</p><p>#TEXT#</p><p><a href="#DELETELINK#">Удалить отзыв</a></p>',10,0,1,'2026-12-01','2026-12-01'),

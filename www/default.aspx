@@ -2,6 +2,7 @@
 
 <%@ Register Src="~/UserControls/ProductView.ascx" TagName="ProductView" TagPrefix="uc1" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="cphMain" runat="server">
+    <h1><%= AuxHeader %></h1><%= Text %>
     <asp:Panel runat="server" ID="pnlSpecOffer">
         <h1 style="background:url('<%=GetTemplateResource("specialoffers.jpg") %>') no-repeat left top; height:112px; width:741px;">
             <img alt="" style="float:left" src="<%=ResolveUrl("~/images/picture.gif") %>" />

@@ -2,6 +2,7 @@ Option Strict On
 Option Explicit On
 
 
+Namespace Admin
 Partial Public Class Admin_Country
 
     '''<summary>
@@ -274,3 +275,4 @@ Partial Public Class Admin_Country
     '''</remarks>
     Protected WithEvents UpdateProgress1 As Global.System.Web.UI.UpdateProgress
 End Class
+End Namespace

@@ -7,6 +7,7 @@ Imports LanvoLin
 Imports LanvoLin.Core
 Imports LanvoLin.Data
 
+Namespace Admin
 Partial Class Admin_Country
     Inherits System.Web.UI.Page
 
@@ -287,7 +288,7 @@ Partial Class Admin_Country
         For Each item In CategoryService.GetChildCategoriesAndProducts(node.Value)
             Dim tn As New AsyncTreeNode1()
 
-            If item.Type = CatalogItemType.Category Then
+            If item.Type = Catalog.CatalogItemType.Category Then
                 ' Categories are bold and disabled so that only products can be selected.
                 tn.Bold = True
                 tn.Enabled = False
@@ -390,3 +391,4 @@ Partial Class Admin_Country
         GridView2.DataBind()
     End Sub
 End Class
+End Namespace

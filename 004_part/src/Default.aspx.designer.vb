@@ -1,3 +1,4 @@
+Namespace Admin
 Partial Public Class _Default
 
     '''<summary>
@@ -459,3 +460,4 @@ Partial Public Class _Default
     '''</remarks>
     Protected WithEvents Message As Global.System.Web.UI.WebControls.Label
 End Class
+End Namespace

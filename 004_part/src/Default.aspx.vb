@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 
+Namespace Admin
 Partial Class _Default
     Inherits System.Web.UI.Page
     Protected Overrides Sub InitializeCulture()
@@ -227,3 +228,4 @@ Partial Class _Default
     End Sub
 
 End Class
+End Namespace

@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Imports LanvoLin.Core
-Imports LanvoLin
 
 Partial Class linkactivate
     Inherits System.Web.UI.Page

@@ -642,7 +642,7 @@ Partial Public Class Details
             Return
         End If
 
-        Dim cart As New ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
+        Dim cart As New LanvoLin.ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
 
         If Request("EditItem") IsNot Nothing Then
             Dim itemIndex As Integer = CType(Request("EditItem"), Integer)

@@ -171,7 +171,7 @@ Partial Class OrderConfirmation
     Private Sub LoadShipping(Optional ByVal UserForm As Int32 = 0, _
                          Optional ByVal ShippSelIndex As Int32 = 0)
 
-        Dim cart As New ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
+        Dim cart As New LanvoLin.ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
         Dim conn As New SqlConnection
         Try
             Me.ShippingMethod_QR.Items.Clear()
@@ -318,7 +318,7 @@ Partial Class OrderConfirmation
             Me.Page.Response.Redirect("Default.aspx", True)
         End If
         Master.SelectedTabMenu = "ViewCart"
-        Me.Page.Title = String.Format("{0} - {1}", Settings.GetShopName(), Resources.Resource.Client_OrderConfirmation_DrawUpOrder)
+        Me.Page.Title = String.Format("{0} - {1}", LanvoLin.Settings.GetShopName(), Resources.Resource.Client_OrderConfirmation_DrawUpOrder)
 
         ' Focuses ' 
         If Me.MultiView1.ActiveViewIndex = 0 Then
@@ -527,7 +527,7 @@ Partial Class OrderConfirmation
         End If
 
         Dim info As New StringBuilder("<div class=""customoptions"" >")
-        Dim xmlOptions As IList(Of LanvoLin.Data.EvaluatedCustomOptions) = ShoppingCart.DeserializeEvaluatedCustomOptionsFromXml(xml)
+        Dim xmlOptions As IList(Of LanvoLin.Data.EvaluatedCustomOptions) = LanvoLin.ShoppingCart.DeserializeEvaluatedCustomOptionsFromXml(xml)
         With xmlOptions
             For Each co As LanvoLin.Data.EvaluatedCustomOptions In xmlOptions
 
@@ -558,7 +558,7 @@ Partial Class OrderConfirmation
             ' ----------------------------
             ' Refresh Basket on page
             ' ----------------------------
-            Dim cart As New ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
+            Dim cart As New LanvoLin.ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
 
             If cart.HasProducts Then
                 Me.DataListBasket.DataSource = cart.Data
@@ -603,7 +603,7 @@ Partial Class OrderConfirmation
 
     Private Function GetTotalPaymentPriceInBaseCurrency() As Double
 
-        Dim cart As New ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
+        Dim cart As New LanvoLin.ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
         Dim totalPrice As Decimal = cart.TotalPrice
 
         Dim shippingPrice As Decimal = GetShippingPrice(CType(Me.ViewState("ShippingModuleId"), String), cart.TotalShippingWeight, cart.TotalShippingPriceByProducts)
@@ -1157,7 +1157,7 @@ Partial Class OrderConfirmation
             Dim userEmail As String = ""
 
             Dim orderID As Integer
-            Dim cart As ShoppingCart
+            Dim cart As LanvoLin.ShoppingCart
             Dim discountprice, totalprice As Decimal
             Dim newOrder As New LanvoLin.Data.Order()
 
@@ -1167,7 +1167,7 @@ Partial Class OrderConfirmation
                 Case OrderConfirmation.enUserType.NewUserWithOutRegistration
                     newOrder.ShippingMethodId = CInt(Me.ShippingMethod_QR.SelectedValue)
 
-                    newOrder.CustomerID = Settings.GetQRUserID()
+                    newOrder.CustomerID = LanvoLin.Settings.GetQRUserID()
                     newOrder.PaymentType = Me.PaymentMethod_QR.SelectedValue
 
                     newOrder.ShippingName = String.Format("{0} {1}", Me.txtFirstName.Text, Me.txtLastName.Text)
@@ -1349,7 +1349,7 @@ Partial Class OrderConfirmation
             newOrder.AffiliateID = 0
 
             ' calculate shipping price 
-            cart = New ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
+            cart = New LanvoLin.ShoppingCart(CType(Session("Basket"), Basket.BasketDataTable))
 
             totalprice = cart.TotalPrice
             discountprice = PriceRangeDiscount.GetDiscount(CType(Session("OrderPriceDiscount"), OrderPriceDiscount.OrderPriceDiscountDataTable), totalprice)

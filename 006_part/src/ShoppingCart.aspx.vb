@@ -148,7 +148,7 @@ Partial Public Class ShoppingCart
         Dim dataProductsInbasket As Basket.BasketDataTable = DirectCast(Session("Basket"), Basket.BasketDataTable)
 
         If dataProductsInbasket.Rows.Count > 0 Then
-            DataListBasket.DataSource = Session("Basket")
+            DataListBasket.DataSource = dataProductsInbasket.DefaultView
             DataListBasket.DataBind()
             lblEmpty.Visible = False
             DataListBasket.Visible = True

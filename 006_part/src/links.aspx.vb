@@ -183,7 +183,7 @@ Partial Public Class links
             pnlPageIndexBottom.Visible = True
             pnlPageIndexTop.Visible = True
             ErrorHead.Visible = False
-            lnkAddLinkToCategory.PostBackUrl = "linksadd.aspx?lcat=" & Request("lcat")
+            lnkAddLinkToCategory.PostBackUrl = "linksadd.aspx?CategoryID=" & Request("lcat")
             Dim mySqlConnection As SqlConnection
             Dim mySqlCommand As SqlCommand
             Try
@@ -255,7 +255,7 @@ Partial Public Class links
 
     Protected Sub lnkAddLinkToCategory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkAddLinkToCategory.Click
         If Not (Request.Item("lcat") = "") Then
-            Page.Response.Redirect(String.Format("linksadd.aspx?lcat={0}", Request.Item("lcat")))
+            Page.Response.Redirect(String.Format("linksadd.aspx?CategoryID={0}", Request.Item("lcat")))
         End If
 
     End Sub

@@ -307,7 +307,7 @@ Public Class CommonSettings
             ' When no themes are available, the whole theme row is hidden instead of showing an
             ' empty list.
             If Themes IsNot Nothing Then
-                For Each theme In Themes
+                For Each theme As Theme In Themes
                     Dim item As New ListItem
                     item.Text = theme.PublicName
                     item.Value = theme.Name

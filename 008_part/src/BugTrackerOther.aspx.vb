@@ -21,7 +21,7 @@ Public Class Admin_BugTrackerOther
     Protected WithEvents lbEmptyLog As Global.System.Web.UI.WebControls.Label
 
     Protected Overrides Sub InitializeCulture()
-        Culture.InitializeCulture()
+        LanvoLin.Culture.InitializeCulture()
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load

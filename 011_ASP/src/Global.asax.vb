@@ -34,6 +34,7 @@ Public Class global_asax
             Session.Add("HitCount", 0)
 
             Session.Add("DefaultCountry", "Russian Federation")
+            Session.Add("ShopURL", LanvoLin.Settings.GetSiteUrl())
 
             ' DB Trial Settings
             If LCase(ConfigurationManager.AppSettings.Get("IsOnlineTrial")) = "true" Then

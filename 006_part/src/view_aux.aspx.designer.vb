@@ -1,0 +1,8 @@
+Partial Public Class ViewAux
+
+    Public Shadows ReadOnly Property Master() As Global.MasterPage
+        Get
+            Return CType(MyBase.Master, Global.MasterPage)
+        End Get
+    End Property
+End Class

@@ -1,0 +1,275 @@
+Imports System.Data.SqlClient
+Imports System.Net
+Imports System.Net.Http
+Imports System.Text.RegularExpressions
+
+''' <summary>Jobs D1-D4 and D6-D8: the admin area, dashboard, best sellers, countries, bug tracker, SQL page and common settings on the started site.</summary>
+Public Class AdminTests
+    Implements IDisposable
+    Private Const Main As String = "ctl00$cphMain$"
+
+    Public Sub New()
+        EndSession()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        EndSession()
+    End Sub
+
+    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
+        Using cn As New SqlConnection(Connection.GetConnectionString())
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For i = 0 To args.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, args(i))
+            Next
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Private Shared Function Label(html As String, id As String) As String
+        Return WebUtility.HtmlDecode(Regex.Match(html, "id=""ctl00_cphMain_" & id & """[^>]*>(.*?)</span>").Groups(1).Value).Trim()
+    End Function
+
+    Private Shared Function Sum(label As String) As Decimal
+        Return If(label = "", 0D, Decimal.Parse(Regex.Replace(label, "[^\d,]", ""), Globalization.CultureInfo.GetCultureInfo("ru-RU")))
+    End Function
+
+    Private Shared Function SignIn(browser As Browser, login As String, password As String) As String
+        browser.Open("")
+        Return browser.PostBack("", "ctl00$txtLogin", login, "ctl00$txtPassword", password, "ctl00$btnLogin", "Вход")
+    End Function
+
+    Private Shared Function Admin() As Browser
+        Dim browser As New Browser()
+        browser.Open("")
+        browser.PostBack("ctl00$lbLoginAsAdmin")
+        Return browser
+    End Function
+
+    <Fact>
+    Public Sub AdminAreaLetsTheAdminInAndSendsOthersToTheShop()
+        Dim visitor As New Browser()
+        visitor.Open("Admin/CommonSettings.aspx")
+        Assert.Equal("/default.aspx", visitor.Url.AbsolutePath)
+
+        Dim login = "t" & Guid.NewGuid().ToString("N").Substring(0, 12)
+        SQLData.InsertNewCustomer(1, login, "secret1", "Иван", "Петров", "", "", False, login & "@shop.example")
+        Try
+            Dim shopper As New Browser()
+            SignIn(shopper, login, "secret1")
+            shopper.Open("Admin/")
+            Assert.Equal("/default.aspx", shopper.Url.AbsolutePath)
+        Finally
+            Scalar("DELETE FROM [Customers].[Customer] WHERE Login = @p0", login)
+        End Try
+
+        Dim admin As New Browser()
+        SignIn(admin, "admin", "123")
+        Dim html = admin.Open("Admin/")
+        Assert.Equal("/Admin/", admin.Url.AbsolutePath)
+        Assert.Contains("href=""CommonSettings.aspx""", html)
+        Assert.Contains("Наличными при получении", Regex.Match(html, "id=""ctl00_blPaymentMethods"".*?</ul>", RegexOptions.Singleline).Value)
+        Assert.Contains("Курьерская доставка", Regex.Match(html, "id=""ctl00_blShippingMethods"".*?</ul>", RegexOptions.Singleline).Value)
+    End Sub
+
+    <Fact>
+    Public Sub DashboardCountsFollowTheStoredOrders()
+        Dim browser = Admin()
+        Dim before = browser.Open("Admin/")
+        Dim ids As New List(Of Integer)
+        Try
+            For Each order In {({1, 1000D, 0}), ({2, 250.5D, 0}), ({1, 300D, -1})}
+                ids.Add(CInt(Scalar("INSERT INTO [Order].[Order] (OrderStatusID, Sum, OrderDate, CurrencyCode, CurrencyValue) VALUES (@p0, @p1, @p2, 'RUB', 1); SELECT LAST_INSERT_ID()",
+                                    order(0), order(1), Now.AddDays(CInt(order(2))))))
+            Next
+            Dim after = browser.Open("Admin/")
+            For Each count In {("lblAllOrdersCOUNT", 3), ("lblNewOrdersCOUNT", 2), ("lblTodayOrderCOUNT", 2), ("lblLastDayOrdersCOUNT", 1), ("lblLastMonthOrderCOUNT", If(Now.Day > 1, 3, 2))}
+                Assert.Equal(CInt(Label(before, count.Item1)) + count.Item2, CInt(Label(after, count.Item1)))
+            Next
+            Assert.Equal(Sum(Label(before, "lblSUMTodayOrders")) + 1250.5D, Sum(Label(after, "lblSUMTodayOrders")))
+            Assert.Equal(Sum(Label(before, "lblNewOrdersSum")) + 1300D, Sum(Label(after, "lblNewOrdersSum")))
+            Assert.Equal(CInt(Scalar("SELECT COUNT(*) FROM [Catalog].[Product]")), CInt(Label(after, "lblCommonProductsCOUNT")))
+            Assert.Equal(CInt(Scalar("SELECT COUNT(*) FROM [Catalog].[Currency]")), CInt(Label(after, "lblCurrencyCount")))
+        Finally
+            For Each id In ids
+                Scalar("DELETE FROM [Order].[Order] WHERE OrderID = @p0", id)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HandPickedBestSellerShowsInTheStorefrontBlock()
+        Dim browser = Admin()
+        Try
+            browser.Open("Admin/BestSellers.aspx")
+            browser.PostBack("", Main & "BestSellersSource", "CustomRadioButton", Main & "SaveSettingsButton", "Сохранить")
+            Assert.True(CBool(Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'UseFakeBestSellers'")))
+            Dim html = browser.PostBack(Main & "LinkButton1", Main & "BestSellersSource", "CustomRadioButton")
+            Assert.Contains(">Книги</a>", html)
+            html = browser.PostBack("", Main & "BestSellersSource", "CustomRadioButton", "TreeView_SelectedValue", "2", Main & "btnOkParent", "OK")
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Catalog].[FakeBestSellers] WHERE ProductId = '2'")))
+            Assert.Contains("Книга рецептов", Regex.Match(html, "id=""ctl00_cphMain_GridView2"".*?</table>", RegexOptions.Singleline).Value)
+            Dim block = Regex.Match(New Browser().Open(""), "Лидеры продаж</h3>.*?</ol>", RegexOptions.Singleline).Value
+            Assert.Contains("Details.aspx?ProductID=2"">Книга рецептов</a>", block)
+        Finally
+            Scalar("DELETE FROM [Catalog].[FakeBestSellers] WHERE ProductId = '2'")
+            Scalar("UPDATE [Settings].[Settings] SET Value = 'False' WHERE Name = 'UseFakeBestSellers'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CountryAndRegionAreAddedEditedAndDeleted()
+        Dim browser = Admin()
+        Dim name = "Testland" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Const Details As String = Main & "DetailsView1$"
+        Const Region As String = Main & "GridViewRegions$ctl02$"
+        Try
+            browser.Open("Admin/Country.aspx")
+            browser.PostBack(Main & "LinkButton1")
+            browser.PostBack(Details & "ctl04", Details & "ctl01", name, Details & "ctl02", "TL", Details & "ctl03", "TLD")
+            Dim id = Scalar("SELECT CountryID FROM [Customers].[Country] WHERE CountryName = @p0 AND CountryISO3 = 'TLD'", name)
+            Assert.NotNull(id)
+
+            Dim html = browser.PostBack("", Main & "tbSearchInName", name, Main & "btnSearch", "Найти")
+            Assert.Contains(name, html)
+            Assert.DoesNotContain("Belarus", html)
+            browser.PostBack(Main & "GridViewCountry", "__EVENTARGUMENT", "Select$0")
+            browser.PostBack(Main & "DetailsView1", "__EVENTARGUMENT", "Edit$0")
+            browser.PostBack(Details & "ctl04", Details & "ctl01", name, Details & "ctl02", "TL", Details & "ctl03", "TLX")
+            Assert.Equal("TLX", Scalar("SELECT CountryISO3 FROM [Customers].[Country] WHERE CountryID = @p0", id))
+
+            html = browser.PostBack(Main & "GridViewCountry", "__EVENTARGUMENT", "SelectRegions$0")
+            Assert.EndsWith("country=" & id.ToString(), browser.Url.Query)
+            browser.PostBack(Region & "lbDeleteRegion", Region & "TextBoxRegionName", "Test Region", Region & "TextBoxRegionCode", "TR", Region & "TextBoxRegionSortIndex", "5")
+            Assert.Equal("TR", Scalar("SELECT RegionCode FROM [Customers].[Region] WHERE CountryID = @p0 AND RegionName = 'Test Region' AND RegionSort = 5", id))
+            browser.PostBack("", Region & "TextBoxRegionName", "Test Region 2", Region & "TextBoxRegionCode", "TR", Region & "TextBoxRegionSortIndex", "7", Main & "btnSaveChanges", "Сохранить")
+            Assert.Equal(7, CInt(Scalar("SELECT RegionSort FROM [Customers].[Region] WHERE CountryID = @p0 AND RegionName = 'Test Region 2'", id)))
+            browser.PostBack(Region & "lbDeleteRegion")
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Customers].[Region] WHERE CountryID = @p0", id)))
+
+            browser.Open("Admin/Country.aspx?Name=" & name)
+            browser.PostBack(Main & "GridViewCountry", "__EVENTARGUMENT", "Select$0")
+            browser.PostBack(Main & "DetailsView1", "__EVENTARGUMENT", "Delete$0")
+            Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Customers].[Country] WHERE CountryID = @p0", id)))
+        Finally
+            Scalar("DELETE FROM [Customers].[Region] WHERE CountryID IN (SELECT CountryID FROM [Customers].[Country] WHERE CountryName = @p0)", name)
+            Scalar("DELETE FROM [Customers].[Country] WHERE CountryName = @p0", name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoggedErrorShowsInTheBugTrackerWithItsDetails()
+        Dim browser = Admin()
+        Dim token = "zq" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        browser.Open("Admin/Country.aspx?country=" & token)
+        Dim html = browser.Open("Admin/BugTracker.aspx")
+        Dim link = Regex.Match(html, "<a href=""(BugTrackerDetails\.aspx\?Timestamp=\w+&(?:amp;)?Type=Internal)"">[^<]*</a></td><td>[^<]*" & token)
+        Assert.True(link.Success)
+        html = browser.Open("Admin/" & WebUtility.HtmlDecode(link.Groups(1).Value))
+        Assert.Contains(token, html)
+        Assert.Contains("Country.aspx?country=" & token, html)
+    End Sub
+
+    ''' <summary>A browser session that posts whole forms, with a file when given, to any page.</summary>
+    Private Class FormClient
+        Private ReadOnly Client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+        Public Url As Uri
+
+        Public Function Open(path As String) As String
+            Return Take(Client.GetAsync(New Uri(Browser.Site, path)).Result)
+        End Function
+
+        Public Function Post(path As String, fields As IEnumerable(Of KeyValuePair(Of String, String)), Optional file As String = Nothing, Optional bytes As Byte() = Nothing) As String
+            Dim form As New MultipartFormDataContent()
+            For Each f In fields
+                Dim part As New StringContent(f.Value)
+                part.Headers.ContentType = Nothing
+                form.Add(part, """" & f.Key & """")
+            Next
+            If file IsNot Nothing Then form.Add(New ByteArrayContent(bytes), """" & file & """", """logo.gif""")
+            Return Take(Client.PostAsync(New Uri(Browser.Site, path), form).Result)
+        End Function
+
+        Private Function Take(response As HttpResponseMessage) As String
+            Url = response.RequestMessage.RequestUri
+            Return response.Content.ReadAsStringAsync().Result
+        End Function
+    End Class
+
+    ''' <summary>The fields a browser would send from the page's form: inputs, checked boxes and the selected options.</summary>
+    Private Shared Function Fields(html As String, ParamArray extra() As String) As List(Of KeyValuePair(Of String, String))
+        Dim attr = Function(tag As String, name As String) WebUtility.HtmlDecode(Regex.Match(tag, "\s" & name & "=""([^""]*)""").Groups(1).Value)
+        Dim list As New List(Of KeyValuePair(Of String, String))
+        For Each m As Match In Regex.Matches(html, "<input[^>]*>")
+            Dim type = attr(m.Value, "type")
+            If attr(m.Value, "name") = "" OrElse {"submit", "file", "image"}.Contains(type) OrElse (type = "checkbox" AndAlso Not m.Value.Contains("checked")) Then Continue For
+            list.Add(New KeyValuePair(Of String, String)(attr(m.Value, "name"), If(type = "checkbox", "on", attr(m.Value, "value"))))
+        Next
+        For Each m As Match In Regex.Matches(html, "<select[^>]*>.*?</select>", RegexOptions.Singleline)
+            Dim options = Regex.Matches(m.Value, "<option[^>]*>").Cast(Of Match)().Select(Function(o) o.Value).ToList()
+            If options.Count = 0 Then Continue For
+            list.Add(New KeyValuePair(Of String, String)(attr(m.Value, "name"), attr(If(options.FirstOrDefault(Function(o) o.Contains("selected")), options(0)), "value")))
+        Next
+        list.RemoveAll(Function(f) extra.Contains(f.Key))
+        For i = 0 To extra.Length - 1 Step 2
+            If extra(i + 1) IsNot Nothing Then list.Add(New KeyValuePair(Of String, String)(extra(i), extra(i + 1)))
+        Next
+        Return list
+    End Function
+
+    Private Shared Function AdminClient() As FormClient
+        Dim client As New FormClient()
+        client.Post("default.aspx", Fields(client.Open(""), "__EVENTTARGET", "ctl00$lbLoginAsAdmin"))
+        Return client
+    End Function
+
+    <Fact>
+    Public Sub SqlPageRefusesAStatementOutsideADebugSession()
+        Dim client = AdminClient()
+        client.Open("Admin/SQLexec.aspx")
+        Assert.Equal("/Admin/default.aspx", client.Url.AbsolutePath)
+        Dim format = Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'AdminDateFormat'")
+        client.Post("Admin/SQLexec.aspx", Fields("", Main & "TextBox1", "UPDATE Settings.Settings SET Value = 'sqlexec' WHERE Name = 'AdminDateFormat'", Main & "Button1", "OK"))
+        Assert.Equal("/Admin/default.aspx", client.Url.AbsolutePath)
+        Assert.Equal(format, Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'AdminDateFormat'"))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsReachTheStorefrontTheLogoIsServedAndTheAdminPasswordChanges()
+        Dim saved As New DataTable()
+        Using adapter As New SqlDataAdapter("SELECT Name, Value FROM [Settings].[Settings]", Connection.GetConnectionString())
+            adapter.Fill(saved)
+        End Using
+        Dim logo = Convert.FromBase64String("R0lGODlhAQABAIAAAAAAAP///yH5BAEAAAAALAAAAAABAAEAAAIBRAA7")
+        Dim client = AdminClient()
+        Try
+            Dim html = client.Open("Admin/CommonSettings.aspx")
+            client.Post("Admin/CommonSettings.aspx", Fields(html, Main & "CheckBoxNews", Nothing, Main & "btnSave", "Сохранить"), Main & "fuLogoImage", logo)
+            Assert.Equal("False", Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'ShowNewsOnMainPage'"))
+            Dim file = CStr(Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'MainPageLogoFileName'"))
+            Assert.StartsWith("logo", file)
+            Dim home = New Browser().Open("")
+            Assert.DoesNotContain("Новые книги в каталоге", home)
+            Assert.Contains("products_pictures/" & file, home)
+            Using http As New HttpClient()
+                Assert.Equal(logo, http.GetByteArrayAsync(New Uri(Browser.Site, "products_pictures/" & file)).Result)
+            End Using
+
+            html = client.Post("Admin/CommonSettings.aspx", Fields(client.Open("Admin/CommonSettings.aspx"), "__EVENTTARGET", Main & "lbChangeAdminPassword"))
+            client.Post("Admin/CommonSettings.aspx", Fields(html, Main & "txtPassword", "n3w-pass", Main & "txtConfirmPassword", "n3w-pass", Main & "btnChangeAdminPassword", "Изменить"))
+            Assert.Equal(Secure.GetPasswordHash("n3w-pass"), Scalar("SELECT Password FROM [Customers].[Customer] WHERE Login = 'admin'"))
+            Dim admin As New Browser()
+            SignIn(admin, "admin", "n3w-pass")
+            admin.Open("Admin/")
+            Assert.Equal("/Admin/", admin.Url.AbsolutePath)
+        Finally
+            Scalar("UPDATE [Customers].[Customer] SET Password = @p0 WHERE Login = 'admin'", Secure.GetPasswordHash("123"))
+            Dim file = Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'MainPageLogoFileName'")?.ToString()
+            If file <> "" Then IO.File.Delete(Path.Combine(Root, "www", "products_pictures", file))
+            For Each row As DataRow In saved.Rows
+                Scalar("UPDATE [Settings].[Settings] SET Value = @p1 WHERE Name = @p0", row("Name"), row("Value"))
+            Next
+        End Try
+    End Sub
+End Class
