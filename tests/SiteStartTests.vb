@@ -22,8 +22,12 @@ Public Class SiteStartTests
         Finally
             Process.Start("bash", Path.Combine(Root, "tools", "start.sh") & " sqlserver").WaitForExit()
             SqlClient.SqlConnection.ClearAllPools()
-            For i = 1 To 3
-                Call New Browser().Open("")
+            ' The site's pooled connections to the stopped stand-in fail once each: use them up.
+            Dim browser As New Browser()
+            For i = 1 To 30
+                browser = New Browser()
+                browser.Open("")
+                If Not browser.Url.AbsolutePath.EndsWith("SessionError.aspx") Then Exit For
             Next
         End Try
     End Sub
