@@ -259,7 +259,7 @@ Partial Class Admin_PaymentMethods_Bill
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Page.Title = String.Format("{0} - {1} {2}", Settings.GetShopName(), [Resource].Admin_PaymentMethods_PaymentModule, [Resource].Admin_PaymentMethods_Bill_Header)
+        Page.Title = String.Format("{0} - {1} {2}", LanvoLin.Settings.GetShopName(), [Resource].Admin_PaymentMethods_PaymentModule, [Resource].Admin_PaymentMethods_Bill_Header)
 
         ' Loads only on the first request. Reloading on postback would overwrite the posted values
         ' before btnSave_Click reads them.
@@ -289,7 +289,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdGetModuleID
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_GetModuleIDByModuleStringID]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@ModuleStringID", g_ModuleStringID)
             End With
@@ -299,7 +299,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdUpdateModuleEnableState
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdateModuleEnableState]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 ' The checkbox state is taken when the command is built, which is after postback
                 ' data has been applied to the controls.
@@ -314,7 +314,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 ' Textbox values are saved exactly as posted, with no trimming or format check.
                 .Parameters.AddWithValue("@SettingValue", Me.txtCompanyName.Text)
@@ -328,7 +328,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting2
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtKPP.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)
@@ -340,7 +340,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting3
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtINN.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)
@@ -352,7 +352,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting4
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtPayBill.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)
@@ -364,7 +364,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting5
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtBankName.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)
@@ -376,7 +376,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting6
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtBIK.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)
@@ -388,7 +388,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting7
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtNostroAccount.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)
@@ -401,7 +401,7 @@ Partial Class Admin_PaymentMethods_Bill
             With sqlCmdSetting8
                 .Connection = sqlCn
                 .CommandText = "[Settings].[sp_UpdatePaymentModuleSettingValue]"
-                .CommandType = Data.CommandType.StoredProcedure
+                .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@SettingValue", Me.txtRate.Text)
                 .Parameters.AddWithValue("@PaymentStringSettingID", RegistrationStringSettingID)

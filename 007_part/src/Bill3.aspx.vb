@@ -440,7 +440,7 @@ Partial Class Admin_PaymentMethods_Bill3
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The title is rebuilt on every request, postbacks included, since the page title is not
         ' kept between requests.
-        Page.Title = String.Format("{0} - {1} {2}", Settings.GetShopName(), Resources.Resource.Admin_PaymentMethods_PaymentModule, Resources.Resource.Admin_PaymentMethods_Bill_Header)
+        Page.Title = String.Format("{0} - {1} {2}", LanvoLin.Settings.GetShopName(), Resources.Resource.Admin_PaymentMethods_PaymentModule, Resources.Resource.Admin_PaymentMethods_Bill_Header)
         ' Loading only on the first request matters here. Page_Load runs before btnSave_Click, so
         ' reloading on postback would overwrite the admin's edits with the stored values before
         ' they are saved.

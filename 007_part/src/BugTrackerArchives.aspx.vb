@@ -30,7 +30,7 @@ Partial Class Admin_BugTrackerArchives
             Me.Page.Title = String.Format("{0} - {1}", LanvoLin.Settings.GetShopName, Resources.Resource.Admin_MasterPageAdmin_BugTracker_HeaderArchives)
             ' Only .zip files directly in App_Data\errlog\archive are listed, not subfolders.
             Dim di As New DirectoryInfo(Server.MapPath("~") + "\App_Data\errlog\archive\")
-            Dim aryFi As FileInfo() = di.GetFiles("*.zip")
+            Dim aryFi As IO.FileInfo() = di.GetFiles("*.zip")
             Repeater.DataSource = aryFi
             Repeater.DataBind()
         Catch ex As Exception
@@ -44,7 +44,7 @@ Partial Class Admin_BugTrackerArchives
             Case "DownloadFile"
                 ' CommandArgument is the file name inside the archive folder.
                 Dim fileName As String = Server.MapPath(CStr("~/App_Data/errlog/archive/" & e.CommandArgument))
-                Dim file As New FileInfo(fileName)
+                Dim file As New IO.FileInfo(fileName)
                 If file.Exists Then
                     Response.Clear()
                     Response.AddHeader("Content-Disposition", "attachment;filename=" + file.Name)
@@ -58,7 +58,7 @@ Partial Class Admin_BugTrackerArchives
                 End If
             Case "DeleteFile"
                 Dim fileName As String = Server.MapPath(CStr("~/App_Data/errlog/archive/" & e.CommandArgument))
-                Dim file As New FileInfo(fileName)
+                Dim file As New IO.FileInfo(fileName)
                 If file.Exists Then
                     file.Delete()
                     ' Rebinds so the deleted file drops out of the list.

@@ -136,7 +136,7 @@ Partial Class Admin_PaymentMethods_eWAY
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Page.Title = String.Format("{0} - {1} {2}", Settings.GetShopName(), Resources.Resource.Admin_PaymentMethods_PaymentModule, Resources.Resource.Admin_PaymentMethods_eWAY_Header)
+        Page.Title = String.Format("{0} - {1} {2}", LanvoLin.Settings.GetShopName(), Resources.Resource.Admin_PaymentMethods_PaymentModule, Resources.Resource.Admin_PaymentMethods_eWAY_Header)
         ' Loading only on the first request keeps the posted values, which btnSave_Click reads,
         ' from being overwritten by database values.
         If Not IsPostBack Then

@@ -7,7 +7,7 @@ Partial Class ShippingMethod
 
     Protected Overrides Sub InitializeCulture()
         ' Runs before controls load, so localized resources use the chosen culture.
-        Culture.InitializeCulture()
+        LanvoLin.Culture.InitializeCulture()
     End Sub
 
     Protected Sub DetailsView2_ItemDeleted(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewDeletedEventArgs) Handles DetailsView2.ItemDeleted

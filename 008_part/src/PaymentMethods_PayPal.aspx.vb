@@ -43,7 +43,7 @@ Partial Class Admin_PaymentMethods_PayPal
 #End Region
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Page.Title = String.Format("{0} - {1} {2}", Settings.GetShopName, Resources.Resource.Admin_PaymentMethods_PaymentModule, Resources.Resource.Admin_PaymentMethods_PayPal_Header)
+        Page.Title = String.Format("{0} - {1} {2}", LanvoLin.Settings.GetShopName, Resources.Resource.Admin_PaymentMethods_PaymentModule, Resources.Resource.Admin_PaymentMethods_PayPal_Header)
         ' Settings are read only on the first request. On postback the text boxes keep the edited
         ' values, so the save handler reads what was typed instead of reloaded values.
         If (Not Page.IsPostBack) Then
