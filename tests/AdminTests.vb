@@ -16,17 +16,6 @@ Public Class AdminTests
         EndSession()
     End Sub
 
-    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
-        Using cn As New SqlConnection(Connection.GetConnectionString())
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     Private Shared Function Label(html As String, id As String) As String
         Return WebUtility.HtmlDecode(Regex.Match(html, "id=""ctl00_cphMain_" & id & """[^>]*>(.*?)</span>").Groups(1).Value).Trim()
     End Function

@@ -4,17 +4,6 @@ Imports System.Text.RegularExpressions
 ''' <summary>Jobs S2-S9, S12 and S21: search, the product page, rating, reviews, question, link to a friend, options in the cart, currency, trial.</summary>
 Public Class CatalogTests
 
-    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
-        Using cn As New SqlConnection(Connection.GetConnectionString())
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     ''' <summary>The page's own content, without the master's blocks.</summary>
     Private Shared Function Center(html As String) As String
         Return Regex.Match(html, "id=""center"">(.*?)<div id=""right"">", RegexOptions.Singleline).Groups(1).Value

@@ -19,17 +19,6 @@ Public Class CheckoutTests
         EndSession()
     End Sub
 
-    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
-        Using cn As New SqlConnection(Connection.GetConnectionString())
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     ''' <summary>The page's text without tags, entities decoded and spaces made plain.</summary>
     Private Shared Function Shown(html As String) As String
         Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(html, "<[^>]+>", " ")).Replace(ChrW(160), " "), "\s+", " ")

@@ -4,17 +4,6 @@ Imports System.Text.RegularExpressions
 ''' <summary>Jobs S16, S17, S18 (unsubscribe) and S19: news, information pages, unsubscribe, link exchange.</summary>
 Public Class ContentTests
 
-    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
-        Using cn As New SqlConnection(Connection.GetConnectionString())
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     ''' <summary>The page's own content, without the master's blocks.</summary>
     Private Shared Function Center(html As String) As String
         Return Regex.Match(html, "id=""center"">(.*?)<div id=""right"">", RegexOptions.Singleline).Groups(1).Value

@@ -15,17 +15,6 @@ Public Class PaymentAdminTests
         EndSession()
     End Sub
 
-    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
-        Using cn As New SqlConnection(Connection.GetConnectionString())
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     Private Shared Function Admin() As Browser
         Dim browser As New Browser()
         browser.Open("")

@@ -3,17 +3,6 @@ Imports System.Data.SqlClient
 ''' <summary>Jobs S1, S18 (subscribe) and S20: the master page's blocks on the started site.</summary>
 Public Class StorefrontBlocksTests
 
-    Private Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
-        Using cn As New SqlConnection(Connection.GetConnectionString())
-            cn.Open()
-            Dim cmd As New SqlCommand(sql, cn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     <Fact>
     Public Sub MasterBlocksShowTheShopAndFollowTheirSettings()
         Dim html = New Browser().Open("")

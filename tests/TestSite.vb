@@ -35,6 +35,18 @@ Public Module TestSite
         Return New HttpSessionStateWrapper(context.Session)
     End Function
 
+    ''' <summary>Runs a SQL statement with values @p0, @p1, ... on the shop's database; the first column of the first row.</summary>
+    Public Function Scalar(sql As String, ParamArray args() As Object) As Object
+        Using cn As New SqlClient.SqlConnection(Connection.GetConnectionString())
+            cn.Open()
+            Dim cmd As New SqlClient.SqlCommand(sql, cn)
+            For i = 0 To args.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, args(i))
+            Next
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
     ''' <summary>Waits for a mail in var/mail whose text holds every given string; Nothing after 15 s.</summary>
     Public Function WaitForMail(ParamArray parts() As String) As String
         Dim folder = Path.Combine(Root, "var", "mail")
