@@ -9,7 +9,7 @@ Public Class CustomerSearch
     Inherits System.Web.UI.Page
 
     Protected Overrides Sub InitializeCulture()
-        Culture.InitializeCulture()
+        LanvoLin.Culture.InitializeCulture()
     End Sub
 
     Dim m_intPageSize As Integer = Settings.GetPageSize_OrderView

@@ -17,10 +17,6 @@ Partial Class Admin_SpecialOffers
     Dim _Path As String()
     Dim _NeedLoadTree As Boolean = False
 
-    Public Sub New()
-        AddHandler grid.Sorting, AddressOf grid_Sorting
-    End Sub
-
     Protected Overrides Sub InitializeCulture()
         LanvoLin.Culture.InitializeCulture()
     End Sub
@@ -447,6 +443,16 @@ Partial Class Admin_SpecialOffers
 
         pageNumberer.PageCount = _Paging.PageCount
         lblFound.Text = _Paging.TotalRowsCount.ToString
+    End Sub
+
+    Protected Sub grid_Sorting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewSortEventArgs) Handles grid.Sorting
+        Dim f As Field = _Paging.Fields(e.SortExpression)
+        Dim dir = If(f.Sorting = SortDirection.Ascending, SortDirection.Descending, SortDirection.Ascending)
+        For Each other In _Paging.Fields.Values
+            other.Sorting = Nothing
+        Next
+        f.Sorting = dir
+        grid.ChangeHeaderImageUrl("arrow" & f.Name.Split("."c).Last().Trim("["c, "]"c), If(dir = SortDirection.Ascending, "images/arrowup.gif", "images/arrowdown.gif"))
     End Sub
 
     Protected Sub grid_RowDeleting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.GridViewDeleteEventArgs) Handles grid.RowDeleting

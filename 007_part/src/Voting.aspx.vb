@@ -51,7 +51,7 @@ Partial Class Admin_Voting
                 .CommandType = CommandType.Text
                 Obj.Open()
                 ' MAX over no rows yields one NULL value, which ExecuteScalar returns as DBNull.
-                If .ExecuteScalar IsNot DBNull.Value Then
+                If .ExecuteScalar IsNot System.DBNull.Value Then
                     ResID = CInt(.ExecuteScalar)
                 Else
                     ResID = CInt(1)

@@ -115,6 +115,10 @@ sealed partial class Session
         if (exec.Success) sql = CallText(exec.Groups[1].Value, exec.Groups[2].Value);
         sql = Regex.Replace(sql, $@",\s*\*\s*FROM\s+({Name})", ", $1.* FROM $1", I);
         sql = Regex.Replace(sql, @"\[([^\]]*)\]", "`$1`");
+        // A table-valued function S.F(args) stands as a procedure S.F that fills the temporary table S.F: called first, then read.
+        var tvfs = new List<string>();
+        sql = Regex.Replace(sql, @"\bFROM\s+(`?\w+`?\.`?\w+`?)\s*\(([^()]*)\)", m => { tvfs.Add($"CALL {m.Groups[1].Value}({m.Groups[2].Value}); "); return "FROM " + m.Groups[1].Value; }, I);
+        sql = string.Concat(tvfs) + sql;
         sql = Regex.Replace(sql, @"\bGETDATE\s*\(\s*\)", "NOW()", I);
         sql = Regex.Replace(sql, @"\bCONVERT\s*\(\s*DATETIME\s*,\s*([^,()]+?)\s*,\s*\d+\s*\)", "CAST($1 AS DATETIME)", I);
         sql = Regex.Replace(sql, @"\bCHARINDEX\s*\(", "LOCATE(", I);
