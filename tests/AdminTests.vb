@@ -29,13 +29,6 @@ Public Class AdminTests
         Return browser.PostBack("", "ctl00$txtLogin", login, "ctl00$txtPassword", password, "ctl00$btnLogin", "Вход")
     End Function
 
-    Private Shared Function Admin() As Browser
-        Dim browser As New Browser()
-        browser.Open("")
-        browser.PostBack("ctl00$lbLoginAsAdmin")
-        Return browser
-    End Function
-
     <Fact>
     Public Sub AdminAreaLetsTheAdminInAndSendsOthersToTheShop()
         Dim visitor As New Browser()
@@ -64,7 +57,7 @@ Public Class AdminTests
 
     <Fact>
     Public Sub DashboardCountsFollowTheStoredOrders()
-        Dim browser = Admin()
+        Dim browser = AdminBrowser()
         Dim before = browser.Open("Admin/")
         Dim ids As New List(Of Integer)
         Try
@@ -89,7 +82,7 @@ Public Class AdminTests
 
     <Fact>
     Public Sub HandPickedBestSellerShowsInTheStorefrontBlock()
-        Dim browser = Admin()
+        Dim browser = AdminBrowser()
         Try
             browser.Open("Admin/BestSellers.aspx")
             browser.PostBack("", Main & "BestSellersSource", "CustomRadioButton", Main & "SaveSettingsButton", "Сохранить")
@@ -109,7 +102,7 @@ Public Class AdminTests
 
     <Fact>
     Public Sub CountryAndRegionAreAddedEditedAndDeleted()
-        Dim browser = Admin()
+        Dim browser = AdminBrowser()
         Dim name = "Testland" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Const Details As String = Main & "DetailsView1$"
         Const Region As String = Main & "GridViewRegions$ctl02$"
@@ -149,7 +142,7 @@ Public Class AdminTests
 
     <Fact>
     Public Sub LoggedErrorShowsInTheBugTrackerWithItsDetails()
-        Dim browser = Admin()
+        Dim browser = AdminBrowser()
         Dim token = "zq" & Guid.NewGuid().ToString("N").Substring(0, 8)
         browser.Open("Admin/Country.aspx?country=" & token)
         Dim html = browser.Open("Admin/BugTracker.aspx")
@@ -160,66 +153,13 @@ Public Class AdminTests
         Assert.Contains("Country.aspx?country=" & token, html)
     End Sub
 
-    ''' <summary>A browser session that posts whole forms, with a file when given, to any page.</summary>
-    Private Class FormClient
-        Private ReadOnly Client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
-        Public Url As Uri
-
-        Public Function Open(path As String) As String
-            Return Take(Client.GetAsync(New Uri(Browser.Site, path)).Result)
-        End Function
-
-        Public Function Post(path As String, fields As IEnumerable(Of KeyValuePair(Of String, String)), Optional file As String = Nothing, Optional bytes As Byte() = Nothing) As String
-            Dim form As New MultipartFormDataContent()
-            For Each f In fields
-                Dim part As New StringContent(f.Value)
-                part.Headers.ContentType = Nothing
-                form.Add(part, """" & f.Key & """")
-            Next
-            If file IsNot Nothing Then form.Add(New ByteArrayContent(bytes), """" & file & """", """logo.gif""")
-            Return Take(Client.PostAsync(New Uri(Browser.Site, path), form).Result)
-        End Function
-
-        Private Function Take(response As HttpResponseMessage) As String
-            Url = response.RequestMessage.RequestUri
-            Return response.Content.ReadAsStringAsync().Result
-        End Function
-    End Class
-
-    ''' <summary>The fields a browser would send from the page's form: inputs, checked boxes and the selected options.</summary>
-    Private Shared Function Fields(html As String, ParamArray extra() As String) As List(Of KeyValuePair(Of String, String))
-        Dim attr = Function(tag As String, name As String) WebUtility.HtmlDecode(Regex.Match(tag, "\s" & name & "=""([^""]*)""").Groups(1).Value)
-        Dim list As New List(Of KeyValuePair(Of String, String))
-        For Each m As Match In Regex.Matches(html, "<input[^>]*>")
-            Dim type = attr(m.Value, "type")
-            If attr(m.Value, "name") = "" OrElse {"submit", "file", "image"}.Contains(type) OrElse (type = "checkbox" AndAlso Not m.Value.Contains("checked")) Then Continue For
-            list.Add(New KeyValuePair(Of String, String)(attr(m.Value, "name"), If(type = "checkbox", "on", attr(m.Value, "value"))))
-        Next
-        For Each m As Match In Regex.Matches(html, "<select[^>]*>.*?</select>", RegexOptions.Singleline)
-            Dim options = Regex.Matches(m.Value, "<option[^>]*>").Cast(Of Match)().Select(Function(o) o.Value).ToList()
-            If options.Count = 0 Then Continue For
-            list.Add(New KeyValuePair(Of String, String)(attr(m.Value, "name"), attr(If(options.FirstOrDefault(Function(o) o.Contains("selected")), options(0)), "value")))
-        Next
-        list.RemoveAll(Function(f) extra.Contains(f.Key))
-        For i = 0 To extra.Length - 1 Step 2
-            If extra(i + 1) IsNot Nothing Then list.Add(New KeyValuePair(Of String, String)(extra(i), extra(i + 1)))
-        Next
-        Return list
-    End Function
-
-    Private Shared Function AdminClient() As FormClient
-        Dim client As New FormClient()
-        client.Post("default.aspx", Fields(client.Open(""), "__EVENTTARGET", "ctl00$lbLoginAsAdmin"))
-        Return client
-    End Function
-
     <Fact>
     Public Sub SqlPageRefusesAStatementOutsideADebugSession()
-        Dim client = AdminClient()
+        Dim client = FormClient.Admin()
         client.Open("Admin/SQLexec.aspx")
         Assert.Equal("/Admin/default.aspx", client.Url.AbsolutePath)
         Dim format = Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'AdminDateFormat'")
-        client.Post("Admin/SQLexec.aspx", Fields("", Main & "TextBox1", "UPDATE Settings.Settings SET Value = 'sqlexec' WHERE Name = 'AdminDateFormat'", Main & "Button1", "OK"))
+        client.Post("Admin/SQLexec.aspx", FormClient.Fields("", Main & "TextBox1", "UPDATE Settings.Settings SET Value = 'sqlexec' WHERE Name = 'AdminDateFormat'", Main & "Button1", "OK"))
         Assert.Equal("/Admin/default.aspx", client.Url.AbsolutePath)
         Assert.Equal(format, Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'AdminDateFormat'"))
     End Sub
@@ -231,10 +171,10 @@ Public Class AdminTests
             adapter.Fill(saved)
         End Using
         Dim logo = Convert.FromBase64String("R0lGODlhAQABAIAAAAAAAP///yH5BAEAAAAALAAAAAABAAEAAAIBRAA7")
-        Dim client = AdminClient()
+        Dim client = FormClient.Admin()
         Try
             Dim html = client.Open("Admin/CommonSettings.aspx")
-            client.Post("Admin/CommonSettings.aspx", Fields(html, Main & "CheckBoxNews", Nothing, Main & "btnSave", "Сохранить"), Main & "fuLogoImage", logo)
+            client.Post("Admin/CommonSettings.aspx", FormClient.Fields(html, Main & "CheckBoxNews", Nothing, Main & "btnSave", "Сохранить"), Main & "fuLogoImage", logo)
             Assert.Equal("False", Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'ShowNewsOnMainPage'"))
             Dim file = CStr(Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = 'MainPageLogoFileName'"))
             Assert.StartsWith("logo", file)
@@ -245,8 +185,8 @@ Public Class AdminTests
                 Assert.Equal(logo, http.GetByteArrayAsync(New Uri(Browser.Site, "products_pictures/" & file)).Result)
             End Using
 
-            html = client.Post("Admin/CommonSettings.aspx", Fields(client.Open("Admin/CommonSettings.aspx"), "__EVENTTARGET", Main & "lbChangeAdminPassword"))
-            client.Post("Admin/CommonSettings.aspx", Fields(html, Main & "txtPassword", "n3w-pass", Main & "txtConfirmPassword", "n3w-pass", Main & "btnChangeAdminPassword", "Изменить"))
+            html = client.Post("Admin/CommonSettings.aspx", FormClient.Fields(client.Open("Admin/CommonSettings.aspx"), "__EVENTTARGET", Main & "lbChangeAdminPassword"))
+            client.Post("Admin/CommonSettings.aspx", FormClient.Fields(html, Main & "txtPassword", "n3w-pass", Main & "txtConfirmPassword", "n3w-pass", Main & "btnChangeAdminPassword", "Изменить"))
             Assert.Equal(Secure.GetPasswordHash("n3w-pass"), Scalar("SELECT Password FROM [Customers].[Customer] WHERE Login = 'admin'"))
             Dim admin As New Browser()
             SignIn(admin, "admin", "n3w-pass")

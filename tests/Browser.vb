@@ -33,6 +33,23 @@ Public Class Browser
         Return Take(Client.PostAsync(New Uri(Url, action), New FormUrlEncodedContent(form)).Result)
     End Function
 
+    ''' <summary>Posts the page's text boxes and ticked boxes as shown, with the given name/value pairs over them.</summary>
+    Public Function Submit(target As String, ParamArray extra() As String) As String
+        Dim form As New Dictionary(Of String, String)
+        For Each m As Match In Regex.Matches(Html, "<input[^>]*type=""(text|checkbox)""[^>]*>")
+            Dim name = Regex.Match(m.Value, "\sname=""([^""]*)""").Groups(1).Value
+            If m.Groups(1).Value = "text" Then
+                form(name) = WebUtility.HtmlDecode(Regex.Match(m.Value, "\svalue=""([^""]*)""").Groups(1).Value)
+            ElseIf m.Value.Contains("checked") Then
+                form(name) = "on"
+            End If
+        Next
+        For i = 0 To extra.Length - 1 Step 2
+            If extra(i + 1) Is Nothing Then form.Remove(extra(i)) Else form(extra(i)) = extra(i + 1)
+        Next
+        Return PostBack(target, form.SelectMany(Function(f) {f.Key, f.Value}).ToArray())
+    End Function
+
     Private Function Take(response As HttpResponseMessage) As String
         Url = response.RequestMessage.RequestUri
         Html = response.Content.ReadAsStringAsync().Result

@@ -15,30 +15,6 @@ Public Class PaymentAdminTests
         EndSession()
     End Sub
 
-    Private Shared Function Admin() As Browser
-        Dim browser As New Browser()
-        browser.Open("")
-        browser.PostBack("ctl00$lbLoginAsAdmin")
-        Return browser
-    End Function
-
-    ''' <summary>Posts the page's text boxes and ticked boxes as shown, with the given name/value pairs over them.</summary>
-    Private Shared Function Submit(browser As Browser, target As String, ParamArray extra() As String) As String
-        Dim form As New Dictionary(Of String, String)
-        For Each m As Match In Regex.Matches(browser.Html, "<input[^>]*type=""(text|checkbox)""[^>]*>")
-            Dim name = Regex.Match(m.Value, "\sname=""([^""]*)""").Groups(1).Value
-            If m.Groups(1).Value = "text" Then
-                form(name) = WebUtility.HtmlDecode(Regex.Match(m.Value, "\svalue=""([^""]*)""").Groups(1).Value)
-            ElseIf m.Value.Contains("checked") Then
-                form(name) = "on"
-            End If
-        Next
-        For i = 0 To extra.Length - 1 Step 2
-            If extra(i + 1) Is Nothing Then form.Remove(extra(i)) Else form(extra(i)) = extra(i + 1)
-        Next
-        Return browser.PostBack(target, form.SelectMany(Function(f) {f.Key, f.Value}).ToArray())
-    End Function
-
     ''' <summary>Unplugs the module, then saves its page with the module ticked and the given "box:setting:value" fields, and checks what the module reads back.</summary>
     Private Shared Sub SaveAndReadBack(page As String, moduleKey As String, ParamArray fields() As String)
         Dim id = CInt(Scalar("SELECT ModuleID FROM [Settings].[PaymentModule] WHERE ModuleStringID = @p0", moduleKey))
@@ -52,7 +28,7 @@ Public Class PaymentAdminTests
         End Using
         Scalar("UPDATE [Settings].[PaymentModule] SET Enabled = 0 WHERE ModuleID = @p0", id)
         Try
-            Dim browser = Admin()
+            Dim browser = AdminBrowser()
             browser.Open("Admin/" & page)
             Assert.DoesNotContain("checked", Regex.Match(browser.Html, "<input[^>]*chkModuleEnabled[^>]*>").Value)
             Dim posted As New List(Of String) From {Main & "chkModuleEnabled", "on", Main & "btnSave", "Сохранить"}
@@ -60,7 +36,7 @@ Public Class PaymentAdminTests
                 Dim p = f.Split(":"c)
                 posted.AddRange({Main & p(0), p(2)})
             Next
-            Dim html = Submit(browser, "", posted.ToArray())
+            Dim html = browser.Submit("", posted.ToArray())
             Assert.DoesNotContain("at SaveFormData", html)
             Assert.True(CBool(Scalar("SELECT Enabled FROM [Settings].[PaymentModule] WHERE ModuleID = @p0", id)))
             For Each f In fields
@@ -96,11 +72,11 @@ Public Class PaymentAdminTests
 
     <Fact>
     Public Sub ShippingMethodsAreAddedEditedDeletedAndPricedPerKg()
-        Dim browser = Admin()
+        Dim browser = AdminBrowser()
         browser.Open("Admin/ShippingMethod.aspx")
         browser.PostBack(Main & "LinkButton1")
         Dim dv = Main & "DetailsView2$"
-        Submit(browser, dv & "ctl05", dv & "ctl01", "Тестовая доставка", dv & "ctl02", "Самовывоз", dv & "ctl03", "on", dv & "ctl04", "99")
+        browser.Submit(dv & "ctl05", dv & "ctl01", "Тестовая доставка", dv & "ctl02", "Самовывоз", dv & "ctl03", "on", dv & "ctl04", "99")
         Dim id = Scalar("SELECT ShippingMethodID FROM [Order].[ShippingMethod] WHERE Name = 'Тестовая доставка'")
         Try
             Assert.NotNull(id)
@@ -108,7 +84,7 @@ Public Class PaymentAdminTests
             Dim row = Regex.Matches(browser.Html, "GridView1&#39;,&#39;(Select\$\d+)").Cast(Of Match)().Last().Groups(1).Value
             browser.PostBack(Main & "GridView1", "__EVENTARGUMENT", row)
             browser.PostBack(Main & "DetailsView2", "__EVENTARGUMENT", "Edit$0")
-            Submit(browser, dv & "ctl05", dv & "ctl02", "Самовывоз из пункта")
+            browser.Submit(dv & "ctl05", dv & "ctl02", "Самовывоз из пункта")
             Assert.Equal("Самовывоз из пункта", Scalar("SELECT Description FROM [Order].[ShippingMethod] WHERE ShippingMethodID = @p0", id))
             Assert.Contains("Самовывоз из пункта", browser.Html)
             browser.PostBack(Main & "DetailsView2", "__EVENTARGUMENT", "Delete$0")
@@ -119,7 +95,7 @@ Public Class PaymentAdminTests
 
         browser.Open("Admin/ShippingMethod_PerKG.aspx")
         Try
-            Submit(browser, "", Main & "txt1kgPrice", "125", Main & "btnSave", "Сохранить")
+            browser.Submit("", Main & "txt1kgPrice", "125", Main & "btnSave", "Сохранить")
             Dim price As Decimal
             Using cn As New SqlConnection(Connection.GetConnectionString())
                 cn.Open()

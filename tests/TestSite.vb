@@ -24,6 +24,14 @@ Public Module TestSite
         ConfigSystem.SetValue(Nothing, AppConfig)
     End Sub
 
+    ''' <summary>A browser signed in to the admin area through the storefront's admin log-in link.</summary>
+    Public Function AdminBrowser() As Browser
+        Dim browser As New Browser()
+        browser.Open("")
+        browser.PostBack("ctl00$lbLoginAsAdmin")
+        Return browser
+    End Function
+
     Public Function NewSession(ParamArray values() As Object) As HttpSessionStateBase
         Dim context As New HttpContext(New HttpRequest("", "http://127.0.0.1/", ""), New HttpResponse(New StringWriter()))
         SessionStateUtility.AddHttpSessionStateToContext(context, New HttpSessionStateContainer("test", New SessionStateItemCollection(),
