@@ -5,16 +5,7 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>Jobs D1-D4 and D6-D8: the admin area, dashboard, best sellers, countries, bug tracker, SQL page and common settings on the started site.</summary>
 Public Class AdminTests
-    Implements IDisposable
-    Private Const Main As String = "ctl00$cphMain$"
-
-    Public Sub New()
-        EndSession()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EndSession()
-    End Sub
+    Inherits SiteTest
 
     Private Shared Function Label(html As String, id As String) As String
         Return WebUtility.HtmlDecode(Regex.Match(html, "id=""ctl00_cphMain_" & id & """[^>]*>(.*?)</span>").Groups(1).Value).Trim()

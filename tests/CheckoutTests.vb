@@ -7,22 +7,7 @@ Imports LanvoLin.Modules.Payment
 
 ''' <summary>Jobs S10, S11, S13, S14 and S15: the cart, log-in, checkout, payment papers and my account on the started site.</summary>
 Public Class CheckoutTests
-    Implements IDisposable
-    Private Const Main As String = "ctl00$cphMain$"
-
-    ''' <summary>Library calls that touch System.Web swap the config system; TestSite keeps the test config to put back.</summary>
-    Public Sub New()
-        EndSession()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EndSession()
-    End Sub
-
-    ''' <summary>The page's text without tags, entities decoded and spaces made plain.</summary>
-    Private Shared Function Shown(html As String) As String
-        Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(html, "<[^>]+>", " ")).Replace(ChrW(160), " "), "\s+", " ")
-    End Function
+    Inherits SiteTest
 
     Private Shared Function Label(html As String, id As String) As String
         Return Shown(Regex.Match(html, "id=""ctl00_cphMain_" & id & """[^>]*>(.*?)</span>").Groups(1).Value).Trim()

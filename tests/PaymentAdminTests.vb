@@ -4,16 +4,7 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>Jobs D5, D16 and D19: the payment-module and shipping settings pages on the started site.</summary>
 Public Class PaymentAdminTests
-    Implements IDisposable
-    Private Const Main As String = "ctl00$cphMain$"
-
-    Public Sub New()
-        EndSession()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EndSession()
-    End Sub
+    Inherits SiteTest
 
     ''' <summary>Unplugs the module, then saves its page with the module ticked and the given "box:setting:value" fields, and checks what the module reads back.</summary>
     Private Shared Sub SaveAndReadBack(page As String, moduleKey As String, ParamArray fields() As String)

@@ -22,12 +22,15 @@ Public Class SiteStartTests
         Finally
             Process.Start("bash", Path.Combine(Root, "tools", "start.sh") & " sqlserver").WaitForExit()
             SqlClient.SqlConnection.ClearAllPools()
-            ' The site's pooled connections to the stopped stand-in fail once each: use them up.
-            Dim browser As New Browser()
-            For i = 1 To 30
-                browser = New Browser()
-                browser.Open("")
-                If Not browser.Url.AbsolutePath.EndsWith("SessionError.aspx") Then Exit For
+            ' The site's pooled connections to the stopped stand-in fail once each: use them up, many at a time.
+            For round = 1 To 10
+                Dim refused = Enumerable.Range(0, 20).AsParallel().WithDegreeOfParallelism(20).Count(
+                    Function(i)
+                        Dim browser As New Browser()
+                        browser.Open("")
+                        Return browser.Url.AbsolutePath.EndsWith("SessionError.aspx")
+                    End Function)
+                If refused = 0 Then Exit For
             Next
         End Try
     End Sub

@@ -5,24 +5,6 @@ Imports System.Web.UI.WebControls
 Public Class Admin_AuxCategory
     Inherits System.Web.UI.Page
 
-    Protected WithEvents lblAdminHead As System.Web.UI.WebControls.Label
-    Protected WithEvents lblAdminSubHead As System.Web.UI.WebControls.Label
-    Protected WithEvents lblSplit3 As System.Web.UI.WebControls.Label
-    Protected WithEvents lnkAdd As System.Web.UI.WebControls.LinkButton
-    Protected WithEvents lblSplit2 As System.Web.UI.WebControls.Label
-    Protected WithEvents lnkHide As System.Web.UI.WebControls.LinkButton
-    Protected WithEvents lblSplit1 As System.Web.UI.WebControls.Label
-    Protected WithEvents lnkGotoAux As System.Web.UI.WebControls.LinkButton
-    Protected WithEvents lblSplit4 As System.Web.UI.WebControls.Label
-    Protected WithEvents GridView1 As System.Web.UI.WebControls.GridView
-    Protected WithEvents Message As System.Web.UI.WebControls.Label
-    Protected WithEvents DetailsView1 As System.Web.UI.WebControls.DetailsView
-    Protected WithEvents SqlDataSource2 As System.Web.UI.WebControls.SqlDataSource
-    Protected WithEvents SqlDataSource3 As System.Web.UI.WebControls.SqlDataSource
-    Protected WithEvents SqlDataSource1 As System.Web.UI.WebControls.SqlDataSource
-    Protected WithEvents UpdatePanel1 As System.Web.UI.UpdatePanel
-    Protected WithEvents UpdateProgress1 As System.Web.UI.UpdateProgress
-
     Protected Overrides Sub InitializeCulture()
         ' Runs before the controls are built, so resource strings resolve in the shop's culture.
         LanvoLin.Culture.InitializeCulture()

@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 
 
-Partial Class Currencies
+Partial Public Class Currencies
 
     '''<summary>
     '''lblAdminHead control.

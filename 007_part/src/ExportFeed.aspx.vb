@@ -75,7 +75,7 @@ Partial Class Admin_ExportFeed
 
         'Clear product|category selection in relation to this module
         Dim CleanupCommand As New SqlCommand("DELETE FROM [Settings].[ExportFeedSelectedProducts] " & "WHERE [ModuleName] = @ModuleName;")
-        CleanupCommand.CommandType = Data.CommandType.Text
+        CleanupCommand.CommandType = CommandType.Text
         CleanupCommand.Parameters.Clear()
         CleanupCommand.Parameters.AddWithValue("@ModuleName", moduleName)
         Try
@@ -173,7 +173,7 @@ Partial Class Admin_ExportFeed
     End Sub
 
     Private Sub LoadModuleSettings()
-        If (MultiView1.ActiveViewIndex = 0) Then
+        If (MultiView1.ActiveViewIndex = 1) Then
             Dim moduleName As String = CType(ViewState("ExportFeedModuleName"), String)
             DatafeedTitleTextBox.Text = ExportFeed.GetModuleSetting(moduleName, "DatafeedTitle")
             DatafeedDescriptionTextBox.Text = ExportFeed.GetModuleSetting(moduleName, "DatafeedDescription")
@@ -252,7 +252,7 @@ Partial Class Admin_ExportFeed
         Try
             Using DA As New Core.SQLDataAccess
                 Dim cmd As SqlCommand = DA.cmd
-                cmd.CommandType = Data.CommandType.Text
+                cmd.CommandType = CommandType.Text
                 cmd.CommandText = "SELECT * FROM [Settings].[ExportFeedSelectedProducts] WHERE [ModuleName] = @moduleName"
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@moduleName", ViewState("ExportFeedModuleName"))
@@ -284,7 +284,7 @@ Partial Class Admin_ExportFeed
         Try
             Using DA As New Core.SQLDataAccess
                 Dim cmd As SqlCommand = DA.cmd
-                cmd.CommandType = Data.CommandType.Text
+                cmd.CommandType = CommandType.Text
                 cmd.CommandText = "SELECT * FROM [Settings].[ExportFeedSelectedCategories] WHERE [ModuleName] = @moduleName"
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@moduleName", ViewState("ExportFeedModuleName"))
@@ -380,7 +380,7 @@ Partial Class Admin_ExportFeed
 
                 ' Newest exports come first, and the download row index depends on this order.
                 Dim cmd As New SqlCommand("SELECT * FROM [Settings].[ExportFeedHistory] WHERE [moduleName] = @moduleName ORDER BY [date] DESC;")
-                cmd.CommandType = Data.CommandType.Text
+                cmd.CommandType = CommandType.Text
                 cmd.Connection = myConnection
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@moduleName", ViewState("ExportFeedModuleName"))
@@ -487,7 +487,7 @@ Partial Class Admin_ExportFeed
             Using myConnection As New SqlConnection(connectionString)
 
                 Dim cmd As New SqlCommand("INSERT INTO [Settings].[ExportFeedHistory] ([moduleName], [filePath], [fileLink], [date], [fileSize]) VALUES(@moduleName, @filePath, @fileLink, @date, @fileSize);")
-                cmd.CommandType = Data.CommandType.Text
+                cmd.CommandType = CommandType.Text
                 cmd.Connection = myConnection
                 cmd.Parameters.Clear()
                 cmd.Parameters.AddWithValue("@moduleName", moduleName)
@@ -537,13 +537,13 @@ Partial Class Admin_ExportFeed
                         'get filename to delete it from hard drive
 
                         Dim getFilePathCommand As New SqlCommand("SELECT * FROM [Settings].[ExportFeedHistory] WHERE [id] = @id")
-                        getFilePathCommand.CommandType = Data.CommandType.Text
+                        getFilePathCommand.CommandType = CommandType.Text
                         getFilePathCommand.Connection = myConnection
                         getFilePathCommand.Parameters.Clear()
                         getFilePathCommand.Parameters.AddWithValue("@id", id)
 
                         Dim cmd As New SqlCommand("DELETE FROM [Settings].[ExportFeedHistory] WHERE [id] = @id")
-                        cmd.CommandType = Data.CommandType.Text
+                        cmd.CommandType = CommandType.Text
                         cmd.Connection = myConnection
                         cmd.Parameters.Clear()
                         cmd.Parameters.AddWithValue("@id", id)

@@ -47,8 +47,8 @@ Partial Class Admin_SiteMapping
         Page.Title = Settings.GetShopName() & " - " & Resources.Resource.Admin_SiteMapGenerate_Header
 
         ' "---" marks a map that has not been generated yet.
-        If File.Exists(Server.MapPath("~\SiteMap.htm")) Then
-            lastMod.Text = LanvoLin.Culture.ConvertDate(FileSystem.FileDateTime(Server.MapPath("~\SiteMap.htm")))
+        If File.Exists(Server.MapPath("~/SiteMap.htm")) Then
+            lastMod.Text = LanvoLin.Culture.ConvertDate(FileSystem.FileDateTime(Server.MapPath("~/SiteMap.htm")))
         Else
             lastMod.Text = "---"
         End If
@@ -96,15 +96,15 @@ Partial Class Admin_SiteMapping
         Next
         If dt_news.Rows.Count > 0 Then htmlBl.Append("</ul>" & vbCrLf)
         htmlBl.Append("</div></body></html>")
-        Dim fs = New FileStream(Server.MapPath("~\SiteMap.htm"), FileMode.Create, FileAccess.Write, FileShare.None)
+        Dim fs = New FileStream(Server.MapPath("~/SiteMap.htm"), FileMode.Create, FileAccess.Write, FileShare.None)
         fs.Close()
 
         ' Append is False, so the file is replaced each time; Encoding.UTF8 writes a byte order
         ' mark first.
-        Dim sw As New StreamWriter(Server.MapPath("~\SiteMap.htm"), False, System.Text.Encoding.UTF8)
+        Dim sw As New StreamWriter(Server.MapPath("~/SiteMap.htm"), False, System.Text.Encoding.UTF8)
         sw.Write(htmlBl.ToString)
         sw.Close()
-        lastMod.Text = LanvoLin.Culture.ConvertDate(FileSystem.FileDateTime(Server.MapPath("~\SiteMap.htm")))
+        lastMod.Text = LanvoLin.Culture.ConvertDate(FileSystem.FileDateTime(Server.MapPath("~/SiteMap.htm")))
     End Sub
 
     ''' <summary>

@@ -367,7 +367,7 @@ Partial Class Admin_SpecialOffers
             ' that fails to parse leaves the amount unchanged.
             Dim newQty As Decimal = -2
             Try
-                newQty = Integer.Parse(grid.UpdatedRow("Qty"))
+                newQty = Integer.Parse(grid.UpdatedRow("Amount"))
             Catch ex As Exception
             End Try
             If newQty <> -2 Then

@@ -23,7 +23,7 @@ Partial Class Admin_SubscriptionUnreg
     ''' Empty for Nothing or DBNull; otherwise formats the bound row's ActivateDate through Eval, so
     ''' call it only during data binding.
     ''' </summary>
-    Friend Function ConvertDateFromObj(value As Object) As String
+    Protected Friend Function ConvertDateFromObj(value As Object) As String
         Dim res As String = ""
         If Not (value Is Nothing) And Not (value Is DBNull.Value) Then
             res = (Convert.ToDateTime(Eval("ActivateDate"))).ToString("yyyy-MM-dd hh:mm:ss")

@@ -234,10 +234,9 @@ Partial Class Admin_ViewOrder
                 Exit Sub
             End If
 
-            SQLData.ChangeOrderStatus(CInt(Request("OrderID").Trim), CInt(cboOrderStatus.SelectedValue))
-
             Dim statuses As List(Of String) = OrderService.GetOrderStatuses()
             Dim ord As Order = ProductService.GetOrderById(CType(Request("OrderID"), Integer))
+            SQLData.ChangeOrderStatus(CInt(Request("OrderID").Trim), CInt(cboOrderStatus.SelectedValue))
 
             If (LanvoLin.Settings.DecrementProductsCount AndAlso cboOrderStatus.SelectedValue.Equals("3") AndAlso statuses(2) <> ord.StatusName) Then _
                 ProductService.DecrementProductsCountAccordingOrder(CInt(Request("OrderID").Trim), CInt(Session("OfferListID")))

@@ -117,6 +117,7 @@ Partial Class Admin_Product
             If Request("categoryid") IsNot Nothing Then
                 sn.BuildNavigation2(Request("categoryid"))
             End If
+            _CustomOptions = Me.ViewState("CustomOptions")
             If Not IsPostBack Then
                 ' ACTIONS TO BE DONE IF IT'S NOT A POSTBACK - NOT REFRESH NOR A CHANGE ON A COMBO INSIDE THE PAGE
                 If Not _AddingNewProduct Then   ' EDITING PRODUCT, SHOW PRODUCT'S VALUES
@@ -200,6 +201,9 @@ Partial Class Admin_Product
                 End If
                 UpdateCategoryContentPanel()
 
+                ' Mono rebinds a grid whose parameters change during its first bind, which breaks its data keys.
+                sdsPhotos.Select(DataSourceSelectArguments.Empty)
+                sdsProperties.Select(DataSourceSelectArguments.Empty)
                 Page.DataBind()
 
                 fvMain.FindControl("txtName").Focus()
@@ -310,7 +314,7 @@ Partial Class Admin_Product
 
         For Each c As Category In CategoryService.GetChildCategories(parentId)
             Dim n As TreeNode = New AsyncTreeNode
-            n.Text = String.Concat(c.Name, " (", c.ProductsCount, ")")
+            n.Text = String.Concat(c.Name, " (", c.ProductsCount.ToString(), ")")
             n.Value = c.Id
             n.NavigateUrl = "#"
             If c.HasChild Then
@@ -330,7 +334,7 @@ Partial Class Admin_Product
 
         For Each c As CatalogItem In CategoryService.GetChildCategoriesAndProducts(node.Value)
             Dim n As AsyncTreeNode = New AsyncTreeNode
-            If c.Type = CatalogItemType.Product Then
+            If c.Type = Catalog.CatalogItemType.Category Then
                 n.Bold = True
                 n.Enabled = False
             End If
@@ -372,6 +376,10 @@ Partial Class Admin_Product
             txtPrice.Text = txtPrice.Text.Replace(",", ".")
 
             If _AddingNewProduct Then
+                If TrialLimit.isProductTrialLimitOver() Then
+                    Msg(Resource.Admin_TrialLimit_ProductCountOver)
+                    Return
+                End If
                 If ProductService.GetProductByArtNo(_NewArtno, CType(Session("OfferListID"), Integer)) IsNot Nothing Then
                     _NoExistedArtNo = False
                     CType(fvMain.FindControl("lStockNumberError"), Label).Text = Resource.Admin_Product_Duplicate

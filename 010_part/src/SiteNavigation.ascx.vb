@@ -12,4 +12,12 @@ Public Class UserControls_SiteNavigation
         ltNavigation.Text = path
     End Sub
 
+    Public Sub BuildNavigation2(ByVal categoryId As String)
+        Dim path As String = String.Format("<a href=""catalog.aspx?CategoryId="">{0}</a>", Resources.Resource.Admin_MasterPageAdmin_Catalog)
+        For Each category As LanvoLin.Data.Category In LanvoLin.Core.CategoryService.GetParentCategories(categoryId).Reverse()
+            path &= String.Format(" &raquo; <a href=""catalog.aspx?CategoryId={0}"">{1}</a>", category.Id, category.Name)
+        Next
+        ltNavigation.Text = path
+    End Sub
+
 End Class

@@ -54,7 +54,7 @@ Namespace Core
         Public Shared Function GetParentCategories(childId As String, ByRef db As SQLDataAccess) As IList(Of Data.Category)
             Dim list As New List(Of Data.Category)
             Dim id As String = childId
-            While id <> "0"
+            While id <> "0" AndAlso id <> ""
                 Dim category = Query(db, SelectCategories & "WHERE [ID] = @id", id, AddressOf ReadCategory).FirstOrDefault()
                 If category Is Nothing Then Exit While
                 list.Add(category)
