@@ -22,8 +22,10 @@ Public Class SiteStartTests
         Finally
             Process.Start("bash", Path.Combine(Root, "tools", "start.sh") & " sqlserver").WaitForExit()
             SqlClient.SqlConnection.ClearAllPools()
-            ' The site's pooled connections to the stopped stand-in fail once each: use them up, many at a time.
-            For round = 1 To 10
+            ' The site's pool refuses for some seconds after the failed connects, then its pooled connections to the
+            ' stopped stand-in fail once each: use them up, many at a time.
+            For round = 1 To 60
+                Threading.Thread.Sleep(1000)
                 Dim refused = Enumerable.Range(0, 20).AsParallel().WithDegreeOfParallelism(20).Count(
                     Function(i)
                         Dim browser As New Browser()
