@@ -102,7 +102,7 @@ Partial Class Admin_Product
 
 
         If Request("categoryid") Is Nothing And Request("productid") Is Nothing Then
-            Page.Response.Redirect("Catalog.aspx")
+            Page.Response.Redirect("Catalog.aspx?CategoryId=0")
         End If
 
         Try
