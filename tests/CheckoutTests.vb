@@ -23,10 +23,6 @@ Public Class CheckoutTests
         Return login
     End Function
 
-    Private Shared Function CustomerId(login As String) As String
-        Return Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", login)?.ToString()
-    End Function
-
     ''' <summary>An order of two headphones with courier delivery, stored as the checkout stores it.</summary>
     Private Shared Function AddOrder(customer As String, email As String, paymentType As String) As Integer
         Dim cart As New ShoppingCart(New Basket.BasketDataTable())

@@ -14,10 +14,6 @@ Public Class CustomerOrderAdminTests
         Return login
     End Function
 
-    Private Shared Function CustomerId(login As String) As String
-        Return Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", login)?.ToString()
-    End Function
-
     Private Shared Sub DeleteCustomer(login As String)
         Dim id = CustomerId(login)
         If id IsNot Nothing Then Scalar("DELETE FROM [Customers].[Customer] WHERE ID = @p0", id)

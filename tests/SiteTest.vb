@@ -21,4 +21,8 @@ Public MustInherit Class SiteTest
     Protected Shared Function Shown(html As String) As String
         Return Regex.Replace(WebUtility.HtmlDecode(Regex.Replace(html, "<[^>]+>", " ")).Replace(ChrW(160), " "), "\s+", " ")
     End Function
+
+    Protected Shared Function CustomerId(login As String) As String
+        Return Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", login)?.ToString()
+    End Function
 End Class
