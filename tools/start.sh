@@ -33,7 +33,17 @@ mariadb-install-db "${DBOPTS[@]}" --auth-root-authentication-method=normal --ski
 setsid mariadbd "${DBOPTS[@]}" --socket="$SOCK" --port="$DB_PORT" --bind-address=127.0.0.1 \
   --pid-file="$RUN/mariadb.pid" --log-error="$VAR/log/mariadb.log" < /dev/null &
 for _ in $(seq 60); do mariadb-admin -uroot --socket="$SOCK" ping >/dev/null 2>&1 && break; sleep 0.5; done
-for f in db/*.sql; do mariadb -uroot --socket="$SOCK" < "$f"; done
+# The shop's own address and mail port are the ones this start uses.
+for f in db/*.sql; do
+  sed -e "s|http://127.0.0.1:8080|http://127.0.0.1:$WEB_PORT|g" -e "s|('EmailSettingPort','2525')|('EmailSettingPort','$SMTP_PORT')|" "$f" |
+    mariadb -uroot --socket="$SOCK"
+done
+mkdir -p www/App_Data
+cat > www/App_Data/ConnectionStrings.config <<EOF
+<connectionStrings>
+  <add name="TallalinConnectionString" connectionString="Data Source=127.0.0.1,$SQL_PORT;Initial Catalog=dbo;User ID=shop;Password=shop;Encrypt=False" />
+</connectionStrings>
+EOF
 
 start_sqlserver
 start smtp "$SMTP_PORT" dotnet stubs/Smtp/bin/Smtp.dll "$SMTP_PORT" "$VAR/mail"
