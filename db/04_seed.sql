@@ -3,7 +3,7 @@ INSERT INTO Settings.Settings (Name, Value) VALUES
 ('ShopName','Магазин'),('ShopURL','http://127.0.0.1:8080'),('ProductsPerPage','10'),('DefaultCurrencyISO3','RUB'),('DefaultCustomerGroupID','1'),
 ('QRUserID','5f0c2b7e-8d4a-4c1e-9b36-2a7d1e0f4c58'),('AmountLimitation','True'),('DecrementProductsCount','True'),('FootMenuSiteMap','True'),('FootMenuCatalog','True'),
 ('DefaultTitle','Магазин'),('DefaultMetaKeywords','магазин, каталог, товары'),('DefaultMetaDescription','Интернет-магазин'),('DesignTheme','Default'),('Language','Russian'),('AdminDateFormat','dd.MM.yyyy'),
-('NewsMetaTitle','Новости'),('NewsMetaKeywords','новости магазина'),('NewsMetaDescription','Новости магазина'),('UseFakeBestSellers','False'),('MainPageLogoFileName',''),('MainPageImage',''),('ImageAltText','Магазин'),
+('NewsMetaTitle','Новости'),('NewsMetaKeywords','новости магазина'),('NewsMetaDescription','Новости магазина'),('UseFakeBestSellers','0'),('MainPageLogoFileName',''),('MainPageImage',''),('ImageAltText','Магазин'),
 ('ShowVersionOnMainPage','True'),('ShowSeeProductOnMainPage','True'),('ShowBestSellersOnMainPage','True'),('ShowShoppingCartOnMainPage','True'),('ShowNewsOnMainPage','True'),
 ('ShowNewsSubscriptionOnMainPage','True'),('ShowVotingOnMainPage','True'),('ShowCurrencyOnMainPage','True'),('ShowCatalogOnMainPage','True'),
 ('DefaultCatalogView','0'),('DefaultMainPageView','0'),('DefaultSearchView','0'),('EnableCatalogViewChange','True'),('EnableMainPageViewChange','True'),('EnableSearchViewChange','True'),
@@ -36,7 +36,7 @@ INSERT INTO `Order`.ShippingMethod (ShippingMethodID, Name, Description, Enabled
 INSERT INTO Settings.PaymentModule (ModuleID, ModuleStringID, ModuleName, Enabled) VALUES
 (1,'bank_order','Квитанция Сбербанка',1),(2,'payment_order','Оплата по счету',1),(3,'payment_order2','Счет 1С',1),(4,'check','Check',1),(5,'pay_pal','PayPal',1),
 (6,'web_money','WebMoney',1),(7,'2checkout','2checkout',1),(8,'assist','Assist',1),(9,'google_checkout','Google checkout',1),(10,'authorize_net','Authorize.Net',1),
-(11,'eway','eWAY',1),(12,'yandex_money','Yandex.Money',1),(13,'e_gold','e-gold',1);
+(11,'eway','eWAY',1),(12,'yandex_money','Yandex.Money',1),(13,'e_gold','e-gold',0);
 INSERT INTO `Order`.PaymentType (Name, Description, PaymentModuleID, Enabled, OrderIndex) VALUES
 ('Наличными при получении','Оплата курьеру или в пункте выдачи',NULL,1,0),('Квитанция Сбербанка','Оплата по квитанции в любом отделении банка',1,1,10),
 ('Оплата по счету','Безналичный расчёт для организаций',2,1,20),('Счет 1С','Счёт на оплату для организаций',3,1,30),('Оплата чеком','Оплата чеком на имя компании',4,1,40),

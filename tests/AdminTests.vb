@@ -87,7 +87,7 @@ Public Class AdminTests
             Assert.Contains("Details.aspx?ProductID=2"">Книга рецептов</a>", block)
         Finally
             Scalar("DELETE FROM [Catalog].[FakeBestSellers] WHERE ProductId = '2'")
-            Scalar("UPDATE [Settings].[Settings] SET Value = 'False' WHERE Name = 'UseFakeBestSellers'")
+            Scalar("UPDATE [Settings].[Settings] SET Value = '0' WHERE Name = 'UseFakeBestSellers'")
         End Try
     End Sub
 

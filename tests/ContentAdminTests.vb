@@ -135,6 +135,11 @@ Public Class ContentAdminTests
             Assert.Contains("<a href='Catalog.aspx?CategoryID=2'>Книги</a>", map)
             Assert.Contains("<a href='details.aspx?ProductID=2'>Книга рецептов</a>", map)
             Assert.Contains("Магазин открыт", map)
+            For Each link In {"Catalog.aspx?CategoryID=1", "details.aspx?ProductID=1"}
+                Dim page As New Browser()
+                Assert.Contains("Наушники", page.Open(link))
+                Assert.DoesNotContain("err404", page.Url.ToString())
+            Next
         Finally
             If Not existed Then IO.File.Delete(file)
         End Try

@@ -1,0 +1,1 @@
+Advanced_search.aspx
