@@ -79,15 +79,14 @@ Public Class ContentTests
         Dim site1 = "partner-" & tag & ".example", site2 = "other-" & tag & ".example", section = "Раздел " & tag
         Dim sectionId = CStr(Scalar("SELECT ID FROM [SEO].[CategoryLinks] WHERE PSYID = 10"))
         Try
-            Dim browser As New Browser()
-            browser.Open("linksadd.aspx")
-            Dim html = browser.PostBack("", "ctl00$cphMain$txtURLSite", site1, "ctl00$cphMain$txtURLPage", site1 & "/links.html", "ctl00$cphMain$txtEmail", "owner@" & site1,
-                "ctl00$cphMain$DropDownList1", sectionId, "ctl00$cphMain$txtURLDescription", "Описание " & tag, "ctl00$cphMain$lnkAddLink", "Добавить ссылку")
+            ' The page's whole form goes back, the shop's link code in its read-only box too.
+            Dim browser As New FormClient()
+            Dim html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), "ctl00$cphMain$txtURLSite", site1, "ctl00$cphMain$txtURLPage", site1 & "/links.html",
+                "ctl00$cphMain$txtEmail", "owner@" & site1, "ctl00$cphMain$DropDownList1", sectionId, "ctl00$cphMain$txtURLDescription", "Описание " & tag, "ctl00$cphMain$lnkAddLink", "Добавить ссылку"))
             Assert.Contains("Запрос проверки отправлен", Center(html))
-            browser.Open("linksadd.aspx")
-            browser.PostBack("ctl00$cphMain$lnkAddCategory")
-            html = browser.PostBack("", "ctl00$cphMain$txtURLSite", site2, "ctl00$cphMain$txtURLPage", site2 & "/links.html", "ctl00$cphMain$txtEmail", "owner@" & site2,
-                "ctl00$cphMain$DropDownList1", "-1", "ctl00$cphMain$txtNameNewCategory", section, "ctl00$cphMain$txtURLDescription", "Описание " & tag, "ctl00$cphMain$lnkAddLink", "Добавить ссылку")
+            html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), "__EVENTTARGET", "ctl00$cphMain$lnkAddCategory"))
+            html = browser.Post("linksadd.aspx", FormClient.Fields(html, "ctl00$cphMain$txtURLSite", site2, "ctl00$cphMain$txtURLPage", site2 & "/links.html", "ctl00$cphMain$txtEmail", "owner@" & site2,
+                "ctl00$cphMain$txtNameNewCategory", section, "ctl00$cphMain$txtURLDescription", "Описание " & tag, "ctl00$cphMain$lnkAddLink", "Добавить ссылку"))
             Assert.Contains("Запрос проверки отправлен", Center(html))
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [SEO].[Link] WHERE URLSite IN (@p0, @p1) AND IsVisible = 1", site1, site2)))
             Assert.Equal(0, CInt(Scalar("SELECT IsVisible FROM [SEO].[CategoryLinks] WHERE CategoryName = @p0", section)))

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/MasterPage.master" Inherits="linksadd, Part006" %>
+<%@ Page Language="C#" AutoEventWireup="false" ValidateRequest="false" MasterPageFile="~/MasterPage.master" Inherits="linksadd, Part006" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="cphMain" runat="server">
     <h1><%= Resources.Resource.Client_LinksAdd_LinksExchangeLinksAdding %></h1>
     <asp:Panel ID="pnlAddLink" runat="server">
