@@ -27,11 +27,9 @@ Public Class CatalogTests
     Public Sub SearchFindsByNameCategorySkuAndPriceAndPages()
         Dim browser As New Browser()
         browser.Open("")
-        browser.PostBack("", "ctl00$txtSearch", "рецепт", "ctl00$ddlCategory", "2", "ctl00$bntGoSearch", "Найти")
+        Dim html = Center(browser.PostBack("", "ctl00$txtSearch", "рецепт", "ctl00$ddlCategory", "2", "ctl00$bntGoSearch", "Найти"))
         Assert.EndsWith("/SelnoviaSearch.aspx", browser.Url.AbsolutePath)
         Assert.EndsWith("&CategoryID=2", browser.Url.Query)
-        ' The quick search sends the name unencoded, which this client misreads; the address is opened as a browser sends it.
-        Dim html = Center(browser.Open("SelnoviaSearch.aspx?Name=рецепт&CategoryID=2"))
         Assert.Contains("ProductID=2"">Книга рецептов", html)
         Assert.DoesNotContain("Наушники", html)
         html = Center(browser.Open("Advanced_search.aspx?CategoryID=1"))
@@ -99,10 +97,10 @@ Public Class CatalogTests
     Public Sub ReviewNeedsTheCodeAndIsDeletedFromTheListOrFromTheMailedLink()
         Dim name = "Отзыв " & Guid.NewGuid().ToString("N").Substring(0, 8)
         Try
-            Dim browser As New Browser()
-            browser.Open("Details.aspx?ProductID=1")
-            Dim html = browser.PostBack("", "ctl00$cphMain$txtPOSTName", name, "ctl00$cphMain$fckPOSTText", "Хороший звук",
-                                        "ctl00$cphMain$txtValid1", "000000", "ctl00$cphMain$btnPOSTSend", "Отправить")
+            ' The whole form goes back, with the review as the rich-text editor posts it: HTML.
+            Dim client As New FormClient()
+            Dim html = client.Post("Details.aspx?ProductID=1", FormClient.Fields(client.Open("Details.aspx?ProductID=1"), "ctl00$cphMain$txtPOSTName", name,
+                "ctl00$cphMain$fckPOSTText", "<b>Хороший</b> звук", "ctl00$cphMain$txtValid1", "000000", "ctl00$cphMain$btnPOSTSend", "Отправить"))
             Assert.Contains("Неверный код", html)
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE UserName = @p0", name)))
 
@@ -120,6 +118,7 @@ Public Class CatalogTests
             Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE UserName = @p0", name)))
 
             InsertReview("1", name, "Тихий звук", Guid.NewGuid().ToString("N"))
+            Dim browser As New Browser()
             Assert.DoesNotContain("lbDeletePost", browser.Open("Details.aspx?ProductID=1"))
             browser.PostBack("ctl00$lbLoginAsAdmin")
             html = browser.Open("Details.aspx?ProductID=1")

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/MasterPage.master" Inherits="Details, Part006" %>
+<%@ Page Language="C#" AutoEventWireup="false" ValidateRequest="false" MasterPageFile="~/MasterPage.master" Inherits="Details, Part006" %>
 <%@ Register Src="~/UserControls/SiteNavigation.ascx" TagPrefix="uc" TagName="SiteNavigation" %>
 <%@ Register Src="~/UserControls/CustomOptions.ascx" TagPrefix="uc" TagName="CustomOptions" %>
 <%@ Register Src="~/UserControls/RelatedProducts.ascx" TagPrefix="uc" TagName="RelatedProducts" %>

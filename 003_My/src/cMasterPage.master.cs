@@ -692,13 +692,13 @@ public partial class MasterPage : System.Web.UI.MasterPage
     protected void bntGoSearch_Click(object sender, System.EventArgs e)
     {
         if (Operators.CompareString((string)txtSearch.Text.Trim(), "", false) != 0)
-            Page.Response.Redirect(string.Format("SelnoviaSearch.aspx?Name={0}&CategoryID={1}", txtSearch.Text, ddlCategory.SelectedValue));
+            Page.Response.Redirect(string.Format("SelnoviaSearch.aspx?Name={0}&CategoryID={1}", Server.UrlEncode(txtSearch.Text), ddlCategory.SelectedValue));
     }
 
     protected void selnoviaSearchButtom_Click(object sender, System.EventArgs e)
     {
         if (Operators.CompareString((string)txtSearchBottom.Text.Trim(), "", false) != 0)
-            Page.Response.Redirect(string.Format("SelnoviaSearch.aspx?Name={0}&CategoryID={1}", txtSearchBottom.Text, ddlCategory2.SelectedValue));
+            Page.Response.Redirect(string.Format("SelnoviaSearch.aspx?Name={0}&CategoryID={1}", Server.UrlEncode(txtSearchBottom.Text), ddlCategory2.SelectedValue));
     }
 
     protected void lbLoginAsAdmin_Click(object sender, System.EventArgs e)
