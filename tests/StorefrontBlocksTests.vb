@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-''' <summary>Jobs S1, S18 (subscribe) and S20: the master page's blocks on the started site.</summary>
+''' <summary>Jobs S1, S18 (subscribe and activate) and S20: the master page's blocks on the started site.</summary>
 Public Class StorefrontBlocksTests
 
     <Fact>
@@ -21,14 +21,20 @@ Public Class StorefrontBlocksTests
     End Sub
 
     <Fact>
-    Public Sub SubscriptionBoxStoresTheAddressAndMailsIt()
+    Public Sub SubscriptionBoxStoresTheAddressAndTheMailedLinkActivatesIt()
         Dim browser As New Browser()
         browser.Open("")
         browser.PostBack("", "ctl00$newsSubscription$txtEmail", "reader@shop.example", "ctl00$newsSubscription$btnSubscribe", "Подписаться")
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [dbo].[Subscribe] WHERE Email = @p0", "reader@shop.example")))
-        Assert.NotNull(WaitForMail("To: reader@shop.example"))
+        Dim mail = WaitForMail("To: reader@shop.example")
+        Assert.NotNull(mail)
         browser.PostBack("", "ctl00$newsSubscription$txtEmail", "reader@shop.example", "ctl00$newsSubscription$btnSubscribe", "Подписаться")
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [dbo].[Subscribe] WHERE Email = @p0", "reader@shop.example")))
+
+        Assert.Contains("Ссылка повреждена", browser.Open("Subscribe.aspx?ID=no-such-code"))
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM [Subscribe] WHERE Enable = 1 AND Email = @p0", "reader@shop.example")))
+        Assert.Contains("Ваша подписка активирована", browser.Open(Text.RegularExpressions.Regex.Match(mail, "href=""([^""]+)""").Groups(1).Value))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Subscribe] WHERE Enable = 1 AND Email = @p0", "reader@shop.example")))
     End Sub
 
     <Fact>
