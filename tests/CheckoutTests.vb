@@ -172,6 +172,7 @@ Public Class CheckoutTests
     <Fact>
     Public Sub PapersShowTheOrderSumAndSellerAndGatewayFormsCarryTheOrder()
         Dim orderId = AddOrder(LanvoLin.Settings.GetQRUserID(), "buyer@shop.example", "Оплата по счету")
+        Dim culture = Globalization.CultureInfo.CurrentCulture
         Try
             For Each paper In {"Bill.aspx", "Bill2.aspx", "Bill3.aspx", "Check.aspx"}
                 Dim text = Shown(New Browser().Open(paper & "?orderid=" & (orderId Xor 8367) & "&bill_CompanyName=" & Uri.EscapeDataString("ООО Ромашка")))
@@ -181,6 +182,8 @@ Public Class CheckoutTests
                 Assert.Contains("7701000001", text)
                 Assert.Contains("ПАО Сбербанк", text)
             Next
+            ' The modules build their forms under the shop's culture, as on the checkout page.
+            Globalization.CultureInfo.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("ru-RU")
             Dim forms As New Dictionary(Of String, String) From {
                 {"https://www.paypal.com/cgi-bin/webscr", New PayPal_PaymentModule With {.Param_OrderID = CStr(orderId), .Param_PriceInBaseCurrency = 6280}.GetPaymentForm()},
                 {"https://merchant.webmoney.ru/", New WebMoney_PaymentModule With {.Param_PaymentNumber = CStr(orderId), .Param_PriceInBaseCurrency = 6280}.GetPaymentForm()},
@@ -194,6 +197,7 @@ Public Class CheckoutTests
                 Assert.Contains(form.Key, form.Value)
                 Assert.Contains(CStr(orderId), form.Value)
             Next
+            Assert.Contains("name='x_amount' value='69.78'", forms("authorize.net/"))
             Assert.Contains("money.yandex.ru", New YandexMoney_PaymentModule With {.Param_PriceInBaseCurrency = 6280}.GetPaymentForm())
             EndSession()
             ' Without a form in the session the page offers nothing to post; with one it posts it on load.
@@ -201,6 +205,7 @@ Public Class CheckoutTests
             Assert.Contains("document.forms['pay'].submit()", html)
             Assert.DoesNotContain("name='pay'", html)
         Finally
+            Globalization.CultureInfo.CurrentCulture = culture
             EndSession()
             DeleteOrder(orderId)
         End Try

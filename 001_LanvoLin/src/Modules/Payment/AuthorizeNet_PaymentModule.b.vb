@@ -31,7 +31,7 @@ Public Class AuthorizeNet_PaymentModule
         ' The amount is read once and used both in the fingerprint and in x_amount, so both carry
         ' the same text. A posted amount that differs from the hashed one will not match the
         ' fingerprint.
-        Dim Amount As Double = Me.FinalPaymentPrice
+        Dim Amount As String = Me.FinalPaymentPrice
         'Генерация уникального идентификатора платежа
         Dim rnd As New Random()
         ' Random value from 0 to 999, new on every call.
