@@ -18,6 +18,12 @@ Public Module TestSite
     Private ReadOnly ConfigSystem As Reflection.FieldInfo = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
     Private ReadOnly AppConfig As Object = ConfigSystem.GetValue(Nothing)
 
+    ''' <summary>System.Web swaps in its own config system when it first starts: it starts here, before any test.</summary>
+    Sub New()
+        Dim started = HttpRuntime.AppDomainAppPath
+        EndSession()
+    End Sub
+
     ''' <summary>Ends the request context; System.Web swapped in its own config system, which lacks the test config.</summary>
     Public Sub EndSession()
         HttpContext.Current = Nothing
