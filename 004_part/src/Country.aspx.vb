@@ -85,11 +85,11 @@ Partial Class Admin_Country
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
         'check has productId been assigned a value... 
-        If e.Values("ProductId") Is Nothing Then
+        If e.Values("ProductId") = "" Then
             msgErr(Resources.Resource.Admin_BestSellers_ProductIdAbsent)
             e.Cancel = True
             Return
-        ElseIf e.Values("SortOrder") Is Nothing Then
+        ElseIf e.Values("SortOrder") = "" Then
             msgErr(Resources.Resource.Admin_BestSellers_SortOrderAbsent)
             e.Cancel = True
             Return
@@ -131,10 +131,10 @@ Partial Class Admin_Country
 
         ' Updates check only that both fields are present; unlike inserts, the product ID is not
         ' checked against the catalog.
-        If e.NewValues("ProductId") Is Nothing Then
+        If e.NewValues("ProductId") = "" Then
             msgErr(Resources.Resource.Admin_BestSellers_ProductIdAbsent)
             e.Cancel = True
-        ElseIf e.NewValues("SortOrder") Is Nothing Then
+        ElseIf e.NewValues("SortOrder") = "" Then
             msgErr(Resources.Resource.Admin_BestSellers_SortOrderAbsent)
             e.Cancel = True
         End If

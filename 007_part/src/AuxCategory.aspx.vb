@@ -92,9 +92,9 @@ Public Class Admin_AuxCategory
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
 
-        ' Only a Nothing name is rejected and the insert cancelled. A name made of spaces passes
+        ' Only an empty name is rejected and the insert cancelled. A name made of spaces passes
         ' this check.
-        If e.Values("Name") Is Nothing Then
+        If e.Values("Name") = "" Then
             msgErr(Resources.Resource.Admin_AuxCategory_msg_EmptyName)
             e.Cancel = True
         Else
@@ -143,9 +143,9 @@ Public Class Admin_AuxCategory
     End Sub
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
-        ' Same rule as on insert: a Nothing name cancels the update, and a non-numeric sort order
+        ' Same rule as on insert: an empty name cancels the update, and a non-numeric sort order
         ' becomes 0.
-        If e.NewValues("Name") Is Nothing Then
+        If e.NewValues("Name") = "" Then
             msgErr(Resources.Resource.Admin_AuxCategory_msg_EmptyName)
             e.Cancel = True
         Else

@@ -301,13 +301,13 @@ Partial Class AuxPage
 
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
-        ' Only Nothing is rejected here; an empty string passes this check.
-        If (e.NewValues("PageName") Is Nothing) Then
+        ' As on insert, Nothing = "" catches both a missing and an empty value.
+        If (e.NewValues("PageName") = "") Then
             msgErr(Resources.Resource.Client_AuxView_EnterTitle)
             e.Cancel = True
         Else
 
-            If (e.NewValues("PageText") Is Nothing) Then
+            If (e.NewValues("PageText") = "") Then
                 msgErr(Resources.Resource.Client_AuxView_EnterText)
                 e.Cancel = True
             Else

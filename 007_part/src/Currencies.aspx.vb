@@ -39,19 +39,19 @@ Partial Class Currencies
     End Sub
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
-        If e.Values("Name") Is Nothing Then
+        If e.Values("Name") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoName)
             e.Cancel = True
-        ElseIf e.Values("Code") Is Nothing Then
+        ElseIf e.Values("Code") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoCode)
             e.Cancel = True
-        ElseIf e.Values("CurrencyValue") Is Nothing Then
+        ElseIf e.Values("CurrencyValue") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoValue)
             e.Cancel = True
         ElseIf Not IsNumeric(e.Values("CurrencyValue")) Then
             msgErr(Resources.Resource.Admin_Currencies_NotNumber)
             e.Cancel = True
-        ElseIf e.Values("CurrencyIso3") Is Nothing Then
+        ElseIf e.Values("CurrencyIso3") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoISO)
             e.Cancel = True
         ElseIf e.Values("CurrencyIso3").ToString.Length > 3 Then
@@ -61,19 +61,19 @@ Partial Class Currencies
     End Sub
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
-        If e.NewValues("Name") Is Nothing Then
+        If e.NewValues("Name") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoName)
             e.Cancel = True
-        ElseIf e.NewValues("Code") Is Nothing Then
+        ElseIf e.NewValues("Code") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoCode)
             e.Cancel = True
-        ElseIf e.NewValues("CurrencyValue") Is Nothing Then
+        ElseIf e.NewValues("CurrencyValue") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoValue)
             e.Cancel = True
         ElseIf Not IsNumeric(e.NewValues("CurrencyValue")) Then
             msgErr(Resources.Resource.Admin_Currencies_NotNumber)
             e.Cancel = True
-        ElseIf e.NewValues("CurrencyIso3") Is Nothing Then
+        ElseIf e.NewValues("CurrencyIso3") = "" Then
             msgErr(Resources.Resource.Admin_Currencies_NoISO)
             e.Cancel = True
         ElseIf e.NewValues("CurrencyIso3").ToString.Length > 3 Then

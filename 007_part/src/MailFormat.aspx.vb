@@ -109,7 +109,7 @@ Partial Public Class Admin_MailFormat
     ''' </summary>
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
 
-        If e.Values("FormatName") Is Nothing Then
+        If e.Values("FormatName") = "" Then
             msgErr(Resource.Admin_MailFormat_NoName)
             e.Cancel = True
             Exit Sub
@@ -175,11 +175,11 @@ Partial Public Class Admin_MailFormat
 
         ' The same checks run for edits, on the new values, and cancel the update on the first
         ' failure.
-        If e.NewValues("FormatName") Is Nothing Then
+        If e.NewValues("FormatName") = "" Then
             msgErr(Resource.Admin_MailFormat_NoName)
             e.Cancel = True
             Exit Sub
-        ElseIf e.NewValues("FormatText") Is Nothing Then
+        ElseIf e.NewValues("FormatText") = "" Then
             msgErr(Resource.Admin_MailFormat_NoText)
             e.Cancel = True
             Exit Sub

@@ -69,7 +69,7 @@ Partial Class Admin_Properties
     End Sub
 
     Protected Sub DetailsView2_ItemInserting(ByVal sender As Object, ByVal e As DetailsViewInsertEventArgs) Handles DetailsView2.ItemInserting
-        If e.Values("Name") Is Nothing Then
+        If e.Values("Name") = "" Then
             Me.Message.Visible = True
             Me.Message.Text = Resources.Resource.Admin_Properties_NoName
             e.Cancel = True
@@ -92,7 +92,7 @@ Partial Class Admin_Properties
     End Sub
 
     Protected Sub DetailsView2_ItemUpdating(ByVal sender As Object, ByVal e As DetailsViewUpdateEventArgs) Handles DetailsView2.ItemUpdating
-        If e.NewValues("Name") Is Nothing Then
+        If e.NewValues("Name") = "" Then
             Me.Message.Visible = True
             Me.Message.Text = Resources.Resource.Admin_Properties_NoPropertyName
             e.Cancel = True

@@ -40,11 +40,11 @@ Partial Class ShippingMethod
 
         ' Only a missing value blocks the insert, and Name is checked first, so at most one
         ' message shows.
-        If e.Values("Name") Is Nothing Then
+        If e.Values("Name") = "" Then
             Message.Visible = True
             Message.Text = Resources.Resource.Admin_ShippingMethod_NoName
             e.Cancel = True
-        ElseIf e.Values("Description") Is Nothing Then
+        ElseIf e.Values("Description") = "" Then
             Message.Visible = True
             Message.Text = Resources.Resource.Admin_ShippingMethod_NoDescription
             e.Cancel = True
@@ -60,11 +60,11 @@ Partial Class ShippingMethod
         End If
 
         ' Same rule as for inserts, applied to the edited values.
-        If e.NewValues("Name") Is Nothing Then
+        If e.NewValues("Name") = "" Then
             Message.Visible = True
             Message.Text = Resources.Resource.Admin_ShippingMethod_NoName
             e.Cancel = True
-        ElseIf e.NewValues("Description") Is Nothing Then
+        ElseIf e.NewValues("Description") = "" Then
             Message.Visible = True
             Message.Text = Resources.Resource.Admin_ShippingMethod_NoDescription
             e.Cancel = True

@@ -115,16 +115,16 @@ Public Class Admin_Country
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
         ' The checks run in this order, and only the first failure is reported. Each null test
         ' comes before its length test, because ToString on Nothing would throw.
-        If e.Values.Item("CountryName") Is Nothing Then
+        If e.Values.Item("CountryName") = "" Then
             msgErr(Resources.Resource.Admin_Country_NoName)
             e.Cancel = True
-        ElseIf e.Values.Item("CountryISO2") Is Nothing Then
+        ElseIf e.Values.Item("CountryISO2") = "" Then
             msgErr(Resources.Resource.Admin_Country_NoISO2)
             e.Cancel = True
         ElseIf e.Values.Item("CountryISO2").ToString().Length > 2 Then
             msgErr(Resources.Resource.Admin_Country_ISO2More2)
             e.Cancel = True
-        ElseIf e.Values.Item("CountryISO3") Is Nothing Then
+        ElseIf e.Values.Item("CountryISO3") = "" Then
             msgErr(Resources.Resource.Admin_Country_NoISO3)
             e.Cancel = True
         ElseIf e.Values.Item("CountryISO3").ToString().Length > 3 Then
@@ -137,16 +137,16 @@ Public Class Admin_Country
     ''' Uses the same rules as ItemInserting, applied to NewValues.
     ''' </summary>
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
-        If e.NewValues.Item("CountryName") Is Nothing Then
+        If e.NewValues.Item("CountryName") = "" Then
             msgErr(Resources.Resource.Admin_Country_NoName)
             e.Cancel = True
-        ElseIf e.NewValues.Item("CountryISO2") Is Nothing Then
+        ElseIf e.NewValues.Item("CountryISO2") = "" Then
             msgErr(Resources.Resource.Admin_Country_NoISO2)
             e.Cancel = True
         ElseIf e.NewValues.Item("CountryISO2").ToString().Length > 2 Then
             msgErr(Resources.Resource.Admin_Country_ISO2More2)
             e.Cancel = True
-        ElseIf e.NewValues.Item("CountryISO3") Is Nothing Then
+        ElseIf e.NewValues.Item("CountryISO3") = "" Then
             msgErr(Resources.Resource.Admin_Country_NoISO3)
             e.Cancel = True
         ElseIf e.NewValues.Item("CountryISO3").ToString().Length > 3 Then
