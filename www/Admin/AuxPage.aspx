@@ -67,6 +67,8 @@
         <SelectParameters><asp:QueryStringParameter Name="PsyID" QueryStringField="ID" Type="Int32" /></SelectParameters>
     </asp:SqlDataSource>
     <asp:SqlDataSource ID="SqlDataSource2_bak" runat="server" />
-    <asp:SqlDataSource ID="SqlDataSource3" runat="server" DeleteCommand="DELETE FROM [Settings].[AuxPage] WHERE [AuxPageID] = @AuxPageID" />
+    <asp:SqlDataSource ID="SqlDataSource3" runat="server" CancelSelectOnNullParameter="false" DeleteCommand="DELETE FROM [Settings].[AuxPage] WHERE [AuxPageID] = @AuxPageID">
+        <SelectParameters><asp:Parameter Name="PsyID" /><asp:Parameter Name="AuxCategoryID" /></SelectParameters>
+    </asp:SqlDataSource>
     <asp:SqlDataSource ID="SqlDataSource4" runat="server" SelectCommand="SELECT [ID], [Name] FROM [Settings].[AuxCategory] ORDER BY [SortOrder], [Name]" />
 </asp:Content>

@@ -37,6 +37,8 @@
         </asp:View>
     </asp:MultiView>
     <asp:SqlDataSource ID="SqlDataSource1" runat="server" SelectCommand="SELECT [ID], [Name] FROM [Settings].[NewsCategory] ORDER BY [Name]" />
-    <asp:SqlDataSource ID="SqlDataSource2" runat="server"
-        SelectCommand="SELECT Settings.News.ShowOnMainPage, Settings.News.AddDate, Settings.News.Title, Settings.News.Picture, Settings.News.TextToPublication, Settings.News.TextToEmail, Settings.News.TextAnnotation, Settings.NewsCategory.Name, Settings.News.NewsID, Settings.NewsCategory.ID FROM Settings.News INNER JOIN Settings.NewsCategory ON Settings.News.NewsCategoryID = Settings.NewsCategory.ID ORDER BY Settings.News.AddDate DESC" />
+    <asp:SqlDataSource ID="SqlDataSource2" runat="server" CancelSelectOnNullParameter="false"
+        SelectCommand="SELECT Settings.News.ShowOnMainPage, Settings.News.AddDate, Settings.News.Title, Settings.News.Picture, Settings.News.TextToPublication, Settings.News.TextToEmail, Settings.News.TextAnnotation, Settings.NewsCategory.Name, Settings.News.NewsID, Settings.NewsCategory.ID FROM Settings.News INNER JOIN Settings.NewsCategory ON Settings.News.NewsCategoryID = Settings.NewsCategory.ID ORDER BY Settings.News.AddDate DESC">
+        <SelectParameters><asp:Parameter Name="NewsCategoryID" /></SelectParameters>
+    </asp:SqlDataSource>
 </asp:Content>
