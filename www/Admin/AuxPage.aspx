@@ -21,13 +21,17 @@
     <asp:GridView ID="GridView1" runat="server" DataSourceID="SqlDataSource3" DataKeyNames="AuxPageID" AutoGenerateColumns="false" AllowPaging="true" AllowSorting="true">
         <Columns>
             <asp:CommandField ShowSelectButton="true" />
-            <asp:HyperLinkField DataTextField="PsyID" DataNavigateUrlFields="PsyID" DataNavigateUrlFormatString="AuxPage.aspx?ID={0}" SortExpression="PsyID" HeaderText="<%$ Resources:Resource, Admin_AuxPage_PsyPageID %>" />
+            <asp:TemplateField SortExpression="PsyID" HeaderText="<%$ Resources:Resource, Admin_AuxPage_PsyPageID %>">
+                <ItemTemplate><asp:HyperLink runat="server" NavigateUrl='<%# Eval("PsyID", "AuxPage.aspx?ID={0}") %>' Text='<%# Eval("PsyID") %>' /></ItemTemplate>
+            </asp:TemplateField>
             <asp:BoundField DataField="PageName" SortExpression="PageName" HeaderText="<%$ Resources:Resource, Admin_AuxPage_PageName %>" />
             <asp:BoundField DataField="Name" SortExpression="Name" HeaderText="<%$ Resources:Resource, Admin_AuxPage_AuxCategory %>" />
             <asp:BoundField DataField="InternalName" HeaderText="<%$ Resources:Resource, Admin_AuxPage_InternalName %>" />
             <asp:BoundField DataField="SortOrder" SortExpression="SortOrder" HeaderText="<%$ Resources:Resource, Admin_AuxPage_AuxSortOrder %>" />
             <asp:BoundField DataField="ModifyDate" SortExpression="ModifyDate" HeaderText="<%$ Resources:Resource, Admin_Voting_ModifyDate %>" />
-            <asp:HyperLinkField Text="<%$ Resources:Resource, Admin_AuxPage_AuxViewLink %>" DataNavigateUrlFields="PsyID" DataNavigateUrlFormatString="~/AuxView.aspx?ID={0}" Target="_blank" />
+            <asp:TemplateField>
+                <ItemTemplate><asp:HyperLink runat="server" NavigateUrl='<%# Eval("PsyID", "~/AuxView.aspx?ID={0}") %>' Target="_blank" Text="<%$ Resources:Resource, Admin_AuxPage_AuxViewLink %>" /></ItemTemplate>
+            </asp:TemplateField>
             <asp:CommandField ShowDeleteButton="true" />
         </Columns>
     </asp:GridView>
@@ -41,8 +45,8 @@
             <asp:BoundField DataField="PageName" HeaderText="<%$ Resources:Resource, Admin_AuxPage_PageName %>" />
             <asp:BoundField DataField="PageTitle" HeaderText="<%$ Resources:Resource, Admin_AuxPage_Title %>" />
             <asp:TemplateField HeaderText="<%$ Resources:Resource, Admin_AuxPage_Text %>">
-                <EditItemTemplate><asp:TextBox ID="txtPageText" runat="server" TextMode="MultiLine" Rows="10" Columns="60" Text='<%# Bind("PageText") %>' /></EditItemTemplate>
-                <InsertItemTemplate><asp:TextBox ID="txtPageText" runat="server" TextMode="MultiLine" Rows="10" Columns="60" Text='<%# Bind("PageText") %>' /></InsertItemTemplate>
+                <EditItemTemplate><textarea id="txtPageText" runat="server" rows="10" cols="60" value='<%# Bind("PageText") %>' /></EditItemTemplate>
+                <InsertItemTemplate><textarea id="txtPageText" runat="server" rows="10" cols="60" value='<%# Bind("PageText") %>' /></InsertItemTemplate>
             </asp:TemplateField>
             <asp:BoundField DataField="AuxMetaKeyWords" HeaderText="<%$ Resources:Resource, Admin_AuxPage_MetaKeyWords %>" />
             <asp:BoundField DataField="AuxMetaKeyDescription" HeaderText="<%$ Resources:Resource, Admin_AuxPage_MetaDescription %>" />
