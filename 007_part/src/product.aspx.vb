@@ -188,7 +188,7 @@ Partial Class Admin_Product
                 FillRootCategory()
 
                 Dim allCatdParent As IList(Of Category) = CategoryService.GetParentCategories(_Product.ParentCategory)
-                ddlCategory.SelectedValue = allCatdParent(allCatdParent.Count - 1).Id
+                If allCatdParent.Count > 0 Then ddlCategory.SelectedValue = allCatdParent(allCatdParent.Count - 1).Id
 
                 Me.ViewState("ParentCategory") = _Product.ParentCategory
 
@@ -197,7 +197,7 @@ Partial Class Admin_Product
                 Else
                     Dim cc As Category = CategoryService.GetFirstCategory
                     _Product.ParentCategory = cc.Name
-                    tree.Nodes(0).Select()
+                    If tree.Nodes.Count > 0 Then tree.Nodes(0).Select()
                 End If
                 UpdateCategoryContentPanel()
 
