@@ -262,7 +262,7 @@ Partial Class Admin_ViewOrder
 
             lblOrderStatus.Text = "(" & cboOrderStatus.SelectedItem.Text & ")"
 
-            lblInfo.Text = String.Format(Resources.Resource.Admin_ViewOrder_StausChanged & " '{0}'. at {1}", cboOrderStatus.SelectedItem.Text, Now.ToString("yyyy-MM-dd hh:mm"))
+            lblInfo.Text = String.Format(Resources.Resource.Admin_ViewOrder_StausChanged & " '{0}'. at {1}", cboOrderStatus.SelectedItem.Text, Now.ToString("yyyy-MM-dd HH:mm"))
 
             If chkSendConfirmation.Checked Then lblInfo.Text &= String.Format("<br/><br/>" & Resources.Resource.Admin_ViewOrder_ToEmail & " '{0}' " & Resources.Resource.Admin_ViewOrder_NotifySent, Server.HtmlEncode(CStr(ViewState("Email"))))
 

@@ -795,7 +795,7 @@ Partial Class Admin_Product
                             IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_middle.jpg")
                         End If
                         If IO.File.Exists(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_small.jpg") Then
-                            IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_small.jpg ")
+                            IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_small.jpg")
                         End If
                         If IO.File.Exists(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_xsmall.jpg") Then
                             IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_xsmall.jpg")
