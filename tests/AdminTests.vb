@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs D1-D4 and D6-D8: the admin area, dashboard, best sellers, countries, bug tracker, SQL page and common settings on the started site.</summary>
+''' <summary>Jobs D1-D4 and D6-D8: the admin area, dashboard, best sellers, countries, bug tracker, SQL page and common settings on the started site; empty entries in the admin forms.</summary>
 Public Class AdminTests
     Inherits SiteTest
 
@@ -128,6 +128,42 @@ Public Class AdminTests
         Finally
             Scalar("DELETE FROM [Customers].[Region] WHERE CountryID IN (SELECT CountryID FROM [Customers].[Country] WHERE CountryName = @p0)", name)
             Scalar("DELETE FROM [Customers].[Country] WHERE CountryName = @p0", name)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EmptyEntriesShowThePageMessageAndStoreNothing()
+        Const Dv As String = Main & "DetailsView1$"
+        ' The page, the postbacks that open its form (event target, argument after ":"), the link that sends it, the
+        ' fields posted over the form as shown, the page's message and the rows that the empty entry would store.
+        Dim cases As (Page As String, Open As String, Send As String, Fields As String(), Message As String, Rows As String)() = {
+            ("BestSellers.aspx", "GridView2:Select$0;DetailsView1:New$0", "DetailsView1$ctl03", {Dv & "ctl01", "1"}, "Укажите порядок", "[Catalog].[FakeBestSellers] WHERE ProductId = '1'"),
+            ("Country.aspx", "LinkButton1", "DetailsView1$ctl04", {Dv & "ctl02", "TL", Dv & "ctl03", "TLD"}, "Укажите название", "[Customers].[Country] WHERE CountryISO3 = 'TLD'"),
+            ("Currencies.aspx", "LinkButton1", "DetailsView1$ctl07", {Dv & "ctl02", "тг", Dv & "ctl03", "0,2", Dv & "ctl04", "KZT"}, "Введите название валюты", "[Catalog].[Currency] WHERE CurrencyISO3 = 'KZT'"),
+            ("MailFormat.aspx", "lnkAdd", "DetailsView1$ctl02", {Dv & "FCKeditor1", "Письмо без названия"}, "Укажите название шаблона", "[Settings].[MailFormat] WHERE FormatText = 'Письмо без названия'"),
+            ("Properties.aspx", "LinkButton1", "DetailsView2$ctl02", {}, "Введите название свойства", "[Catalog].[Property] WHERE Name = '' OR Name IS NULL"),
+            ("ShippingMethod.aspx", "LinkButton1", "DetailsView2$ctl05", {Main & "DetailsView2$ctl02", "Доставка без названия"}, "Поле ""Название"" должно быть заполнено", "[Order].[ShippingMethod] WHERE Description = 'Доставка без названия'"),
+            ("AuxCategory.aspx", "lnkAdd", "DetailsView1$ctl03", {Dv & "ctl02", "5"}, "Введите название категории.", "[Settings].[AuxCategory] WHERE Name = '' OR Name IS NULL"),
+            ("AuxPage.aspx?cmd=addnew", "", "DetailsView1$ctl07", {Dv & "ctl01", "Страница без текста"}, "Введите текст.", "[Settings].[AuxPage] WHERE PageName = 'Страница без текста'")}
+        Scalar("INSERT INTO [Catalog].[FakeBestSellers] (ProductId, SortOrder, AddDate) VALUES ('2', 0, @p0)", Now)
+        Scalar("UPDATE [Settings].[Settings] SET Value = 'True' WHERE Name = 'UseFakeBestSellers'")
+        Dim client = FormClient.Admin()
+        Try
+            For Each c In cases
+                Dim html = client.Open("Admin/" & c.Page)
+                For Each link In c.Open.Split({";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) (l & ":").Split(":"c))
+                    html = client.Post(client.Url.PathAndQuery, FormClient.Fields(html, "__EVENTTARGET", Main & link(0), "__EVENTARGUMENT", link(1)))
+                Next
+                html = client.Post(client.Url.PathAndQuery, FormClient.Fields(html, c.Fields.Concat({"__EVENTTARGET", Main & c.Send}).ToArray()))
+                Assert.Contains(c.Message, html)
+                Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM " & c.Rows)))
+            Next
+        Finally
+            For Each c In cases
+                Scalar("DELETE FROM " & c.Rows)
+            Next
+            Scalar("DELETE FROM [Catalog].[FakeBestSellers] WHERE ProductId = '2'")
+            Scalar("UPDATE [Settings].[Settings] SET Value = 'False' WHERE Name = 'UseFakeBestSellers'")
         End Try
     End Sub
 

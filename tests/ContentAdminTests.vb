@@ -51,7 +51,8 @@ Public Class ContentAdminTests
         Dim meta = {"NewsMetaTitle", "NewsMetaKeywords", "NewsMetaDescription"}.ToDictionary(Function(n) n, Function(n) CStr(Scalar("SELECT Value FROM [Settings].[Settings] WHERE Name = @p0", n)))
         Try
             Dim browser = AdminBrowser()
-            Dim html = browser.Open("Admin/NewsAdmin2.aspx")
+            browser.Open("Admin/NewsAdmin2.aspx")
+            Dim html = browser.PostBack(Main & "DropDownList1", Main & "DropDownList1", "1")
             Dim id = Scalar("SELECT NewsID FROM [Settings].[News] WHERE Title = @p0", title)
             Dim target = Regex.Match(html, "NewsView\.aspx\?ID=" & id.ToString() & """.*?__doPostBack\(&#39;([^&]+lbDelete)&#39;", RegexOptions.Singleline).Groups(1).Value
             html = browser.PostBack(target)

@@ -82,8 +82,10 @@ Public Class CustomerOrderAdminTests
             Assert.Contains("../Bill2.aspx?orderid=" & (orderId Xor 8367), html)
             Assert.Contains("№ " & orderId, Shown(New Browser().Open("Bill2.aspx?orderid=" & (orderId Xor 8367))))
 
+            Dim changed = Now.AddMinutes(-1)
             html = browser.Submit("", Main & "cboOrderStatus", "2", Main & "chkSendConfirmation", "on", Main & "btnChangeStatus", "Изменить")
             Assert.Contains("(В обработке)", html)
+            Assert.InRange(Date.Parse(Regex.Match(html, "'\. at ([\d-]+ [\d:]+)").Groups(1).Value), changed, Now)
             Assert.Equal(2, CInt(Scalar("SELECT OrderStatusID FROM [Order].[Order] WHERE OrderID = @p0", orderId)))
             Assert.NotNull(WaitForMail("To: " & email, "Статус заказа № " & orderId & ": В обработке"))
 

@@ -27,14 +27,17 @@ Public Class FormClient
         Return response.Content.ReadAsStringAsync().Result
     End Function
 
-    ''' <summary>The fields a browser would send from the page's form: inputs, checked boxes and the selected options.</summary>
+    ''' <summary>The fields a browser would send from the page's form: inputs, checked boxes, text areas (less the line break after the tag) and the selected options.</summary>
     Public Shared Function Fields(html As String, ParamArray extra() As String) As List(Of KeyValuePair(Of String, String))
         Dim attr = Function(tag As String, name As String) WebUtility.HtmlDecode(Regex.Match(tag, "\s" & name & "=""([^""]*)""").Groups(1).Value)
         Dim list As New List(Of KeyValuePair(Of String, String))
         For Each m As Match In Regex.Matches(html, "<input[^>]*>")
             Dim type = attr(m.Value, "type")
-            If attr(m.Value, "name") = "" OrElse {"submit", "file", "image"}.Contains(type) OrElse (type = "checkbox" AndAlso Not m.Value.Contains("checked")) Then Continue For
+            If attr(m.Value, "name") = "" OrElse {"submit", "file", "image"}.Contains(type) OrElse ({"checkbox", "radio"}.Contains(type) AndAlso Not m.Value.Contains("checked")) Then Continue For
             list.Add(New KeyValuePair(Of String, String)(attr(m.Value, "name"), If(type = "checkbox", "on", attr(m.Value, "value"))))
+        Next
+        For Each m As Match In Regex.Matches(html, "<textarea([^>]*)>\r?\n?([^<]*)</textarea>")
+            list.Add(New KeyValuePair(Of String, String)(attr(m.Groups(1).Value, "name"), WebUtility.HtmlDecode(m.Groups(2).Value)))
         Next
         For Each m As Match In Regex.Matches(html, "<select[^>]*>.*?</select>", RegexOptions.Singleline)
             Dim options = Regex.Matches(m.Value, "<option[^>]*>").Cast(Of Match)().Select(Function(o) o.Value).ToList()

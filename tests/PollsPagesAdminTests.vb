@@ -77,13 +77,16 @@ Public Class PollsPagesAdminTests
             Assert.Contains("Технический совет", browser.Submit(dv & "ctl07", dv & "ctl01", "Лишняя страница", dv & "txtPageText", "Лишний текст", dv & "DropDownList2", "1"))
             Assert.Null(Scalar("SELECT PsyID FROM [Settings].[AuxPage] WHERE PageName = 'Лишняя страница'"))
 
-            browser.Open("Admin/AuxPage.aspx?ID=" & psy)
-            browser.Submit(dv & "ctl07", dv & "ctl02", "Новый заголовок", dv & "txtPageText", "Новый текст", dv & "DropDownList2", "1")
+            browser.Open("Admin/AuxPage.aspx")
+            browser.PostBack(Main & "DropDownList1", Main & "DropDownList1", "1")
+            browser.Submit("", Main & "DropDownList1", "1", Main & "txtPageID", psy.ToString(), Main & "btnToGoAuxID", "Перейти")
+            Dim html = browser.Submit(dv & "ctl07", dv & "ctl02", "Новый заголовок", dv & "txtPageText", "Новый текст", dv & "DropDownList2", "1", Main & "DropDownList1", "0")
             Assert.Equal("Новый текст", Scalar("SELECT PageText FROM [Settings].[AuxPage] WHERE PsyID = @p0", psy))
             Assert.Equal("Новый заголовок", Scalar("SELECT PageTitle FROM [Settings].[AuxPage] WHERE PsyID = @p0", psy))
-            Dim html = browser.Open("Admin/AuxPage.aspx")
-            browser.PostBack(Main & "GridView1", "__EVENTARGUMENT", "Delete$" & Regex.Matches(html, "AuxPage.aspx\?ID=\d+").Cast(Of Match)().ToList().FindIndex(Function(m) m.Value.EndsWith("=" & psy.ToString())))
+            html = browser.PostBack(Main & "GridView1", "__EVENTARGUMENT", "Delete$" & Regex.Matches(html, "href=""AuxPage.aspx\?ID=\d+").Cast(Of Match)().ToList().FindIndex(Function(m) m.Value.EndsWith("=" & psy.ToString())))
             Assert.Null(Scalar("SELECT PsyID FROM [Settings].[AuxPage] WHERE PsyID = @p0", psy))
+            Assert.Contains("href=""AuxPage.aspx?ID=10""", html)
+            Assert.DoesNotContain("href=""AuxPage.aspx?ID=" & psy.ToString() & """", html)
         Finally
             Scalar("DELETE FROM [Settings].[AuxPage] WHERE PageName LIKE 'Тестовая страница%' OR PageName = 'Лишняя страница'")
         End Try

@@ -11,9 +11,11 @@ Public Class ProductEditorTests
         Return client.Post(client.Url.PathAndQuery, FormClient.Fields(html, Main & "fvMain$txtName", name, Main & "fvMain$txtStockNumber", artNo, Main & "txtPrice", "450", Main & "btnSave", "x"))
     End Function
 
-    ''' <summary>Deletes the product through the delete link of category 2's content listing.</summary>
+    ''' <summary>Deletes the product through the delete link of category 2's content listing, chosen at the catalog root that the admin menu links first.</summary>
     Private Shared Sub DeleteProduct(client As FormClient, id As String)
-        Dim html = client.Open("Admin/catalog.aspx?CategoryId=2")
+        Dim html = client.Open("Admin/" & Regex.Match(client.Open("Admin/"), "href=""(catalog\.aspx[^""]*)""").Groups(1).Value)
+        Assert.Matches("<a href=""javascript:__doPostBack\([^)]*\)"">Книги</a>", html)
+        html = client.Post(client.Url.PathAndQuery, FormClient.Fields(html, "__EVENTTARGET", Main & "ddlCategory", Main & "ddlCategory", "2"))
         Dim target = Regex.Match(html, "href=""Product\.aspx\?ProductID=" & id & """>[^<]*</a>\s*<a[^>]*__doPostBack\(&#39;([^&]*)&#39;").Groups(1).Value
         client.Post(client.Url.PathAndQuery, FormClient.Fields(html, "__EVENTTARGET", target))
     End Sub
@@ -22,7 +24,7 @@ Public Class ProductEditorTests
     Public Sub AProductBuiltInTheEditorShowsInTheStoreAndTheTrialStopsTheSixth()
         Dim client = FormClient.Admin()
         Dim added As New List(Of String)
-        Dim photo As String = Nothing
+        Dim photo As String = Nothing, extra As String = Nothing
         Try
             Dim html = AddProduct(client, "Тестовая кружка", "TST-1")
             Dim id = Regex.Match(client.Url.Query, "ProductID=(\w+)").Groups(1).Value
@@ -50,6 +52,13 @@ Public Class ProductEditorTests
             Assert.Contains(">Золотом (+100", store)
             Assert.Contains("href=""Details.aspx?ProductID=1"">Наушники", store)
 
+            ' A second photo deleted in the editor takes each of its sizes with it.
+            html = client.Post(page, FormClient.Fields(client.Open(page), Main & "btnUploadPhoto", "x", Main & "txtPhotoDescription", "Лишнее фото"),
+                               Main & "fuPhoto", File.ReadAllBytes(Path.Combine(Pictures, "1_big.jpg")))
+            extra = CStr(Scalar("SELECT Path FROM [Catalog].[ProductPhoto] WHERE ProductID = @p0 AND Description = 'Лишнее фото'", id))
+            client.Post(page, FormClient.Fields(html, "__EVENTTARGET", Regex.Match(html, "Лишнее фото</td>.*?__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)"">Удалить<", RegexOptions.Singleline).Groups(1).Value))
+            Assert.Empty(Directory.GetFiles(Pictures, extra & "_*.jpg"))
+
             ' The seed holds two products added since the trial start: three more fit, the sixth is refused.
             For Each n In {2, 3}
                 AddProduct(client, "Тестовая кружка " & n, "TST-" & n)
@@ -68,11 +77,9 @@ Public Class ProductEditorTests
             For Each p In added
                 Scalar("EXEC [Catalog].[sp_DeleteProduct] @ID = @p0", p)
             Next
-            If photo IsNot Nothing Then
-                For Each f In Directory.GetFiles(Pictures, photo & "_*.jpg")
-                    File.Delete(f)
-                Next
-            End If
+            For Each f In {photo, extra}.Where(Function(p) p IsNot Nothing).SelectMany(Function(p) Directory.GetFiles(Pictures, p & "_*.jpg"))
+                File.Delete(f)
+            Next
             Scalar("DELETE FROM [Catalog].[Property] WHERE Name = @p0", "Объём")
         End Try
     End Sub
