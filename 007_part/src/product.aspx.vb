@@ -188,7 +188,7 @@ Partial Class Admin_Product
                 FillRootCategory()
 
                 Dim allCatdParent As IList(Of Category) = CategoryService.GetParentCategories(_Product.ParentCategory)
-                ddlCategory.SelectedValue = allCatdParent(allCatdParent.Count - 1).Id
+                If allCatdParent.Count > 0 Then ddlCategory.SelectedValue = allCatdParent(allCatdParent.Count - 1).Id
 
                 Me.ViewState("ParentCategory") = _Product.ParentCategory
 
@@ -197,7 +197,7 @@ Partial Class Admin_Product
                 Else
                     Dim cc As Category = CategoryService.GetFirstCategory
                     _Product.ParentCategory = cc.Name
-                    tree.Nodes(0).Select()
+                    If tree.Nodes.Count > 0 Then tree.Nodes(0).Select()
                 End If
                 UpdateCategoryContentPanel()
 
@@ -795,7 +795,7 @@ Partial Class Admin_Product
                             IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_middle.jpg")
                         End If
                         If IO.File.Exists(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_small.jpg") Then
-                            IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_small.jpg ")
+                            IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_small.jpg")
                         End If
                         If IO.File.Exists(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_xsmall.jpg") Then
                             IO.File.Delete(LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut() & e.CommandArgument & "_xsmall.jpg")
