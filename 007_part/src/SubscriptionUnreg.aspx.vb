@@ -26,7 +26,7 @@ Partial Class Admin_SubscriptionUnreg
     Protected Friend Function ConvertDateFromObj(value As Object) As String
         Dim res As String = ""
         If Not (value Is Nothing) And Not (value Is DBNull.Value) Then
-            res = (Convert.ToDateTime(Eval("ActivateDate"))).ToString("yyyy-MM-dd hh:mm:ss")
+            res = (Convert.ToDateTime(Eval("ActivateDate"))).ToString("yyyy-MM-dd HH:mm:ss")
         Else
             res = ""
         End If
