@@ -146,7 +146,7 @@ Public Class AdminTests
             ("AuxCategory.aspx", "lnkAdd", "DetailsView1$ctl03", {Dv & "ctl02", "5"}, "Введите название категории.", "[Settings].[AuxCategory] WHERE Name = '' OR Name IS NULL"),
             ("AuxPage.aspx?cmd=addnew", "", "DetailsView1$ctl07", {Dv & "ctl01", "Страница без текста"}, "Введите текст.", "[Settings].[AuxPage] WHERE PageName = 'Страница без текста'")}
         Scalar("INSERT INTO [Catalog].[FakeBestSellers] (ProductId, SortOrder, AddDate) VALUES ('2', 0, @p0)", Now)
-        Scalar("UPDATE [Settings].[Settings] SET Value = 'True' WHERE Name = 'UseFakeBestSellers'")
+        Scalar("UPDATE [Settings].[Settings] SET Value = '1' WHERE Name = 'UseFakeBestSellers'")
         Dim client = FormClient.Admin()
         Try
             For Each c In cases
@@ -163,7 +163,7 @@ Public Class AdminTests
                 Scalar("DELETE FROM " & c.Rows)
             Next
             Scalar("DELETE FROM [Catalog].[FakeBestSellers] WHERE ProductId = '2'")
-            Scalar("UPDATE [Settings].[Settings] SET Value = 'False' WHERE Name = 'UseFakeBestSellers'")
+            Scalar("UPDATE [Settings].[Settings] SET Value = '0' WHERE Name = 'UseFakeBestSellers'")
         End Try
     End Sub
 
