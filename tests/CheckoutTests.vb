@@ -155,9 +155,15 @@ Public Class CheckoutTests
             Assert.Equal("Наушники", CStr(Scalar("SELECT Name FROM [Order].[OrderedCart] WHERE OrderID = @p0 AND Quantity = 2", orderId)))
             Assert.Equal("ООО Ромашка", CStr(Scalar("SELECT CompanyName FROM [Order].[PaymentDetails] WHERE OrderID = @p0", orderId)))
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM [Order].[Notification] WHERE OrderID = @p0", orderId)))
+            ' The session as the site's session start leaves it, and the order table ending in its total as the page writes it.
+            Dim session = NewSession()
+            Connection.SetSettings()
+            Dim total = Shown(Catalog.GetStringPrice(6280))
             Dim body = SendMail.BuildMail(New clsMailParam_OnNewOrder With {.OrderID = CStr(orderId), .Email = email, .CustomerContacts = "Пётр Новиков",
-                .ShippingMethod = "Курьерская доставка", .PaymentType = "Оплата по счету", .OrderTable = "", .CurrentCurrencyCode = "руб.", .TotalPrice = "6280", .Comments = ""})
+                .ShippingMethod = "Курьерская доставка", .PaymentType = "Оплата по счету", .OrderTable = "<table><tr><td><b>Итого:</b></td><td><b>" & total & "</b></td></tr></table>",
+                .CurrentCurrencyCode = CStr(session("CurrentCurrencyCode")), .TotalPrice = CStr(session("TotalPrice")), .Comments = ""})
             EndSession()
+            Assert.Equal({total}, Regex.Matches(Shown(body), "Итого: (.*?руб\.)").Cast(Of Match)().Select(Function(m) m.Groups(1).Value))
             SendMail.SendMail(email, "Получен заказ № " & orderId, body, True)
             SendMail.SendMail("admin@shop.example", "Получен заказ № " & orderId, body, True)
             Assert.NotNull(WaitForMail("To: " & email, "Заказ № " & orderId))

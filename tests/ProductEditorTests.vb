@@ -30,6 +30,8 @@ Public Class ProductEditorTests
             Dim id = Regex.Match(client.Url.Query, "ProductID=(\w+)").Groups(1).Value
             added.Add(id)
             Dim page = client.Url.PathAndQuery
+            ' The path's first link leads to the catalog root, where the top categories are chosen.
+            Assert.Matches("<a href=""javascript:__doPostBack\([^)]*\)"">Электроника</a>", client.Open("Admin/" & Regex.Match(html, "class=""navigation""><a href=""([^""]*)""").Groups(1).Value))
             html = client.Post(page, FormClient.Fields(html, Main & "btnUploadPhoto", "x", Main & "txtPhotoDescription", "Кружка"),
                                Main & "fuPhoto", File.ReadAllBytes(Path.Combine(Pictures, "1_big.jpg")))
             photo = CStr(Scalar("SELECT Path FROM [Catalog].[ProductPhoto] WHERE ProductID = @p0", id))

@@ -10,7 +10,7 @@ Public Class UserControls_SiteNavigation
 
     ''' <summary>The same path in the admin area: the catalog root, then the category and its parents, each opening catalog.aspx.</summary>
     Public Sub BuildNavigation2(ByVal categoryId As String)
-        Build("catalog.aspx?CategoryId=", Resources.Resource.Admin_MasterPageAdmin_Catalog, "catalog.aspx?CategoryId=", categoryId)
+        Build("catalog.aspx?CategoryId=0", Resources.Resource.Admin_MasterPageAdmin_Catalog, "catalog.aspx?CategoryId=", categoryId)
     End Sub
 
     Private Sub Build(ByVal rootUrl As String, ByVal rootText As String, ByVal categoryUrl As String, ByVal categoryId As String)

@@ -7,6 +7,7 @@ Public Class global_asax
     Inherits System.Web.HttpApplication
 
     Private Sub Application_PreRequestHandlerExecute(ByVal sender As Object, ByVal e As EventArgs)
+        Request.Browser.Adapters(GetType(TextBox)) = GetType(TextBoxAdapter)
     End Sub
 
     Sub Application_Start(ByVal sender As Object, ByVal e As EventArgs)

@@ -45,8 +45,8 @@
             <asp:BoundField DataField="PageName" HeaderText="<%$ Resources:Resource, Admin_AuxPage_PageName %>" />
             <asp:BoundField DataField="PageTitle" HeaderText="<%$ Resources:Resource, Admin_AuxPage_Title %>" />
             <asp:TemplateField HeaderText="<%$ Resources:Resource, Admin_AuxPage_Text %>">
-                <EditItemTemplate><textarea id="txtPageText" runat="server" rows="10" cols="60" value='<%# Bind("PageText") %>' /></EditItemTemplate>
-                <InsertItemTemplate><textarea id="txtPageText" runat="server" rows="10" cols="60" value='<%# Bind("PageText") %>' /></InsertItemTemplate>
+                <EditItemTemplate><asp:TextBox ID="txtPageText" runat="server" TextMode="MultiLine" Rows="10" Columns="60" Text='<%# Bind("PageText") %>' /></EditItemTemplate>
+                <InsertItemTemplate><asp:TextBox ID="txtPageText" runat="server" TextMode="MultiLine" Rows="10" Columns="60" Text='<%# Bind("PageText") %>' /></InsertItemTemplate>
             </asp:TemplateField>
             <asp:BoundField DataField="AuxMetaKeyWords" HeaderText="<%$ Resources:Resource, Admin_AuxPage_MetaKeyWords %>" />
             <asp:BoundField DataField="AuxMetaKeyDescription" HeaderText="<%$ Resources:Resource, Admin_AuxPage_MetaDescription %>" />
