@@ -81,11 +81,11 @@ Public Class ContentTests
         Try
             ' The page's whole form goes back, the shop's link code in its read-only box too.
             Dim browser As New FormClient()
-            Dim html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), "ctl00$cphMain$txtURLSite", site1, "ctl00$cphMain$txtURLPage", site1 & "/links.html",
-                "ctl00$cphMain$txtEmail", "owner@" & site1, "ctl00$cphMain$DropDownList1", sectionId, "ctl00$cphMain$lnkAddLink", "Добавить ссылку"))
+            Dim entries = {"ctl00$cphMain$txtURLSite", site1, "ctl00$cphMain$txtURLPage", site1 & "/links.html", "ctl00$cphMain$txtEmail", "owner@" & site1,
+                "ctl00$cphMain$DropDownList1", sectionId, "ctl00$cphMain$lnkAddLink", "Добавить ссылку"}
+            Dim html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), entries))
             Assert.Contains("Необходимо указать описание", Center(html))
-            html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), "ctl00$cphMain$txtURLSite", site1, "ctl00$cphMain$txtURLPage", site1 & "/links.html",
-                "ctl00$cphMain$txtEmail", "owner@" & site1, "ctl00$cphMain$DropDownList1", sectionId, "ctl00$cphMain$txtURLDescription", "Описание " & tag, "ctl00$cphMain$lnkAddLink", "Добавить ссылку"))
+            html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), entries.Concat({"ctl00$cphMain$txtURLDescription", "Описание " & tag}).ToArray()))
             Assert.Contains("Запрос проверки отправлен", Center(html))
             html = browser.Post("linksadd.aspx", FormClient.Fields(browser.Open("linksadd.aspx"), "__EVENTTARGET", "ctl00$cphMain$lnkAddCategory"))
             html = browser.Post("linksadd.aspx", FormClient.Fields(html, "ctl00$cphMain$txtURLSite", site2, "ctl00$cphMain$txtURLPage", site2 & "/links.html", "ctl00$cphMain$txtEmail", "owner@" & site2,
