@@ -11,9 +11,10 @@ Public Class Browser
     Private ReadOnly Client As HttpClient
     Public Property Html As String
     Public Property Url As Uri
+    Public ReadOnly Property Cookies As New CookieContainer()
 
     Public Sub New()
-        Client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()}) With {.Timeout = TimeSpan.FromMinutes(3)}
+        Client = New HttpClient(New HttpClientHandler With {.CookieContainer = Cookies}) With {.Timeout = TimeSpan.FromMinutes(3)}
     End Sub
 
     Public Function Open(path As String) As String

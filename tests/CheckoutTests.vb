@@ -92,12 +92,14 @@ Public Class CheckoutTests
             html = SignIn(browser, login, "secret1")
             Assert.Contains("MyAccount.aspx", html)
             Assert.DoesNotContain("Корзина пуста", html)
+            Dim cookie = browser.Cookies.GetCookies(Browser.Site)("ShopUser")
+            Assert.DoesNotContain(Secure.GetPasswordHash("secret1"), cookie.Value)
             html = browser.Open("default.aspx?cmd=exit")
             Assert.DoesNotContain("MyAccount.aspx", html)
             Assert.Contains("Корзина пуста", html)
-            ' A new visit that brings the 7-day cookie the log-in writes (login and password hash).
+            ' A new visit that brings the 7-day cookie the log-in wrote.
             Dim jar As New CookieContainer()
-            jar.Add(Browser.Site, New Cookie("ShopUser", "cUserName=" & login & "&cUserPWD=" & Secure.GetPasswordHash("secret1")))
+            jar.Add(Browser.Site, cookie)
             Using client As New HttpClient(New HttpClientHandler With {.CookieContainer = jar})
                 html = client.GetStringAsync(New Uri(Browser.Site, "default.aspx")).Result
             End Using

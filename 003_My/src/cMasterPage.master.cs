@@ -2,7 +2,9 @@ using System;
 using System.Data;
 using System.Data.SqlClient;
 using System.IO;
+using System.Text;
 using System.Web;
+using System.Web.Security;
 using System.Web.UI;
 using System.Web.UI.WebControls;
 using Microsoft.VisualBasic;
@@ -434,7 +436,9 @@ public partial class MasterPage : System.Web.UI.MasterPage
                 var withBlock = Request.Cookies[m_CookieCollectionName];
                 if (Session["Customer"] == null)
                 {
-                    AuthorizeTheUser(withBlock["cUserName"], withBlock["cUserPWD"], true, true);
+                    string cookiePassword = UnprotectCookieValue(withBlock["cUserPWD"]);
+                    if (cookiePassword != null)
+                        AuthorizeTheUser(withBlock["cUserName"], cookiePassword, true, true);
                 }
             }
         }
@@ -608,7 +612,7 @@ public partial class MasterPage : System.Web.UI.MasterPage
                 {
                     var aCookie = new HttpCookie(m_CookieCollectionName);
                     aCookie.Values.Add("cUserName", customer.Login);
-                    aCookie.Values.Add("cUserPWD", customer.Password);
+                    aCookie.Values.Add("cUserPWD", HttpServerUtility.UrlTokenEncode(MachineKey.Protect(Encoding.UTF8.GetBytes(customer.Password), m_CookieCollectionName)));
                     aCookie.Expires = DateTime.Now.AddDays(7);
                     Response.Cookies.Add(aCookie);
                 }
@@ -618,6 +622,21 @@ public partial class MasterPage : System.Web.UI.MasterPage
                 msgErr(err.Message + " at CookiePart (write)");
                 LanvoLin.Core.Debug.LogError(err, customer);
             }
+        }
+    }
+
+    private string UnprotectCookieValue(string value)
+    {
+        try
+        {
+            byte[] data = HttpServerUtility.UrlTokenDecode(value ?? "");
+            if (data == null)
+                return null;
+            return Encoding.UTF8.GetString(MachineKey.Unprotect(data, m_CookieCollectionName));
+        }
+        catch (Exception)
+        {
+            return null;
         }
     }
 
