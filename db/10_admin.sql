@@ -1,4 +1,4 @@
--- Procedures of the admin pages (issue 8): the admin password on CommonSettings (also MembershipService.SetUserPassword).
+-- Procedures of the admin pages: the admin password on CommonSettings (also MembershipService.SetUserPassword).
 DELIMITER //
 CREATE OR REPLACE PROCEDURE Customers.sp_ChangePassword(IN CustomerID VARCHAR(50), IN Password VARCHAR(100))
 BEGIN

@@ -1,4 +1,4 @@
--- Procedures and data-source commands of the payment-module and shipping admin pages (issue 12).
+-- Procedures and data-source commands of the payment-module and shipping admin pages.
 DELIMITER //
 CREATE OR REPLACE PROCEDURE Settings.sp_UpdateModuleEnableState(IN Enabled TINYINT(1), IN ModuleID INT)
 BEGIN

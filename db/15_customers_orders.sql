@@ -1,4 +1,4 @@
--- Procedures of the admin pages of customers, orders and the newsletter (issue 10: 007 CustomerSearch, ViewCustomer, OrderSearch, ViewOrder, SendMessage).
+-- Procedures of the admin pages of customers, orders and the newsletter (007 CustomerSearch, ViewCustomer, OrderSearch, ViewOrder, SendMessage).
 DELIMITER //
 CREATE OR REPLACE PROCEDURE Customers.sp_GetCustomerByID(IN CustomerID VARCHAR(36))
 BEGIN

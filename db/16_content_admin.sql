@@ -1,4 +1,4 @@
--- Procedures of the content admin pages (issue 11): MailFormat, NewsAdmin2, SettingsSEO.
+-- Procedures of the content admin pages: MailFormat, NewsAdmin2, SettingsSEO.
 DELIMITER //
 CREATE OR REPLACE PROCEDURE Settings.sp_GetMailFormatTypeCommentByID(IN ID INT)
 BEGIN

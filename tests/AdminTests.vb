@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Net.Http
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs D1-D4 and D6-D8: the admin area, dashboard, best sellers, countries, bug tracker, SQL page and common settings on the started site; empty entries in the admin forms.</summary>
+''' <summary>The admin area, dashboard, best sellers, countries, bug tracker, SQL page and common settings on the started site; empty entries in the admin forms.</summary>
 Public Class AdminTests
     Inherits SiteTest
 

@@ -1,7 +1,7 @@
 Imports System.Net
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs D9, D12, D17 and D21: currencies, feed export, product properties and special offers on the started site.</summary>
+''' <summary>Currencies, feed export, product properties and special offers on the started site.</summary>
 Public Class CatalogAdminTests
     Inherits SiteTest
 

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs S2-S9, S12 and S21: search, the product page, rating, reviews, question, link to a friend, options in the cart, currency, trial.</summary>
+''' <summary>Search, the product page, rating, reviews, question, link to a friend, options in the cart, currency, trial.</summary>
 Public Class CatalogTests
 
     ''' <summary>The page's own content, without the master's blocks.</summary>

@@ -5,7 +5,7 @@ Imports System.Text.RegularExpressions
 Imports LanvoLin.Core
 Imports LanvoLin.Modules.Payment
 
-''' <summary>Jobs S10, S11, S13, S14 and S15: the cart, log-in, checkout, payment papers and my account on the started site.</summary>
+''' <summary>The cart, log-in, checkout, payment papers and my account on the started site.</summary>
 Public Class CheckoutTests
     Inherits SiteTest
 

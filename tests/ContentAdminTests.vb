@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs D13, D14, D15, D18 and D20: mail templates, news admin and news meta, page parts, SEO settings and the site map.</summary>
+''' <summary>Mail templates, news admin and news meta, page parts, SEO settings and the site map.</summary>
 Public Class ContentAdminTests
     Inherits SiteTest
 

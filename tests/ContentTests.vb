@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs S16, S17, S18 (unsubscribe) and S19: news, information pages, unsubscribe, link exchange.</summary>
+''' <summary>News, information pages, unsubscribe, link exchange.</summary>
 Public Class ContentTests
 
     ''' <summary>The page's own content, without the master's blocks.</summary>

@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 Imports LanvoLin.Core
 
-''' <summary>Jobs D10, D11 and D22: customers, orders, subscribers and newsletters in the admin area of the started site.</summary>
+''' <summary>Customers, orders, subscribers and newsletters in the admin area of the started site.</summary>
 Public Class CustomerOrderAdminTests
     Inherits SiteTest
 

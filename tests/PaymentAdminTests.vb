@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Net
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs D5, D16 and D19: the payment-module and shipping settings pages on the started site.</summary>
+''' <summary>The payment-module and shipping settings pages on the started site.</summary>
 Public Class PaymentAdminTests
     Inherits SiteTest
 

@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-''' <summary>Jobs D23, D24 and D26: polls, information pages and their categories, and the about page on the started site.</summary>
+''' <summary>Polls, information pages and their categories, and the about page on the started site.</summary>
 Public Class PollsPagesAdminTests
     Inherits SiteTest
 

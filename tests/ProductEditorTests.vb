@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-''' <summary>Job D25: the admin product editor (Admin/product.aspx, also served as catalog.aspx) on the started site.</summary>
+''' <summary>The admin product editor (Admin/product.aspx, also served as catalog.aspx) on the started site.</summary>
 Public Class ProductEditorTests
     Inherits SiteTest
     Private ReadOnly Pictures As String = Path.Combine(Root, "www", "products_pictures")

@@ -1,6 +1,6 @@
 Imports System.Diagnostics
 
-''' <summary>Jobs A1-A4: the started site, its home page, its error pages and its error log.</summary>
+''' <summary>The started site, its home page, its error pages and its error log.</summary>
 Public Class SiteStartTests
 
     <Fact>

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-''' <summary>Jobs S1, S18 (subscribe and activate) and S20: the master page's blocks on the started site.</summary>
+''' <summary>The master page's blocks on the started site.</summary>
 Public Class StorefrontBlocksTests
 
     <Fact>
