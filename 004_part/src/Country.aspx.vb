@@ -286,7 +286,7 @@ Partial Class Admin_Country
     End Sub
     Private Sub LoadChildCategoriesAndProducts(node As TreeNode)
         For Each item In CategoryService.GetChildCategoriesAndProducts(node.Value)
-            Dim tn As New AsyncTreeNode1()
+            Dim tn As New AsyncTreeNode()
 
             If item.Type = Catalog.CatalogItemType.Category Then
                 ' Categories are bold and disabled so that only products can be selected.
@@ -313,7 +313,7 @@ Partial Class Admin_Country
     End Sub
     Private Sub LoadChildCategories(ByVal nodes As TreeNodeCollection, ByVal parentId As String)
         For Each cat In CategoryService.GetChildCategories(parentId)
-            Dim tn As TreeNode = New AsyncTreeNode1()
+            Dim tn As TreeNode = New AsyncTreeNode()
             ' The label shows the product count, e.g. "Shoes (12)".
             tn.Text = cat.Name & " (" & cat.ProductsCount & ")"
             tn.Value = cat.Id
