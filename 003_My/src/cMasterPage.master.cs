@@ -218,7 +218,7 @@ public partial class MasterPage : System.Web.UI.MasterPage
             if (Conversions.ToInteger(Session["HitCount"]) > 2)
             {
                 TrialPopupControl.Show();
-                Session["HitCount"] = Conversions.ToInteger(0);
+                Session["HitCount"] = 0;
             }
         }
 
@@ -326,14 +326,14 @@ public partial class MasterPage : System.Web.UI.MasterPage
             {
                 SQLConn.Open();
                 {
-                    var withBlock = new SqlCommand();
-                    withBlock.Connection = SQLConn;
-                    withBlock.CommandText = "[Catalog].[sp_GetProductOfferByID]";
-                    withBlock.CommandType = CommandType.StoredProcedure;
-                    withBlock.Parameters.Clear();
-                    withBlock.Parameters.AddWithValue("@ProductID", ProductID);
-                    withBlock.Parameters.AddWithValue("@OfferListID", Session["OfferListID"]);
-                    SqlDataReader OfferDR = withBlock.ExecuteReader();
+                    var SQLCmd = new SqlCommand();
+                    SQLCmd.Connection = SQLConn;
+                    SQLCmd.CommandText = "[Catalog].[sp_GetProductOfferByID]";
+                    SQLCmd.CommandType = CommandType.StoredProcedure;
+                    SQLCmd.Parameters.Clear();
+                    SQLCmd.Parameters.AddWithValue("@ProductID", ProductID);
+                    SQLCmd.Parameters.AddWithValue("@OfferListID", Session["OfferListID"]);
+                    SqlDataReader OfferDR = SQLCmd.ExecuteReader();
 
                     while (OfferDR.Read())
                         price = Conversions.ToDecimal(Operators.SubtractObject(Operators.SubtractObject(OfferDR["Price"], Operators.MultiplyObject(Operators.DivideObject(OfferDR["Price"], 100), Session["GroupDiscount"])), Operators.MultiplyObject(Operators.DivideObject(OfferDR["Price"], 100), OfferDR["Discount"])));
@@ -361,7 +361,7 @@ public partial class MasterPage : System.Web.UI.MasterPage
 
         foreach (Currency.CurrencyRow DR in (System.Collections.IEnumerable)Session["Currency"])
         {
-            if ((string)DR.CurrencyISO3 == cboCurrency.SelectedValue)
+            if (DR.CurrencyISO3 == cboCurrency.SelectedValue)
             {
                 Session["CurrentCurrencyCode"] = DR.Code;
                 Session["CurrentCurrencyRate"] = DR.CurrencyValue;
@@ -433,12 +433,12 @@ public partial class MasterPage : System.Web.UI.MasterPage
         if (Request.Cookies[m_CookieCollectionName] != null)
         {
             {
-                var withBlock = Request.Cookies[m_CookieCollectionName];
+                var cookie = Request.Cookies[m_CookieCollectionName];
                 if (Session["Customer"] == null)
                 {
-                    string cookiePassword = UnprotectCookieValue(withBlock["cUserPWD"]);
+                    string cookiePassword = UnprotectCookieValue(cookie["cUserPWD"]);
                     if (cookiePassword != null)
-                        AuthorizeTheUser(withBlock["cUserName"], cookiePassword, true, true);
+                        AuthorizeTheUser(cookie["cUserName"], cookiePassword, true, true);
                 }
             }
         }
@@ -469,51 +469,49 @@ public partial class MasterPage : System.Web.UI.MasterPage
             SQLConn.Open();
             SQLCmd = new SqlCommand();
             {
-                var withBlock = SQLCmd;
-                withBlock.Connection = SQLConn;
-                withBlock.CommandText = "[Customers].[sp_GetCustomerByLoginAndPassword]";
-                withBlock.CommandType = CommandType.StoredProcedure;
-                withBlock.Parameters.AddWithValue("@Login", Login);
+                SQLCmd.Connection = SQLConn;
+                SQLCmd.CommandText = "[Customers].[sp_GetCustomerByLoginAndPassword]";
+                SQLCmd.CommandType = CommandType.StoredProcedure;
+                SQLCmd.Parameters.AddWithValue("@Login", Login);
 
                 // Если переданный пароль не захеширован - хешируем
                 if (isHash)
                 {
-                    withBlock.Parameters.AddWithValue("@Password", Password);
+                    SQLCmd.Parameters.AddWithValue("@Password", Password);
                 }
                 else
                 {
-                    withBlock.Parameters.AddWithValue("@Password", Secure.GetPasswordHash(Password));
+                    SQLCmd.Parameters.AddWithValue("@Password", Secure.GetPasswordHash(Password));
                 }
 
-                SqlDataReader DR = withBlock.ExecuteReader();
+                SqlDataReader DR = SQLCmd.ExecuteReader();
 
                 while (DR.Read())
                 {
                     Customer = Customers.NewCustomerRow();
                     {
-                        var withBlock1 = Customer;
-                        withBlock1.ID = DR["ID"].ToString();
-                        withBlock1.CustomerGroupID = Conversions.ToInteger(DR["CustomerGroupID"].ToString());
-                        withBlock1.Login = (string)DR["Login"].ToString();
-                        withBlock1.Password = (string)DR["Password"].ToString();
-                        withBlock1.FirstName = (string)DR["FirstName"].ToString();
-                        withBlock1.LastName = (string)DR["LastName"].ToString();
-                        withBlock1.BaseContact = (string)DR["BaseContact"].ToString();
+                        Customer.ID = DR["ID"].ToString();
+                        Customer.CustomerGroupID = Conversions.ToInteger(DR["CustomerGroupID"].ToString());
+                        Customer.Login = DR["Login"].ToString();
+                        Customer.Password = DR["Password"].ToString();
+                        Customer.FirstName = DR["FirstName"].ToString();
+                        Customer.LastName = DR["LastName"].ToString();
+                        Customer.BaseContact = DR["BaseContact"].ToString();
                         if (DR["WWW"] == DBNull.Value)
                         {
-                            withBlock1.WWW = "";
+                            Customer.WWW = "";
                         }
                         else
                         {
-                            withBlock1.WWW = (string)DR["WWW"].ToString();
+                            Customer.WWW = DR["WWW"].ToString();
                         }
-                        withBlock1.RegistrationDate = Conversions.ToDate(DR["RegistrationDateTime"].ToString());
-                        withBlock1.Subscribed4News = Conversions.ToBoolean(DR["Subscribed4News"].ToString());
-                        withBlock1.Email = (string)DR["Email"].ToString();
-                        withBlock1.OfferListID = Conversions.ToInteger(DR["OfferListID"].ToString());
+                        Customer.RegistrationDate = Conversions.ToDate(DR["RegistrationDateTime"].ToString());
+                        Customer.Subscribed4News = Conversions.ToBoolean(DR["Subscribed4News"].ToString());
+                        Customer.Email = DR["Email"].ToString();
+                        Customer.OfferListID = Conversions.ToInteger(DR["OfferListID"].ToString());
                         Session["OfferListID"] = DR["OfferListID"].ToString();
-                        withBlock1.GroupName = (string)DR["GroupName"].ToString();
-                        withBlock1.GroupDiscount = Conversions.ToDecimal(DR["GroupDiscount"].ToString());
+                        Customer.GroupName = DR["GroupName"].ToString();
+                        Customer.GroupDiscount = Conversions.ToDecimal(DR["GroupDiscount"].ToString());
                         Session["GroupDiscount"] = DR["GroupDiscount"].ToString();
                     }
                 }
@@ -661,12 +659,11 @@ public partial class MasterPage : System.Web.UI.MasterPage
             SQLConn.Open();
             SqlCommand SQLCmd = new SqlCommand();
             {
-                var withBlock = SQLCmd;
-                withBlock.Connection = SQLConn;
-                withBlock.CommandText = "[Order].[sp_GetTempOrders]";
-                withBlock.CommandType = CommandType.StoredProcedure;
-                withBlock.Parameters.AddWithValue("@CustomerID", CustomerID);
-                SqlDataReader DR = withBlock.ExecuteReader();
+                SQLCmd.Connection = SQLConn;
+                SQLCmd.CommandText = "[Order].[sp_GetTempOrders]";
+                SQLCmd.CommandType = CommandType.StoredProcedure;
+                SQLCmd.Parameters.AddWithValue("@CustomerID", CustomerID);
+                SqlDataReader DR = SQLCmd.ExecuteReader();
 
                 while (DR.Read())
                     TempOrders.Add(new LanvoLin.Data.CustomerTempShoppingCartItem(Conversions.ToString(DR["ProductID"]), Conversions.ToInteger(DR["Quantity"]), Conversions.ToString(DR["SelectedOptions"] is DBNull ? null : DR["SelectedOptions"])));
@@ -710,13 +707,13 @@ public partial class MasterPage : System.Web.UI.MasterPage
 
     protected void bntGoSearch_Click(object sender, System.EventArgs e)
     {
-        if (Operators.CompareString((string)txtSearch.Text.Trim(), "", false) != 0)
+        if (Operators.CompareString(txtSearch.Text.Trim(), "", false) != 0)
             Page.Response.Redirect(string.Format("SelnoviaSearch.aspx?Name={0}&CategoryID={1}", Server.UrlEncode(txtSearch.Text), ddlCategory.SelectedValue));
     }
 
     protected void selnoviaSearchButtom_Click(object sender, System.EventArgs e)
     {
-        if (Operators.CompareString((string)txtSearchBottom.Text.Trim(), "", false) != 0)
+        if (Operators.CompareString(txtSearchBottom.Text.Trim(), "", false) != 0)
             Page.Response.Redirect(string.Format("SelnoviaSearch.aspx?Name={0}&CategoryID={1}", Server.UrlEncode(txtSearchBottom.Text), ddlCategory2.SelectedValue));
     }
 
@@ -735,10 +732,9 @@ public partial class MasterPage : System.Web.UI.MasterPage
             {
                 var link = new System.Web.UI.HtmlControls.HtmlLink();
                 {
-                    var withBlock = link;
-                    withBlock.Attributes.Add("rel", "stylesheet");
-                    withBlock.Attributes.Add("type", "text/css");
-                    withBlock.Href = cTheme.Style;
+                    link.Attributes.Add("rel", "stylesheet");
+                    link.Attributes.Add("type", "text/css");
+                    link.Href = cTheme.Style;
                 }
                 Head2.Controls.Add(link);
             }
