@@ -597,13 +597,13 @@ Partial Public Class Details
 
                     If CType(drAmount("Discount"), Decimal) = 0 Then
                         'Òîâàð áåç ñêèäêè
-                        lblPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(CStr(Session("CurrentCurrencyCode"))), CDbl(CType(Session("GroupDiscount"), Decimal)))
+                        lblPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(Session("GroupDiscount"), Decimal)))
                         pnlNormalPrice.Visible = True
                         pnlPriceWithDiscount.Visible = False
                     Else
                         'Òîâàð ñî ñêèäêîé
-                        lblOldPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(CStr(Session("CurrentCurrencyCode"))), CDbl(CType(Session("GroupDiscount"), Decimal)))
-                        lblPriceWithDiscount.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(CStr(Session("CurrentCurrencyCode"))), CDbl(CType(drAmount("Discount"), Decimal)))
+                        lblOldPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(Session("GroupDiscount"), Decimal)))
+                        lblPriceWithDiscount.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(drAmount("Discount"), Decimal)))
                         lblDiscount.Text = Resources.Resource.Client_Details_Discount & " " & drAmount("Discount") & "%"
                         pnlNormalPrice.Visible = False
                         pnlPriceWithDiscount.Visible = True
