@@ -201,7 +201,7 @@ Public Class Connection
                         HttpContext.Current.Session.Add("CurrentCurrencyCode", reader.Item("Code").ToString)
                         HttpContext.Current.Session.Add("CurrentCurrencyPriceFormat", reader.Item("PriceFormat").ToString)
                         HttpContext.Current.Session.Add("CurrentCurrencyIsCodeBefore", reader.Item("IsCodeBefore").ToString)
-                        HttpContext.Current.Session.Add("defaultCurrencyISO3", reader.Item("Code").ToString)
+                        HttpContext.Current.Session.Add("defaultCurrencyISO3", reader.Item("CurrencyISO3").ToString)
                     End If
                     Dim rw As Currency.CurrencyRow
                     rw = tblCurrency.NewCurrencyRow
