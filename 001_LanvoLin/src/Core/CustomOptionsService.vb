@@ -9,7 +9,7 @@ Namespace Core
 
         ''' <summary>
         ''' Loads a product's custom options with their option items. On any error the error is
-        ''' logged and whatever was read so far is returned, so the list may be partial or empty.
+        ''' logged and rethrown, so a partial list is never returned.
         ''' </summary>
         Public Shared Function GetCustomOptionsByProductId(productId As String) As IList(Of Data.CustomOption)
 
@@ -67,6 +67,7 @@ Namespace Core
                 End Using
             Catch ex As Exception
                 Debug.LogError(ex, productId)
+                Throw
             End Try
 
             Return customOptions
@@ -79,8 +80,7 @@ Namespace Core
         ''' </summary>
         Public Shared Sub SubmitCustomOptionsWithSameProductId(productId As String, list As IList(Of Data.CustomOption))
 
-            ' If this load fails it returns an empty list, so every entry would then be treated as
-            ' new.
+            ' If this load fails it throws, so nothing is saved.
             Dim optionsInDB As IList(Of Data.CustomOption) = GetCustomOptionsByProductId(productId)
 
             'find new custom options that must be added in db 
@@ -99,11 +99,13 @@ Namespace Core
                 End If
             Next
 
-            ' Statements run one at a time with no transaction, so an error partway leaves earlier
-            ' changes in the database. The error is logged and not rethrown.
+            ' Statements run in one transaction, so an error partway leaves no changes in the
+            ' database. The error is logged and rethrown.
             Try
                 Using msda As New SQLDataAccess
                     msda.cnOpen()
+                    Dim tran As SqlClient.SqlTransaction = msda.cmd.Connection.BeginTransaction()
+                    msda.cmd.Transaction = tran
 
 
                     'add new custom options with their options if present
@@ -232,11 +234,13 @@ Namespace Core
                         Next
                     Next
 
+                    tran.Commit()
                     msda.cnClose()
                 End Using
 
             Catch ex As Exception
                 Debug.LogError(ex, list)
+                Throw
             End Try
 
         End Sub
@@ -299,8 +303,8 @@ Namespace Core
         End Sub
 
         ''' <summary>
-        ''' Stops at the first required option. False is also returned after a logged error, so a
-        ''' failure looks the same as a product with no required option.
+        ''' Stops at the first required option. An error is logged and rethrown, so a failure
+        ''' does not look like a product with no required option.
         ''' </summary>
         Public Shared Function DoesProductHaveRequiredCustomOptions(productId As String) As Boolean
             Try
@@ -324,6 +328,7 @@ Namespace Core
                 End Using
             Catch ex As Exception
                 Debug.LogError(ex, productId)
+                Throw
             End Try
 
             Return False
