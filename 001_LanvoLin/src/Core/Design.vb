@@ -47,9 +47,10 @@ Namespace Core
             Try
                 If File.Exists(HttpContext.Current.Server.MapPath("~/Themes/design.xml")) Then
                     Dim deserializer As New XmlSerializer(GetType(List(Of Theme)))
-                    Dim streamReader As New StreamReader(HttpContext.Current.Server.MapPath("~/Themes/design.xml"))
-                    Themes = DirectCast(deserializer.Deserialize(streamReader), List(Of Theme))
-                    streamReader.Close()
+                    Using streamReader As New StreamReader(HttpContext.Current.Server.MapPath("~/Themes/design.xml"))
+                        Themes = DirectCast(deserializer.Deserialize(streamReader), List(Of Theme))
+                        streamReader.Close()
+                    End Using
                 End If
             Catch ex As Exception
                 Debug.LogError(ex, True)
