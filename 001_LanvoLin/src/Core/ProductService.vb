@@ -637,7 +637,7 @@ Namespace Core
             Try
                 Using db As SQLDataAccess = New SQLDataAccess()
                     db.cnOpen()
-                    UpdateProductById(product, db)
+                    If Not UpdateProductById(product, db) Then Return False
                     db.cnClose()
                 End Using
 
@@ -733,6 +733,7 @@ Namespace Core
 
             Catch ex As Exception
                 Debug.LogError(ex, True)
+                Return False
             End Try
 
             Return True
@@ -979,7 +980,7 @@ Namespace Core
                 While reader.Read()
                     p = New Product()
                     p.Id = reader("ID").ToString()
-                    p.ArtNo = CStr(reader("ArtNo"))
+                    p.ArtNo = SQLDataHelper.GetString(reader, "ArtNo")
                     p.Name = reader("Name").ToString()
                     p.ParentCategory = reader("ParentCategory").ToString()
                     If reader("BriefDescription") IsNot DBNull.Value Then
@@ -1390,10 +1391,9 @@ Namespace Core
         ''' options of each item, all on one connection. Returns the new order id, or -1.
         ''' </summary>
         Public Shared Function AddOrder(ord As Data.Order) As Integer
-            ' The result stays -1 only if sp_InsertOrder throws before its return value is read.
-            ' After that, a failure in a later step is logged, the order id is still returned, and
-            ' whatever rows were already written stay in place, because no transaction wraps these
-            ' steps.
+            ' All steps run in one transaction. If any step fails, the error is logged, the
+            ' transaction is not committed, so the rows already written are rolled back when the
+            ' connection closes, and the result is -1.
             Dim orderId As Integer = -1
 
             Try
@@ -1442,6 +1442,7 @@ Namespace Core
                         returnValue.Direction = ParameterDirection.ReturnValue
 
                         dbDataAccess.cnOpen()
+                        .Transaction = dbDataAccess.cn.BeginTransaction()
                         .ExecuteNonQuery()
 
                         ' Read return Value ( ID of inserted Order )
@@ -1525,6 +1526,7 @@ Namespace Core
                             End If
                         Next
 
+                        .Transaction.Commit()
                         dbDataAccess.cnClose()
 
                     End With
@@ -1532,6 +1534,7 @@ Namespace Core
                 End Using
             Catch ex As Exception
                 Debug.LogError(ex, ord)
+                orderId = -1
             End Try
 
             Return orderId
