@@ -26,8 +26,8 @@ Public Class SQLDataAccess
                 cn.Open()
             End If
         Catch ex As Exception
-            ' Logs the connection string with the error, then rethrows to the caller.
-            Debug.LogError(ex, cn.ConnectionString)
+            ' Logs the server and database names with the error, then rethrows to the caller.
+            Debug.LogError(ex, cn.DataSource & "/" & cn.Database)
             Throw ex
         End Try
     End Sub
