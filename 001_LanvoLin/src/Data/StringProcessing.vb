@@ -54,9 +54,9 @@ Public Class StringProcessing
             End If
         End If
 
-        ' Once any field has been written, ", " is appended at each later field position. No
+        ' Once any field has been written, ", " is appended before each later non-empty field. No
         ' separator follows Email.
-        If flagfillper Then
+        If flagfillper AndAlso cc.Zone.Trim() <> "-" Then
             str = str + ", "
         End If
 
@@ -67,7 +67,7 @@ Public Class StringProcessing
             End If
         End If
 
-        If flagfillper Then
+        If flagfillper AndAlso cc.City.Trim() <> "" Then
             str = str + ", "
         End If
 
@@ -78,7 +78,7 @@ Public Class StringProcessing
             End If
         End If
 
-        If flagfillper Then
+        If flagfillper AndAlso cc.Zip.Trim() <> "-" Then
             str = str + ", "
         End If
 
@@ -89,7 +89,7 @@ Public Class StringProcessing
             End If
         End If
 
-        If flagfillper Then
+        If flagfillper AndAlso cc.Address.Trim() <> "" Then
             str = str + ", "
         End If
 
@@ -100,7 +100,7 @@ Public Class StringProcessing
             End If
         End If
 
-        If flagfillper Then
+        If flagfillper AndAlso cc.Phone.Trim() <> "-" Then
             str = str + ", "
         End If
 
@@ -111,7 +111,7 @@ Public Class StringProcessing
             End If
         End If
 
-        If flagfillper Then
+        If flagfillper AndAlso cc.Email.Trim() <> "" Then
             str = str + ", "
         End If
 
@@ -133,6 +133,6 @@ Public Class StringProcessing
         ' Characters with no windows-1251 form are replaced by the encoding fallback here, so text
         ' can be lost.
         Dim bytesDst As Byte() = System.Text.Encoding.Convert(encodingSrc, encodingDst, bytesSrc, 0, bytesSrc.Length)
-        Return encodingSrc.GetString(bytesDst, 0, bytesDst.Length)
+        Return encodingDst.GetString(bytesDst, 0, bytesDst.Length)
     End Function
 End Class
