@@ -150,11 +150,11 @@ Namespace Helpers
 			Dim result As String = expr
 
 			For Each param As KeyValuePair(Of String, String) In dict
-				' Repeats until the key no longer occurs in the result. Keys are handled in
+				' Replaces each occurrence of the key once. Keys are handled in
 				' dictionary enumeration order.
-				While result.Contains(param.Key)
+				If result.Contains(param.Key) Then
 					result = result.Replace(param.Key, param.Value)
-				End While
+				End If
 			Next
 			Return result
 		End Function
@@ -214,9 +214,9 @@ Namespace Helpers
 #End Region
 
 		Public Shared Function IsValidEmail(ByVal strEmail As String) As Boolean
-			' The pattern is not anchored, so a match anywhere in the string returns True. A null
+			' The pattern is anchored, so the whole string must match to return True. A null
 			' argument makes IsMatch throw.
-			Dim validMail As New System.Text.RegularExpressions.Regex("\w+([-+.']\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*", System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline)
+			Dim validMail As New System.Text.RegularExpressions.Regex("^\w+([-+.']\w+)*@\w+([-.]\w+)*\.\w+([-.]\w+)*\z", System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline)
 			Return validMail.IsMatch(strEmail)
 		End Function
 	End Class
