@@ -16,7 +16,9 @@ Public Class LogoImageHandler
         If fi.Exists Then
             Dim s As String
             Dim dot As Integer = fileName.LastIndexOf("."c)
-            ' On a clash, the unpadded hour, minute and second go before the last dot, so logo.png
+            If dot < 0 Then dot = fileName.Length
+            ' On a clash, the unpadded hour, minute and second go before the last dot (or at the end
+            ' when there is none), so logo.png
             ' at 9:05:07 becomes logo957.png.
             s = fileName.Insert(dot, DateTime.Now.Hour.ToString & DateTime.Now.Minute.ToString & DateTime.Now.Second.ToString)
             fileName = s
