@@ -57,13 +57,6 @@ Public Class MainPageImage
                 Throw New ArgumentException("Invalid file name.", "fileName")
             End If
 
-            Settings.MainPageImageName = fileName
-
-            If IsInImageFolder(ImageFileName) AndAlso System.IO.File.Exists(Core.FilePath.Images.GetImageProductPathAbsolut + ImageFileName) Then
-
-                System.IO.File.Delete(Core.FilePath.Images.GetImageProductPathAbsolut + ImageFileName)
-            End If
-
             Dim byt As Byte() = New Byte(CInt(fs.Length - 1)) {}
             fs.Read(byt, 0, CInt(fs.Length))
             Using writer As New System.IO.FileStream(Core.FilePath.Images.GetImageProductPathAbsolut + fileName, System.IO.FileMode.Create)
@@ -72,9 +65,17 @@ Public Class MainPageImage
 
             End Using
 
+            Settings.MainPageImageName = fileName
+
+            If Not String.Equals(ImageFileName, fileName, StringComparison.OrdinalIgnoreCase) AndAlso IsInImageFolder(ImageFileName) AndAlso System.IO.File.Exists(Core.FilePath.Images.GetImageProductPathAbsolut + ImageFileName) Then
+
+                System.IO.File.Delete(Core.FilePath.Images.GetImageProductPathAbsolut + ImageFileName)
+            End If
+
             Me._ImageFileName = fileName
         Catch ex As Exception
             Core.Debug.LogError(ex, fileName)
+            Throw
         End Try
     End Sub
 
