@@ -22,8 +22,9 @@ Public Class MembershipService
                 End With
             End Using
         Catch ex As Exception
-            ' Errors are only logged, so a failed query reports the login as free.
+            ' Errors are logged and passed on, so a failed query never reports the login as free.
             Core.Debug.LogError(ex, strUserLogin)
+            Throw
         End Try
 
         Return result
@@ -43,8 +44,9 @@ Public Class MembershipService
                 End With
             End Using
         Catch ex As Exception
-            ' Errors are only logged; the caller cannot tell whether the password changed.
+            ' Errors are logged and passed on, so the caller knows the password did not change.
             Core.Debug.LogError(ex, id)
+            Throw
         End Try
     End Sub
 
