@@ -27,8 +27,8 @@ Namespace Modules.Payment
                 ' The form carries exactly one item with quantity 1. Shipping and tax are fixed at
                 ' zero, so the charged total equals FinalPaymentPrice.
                 .AppendFormat("<form name=""pay"" method=""POST"" action = ""https://checkout.google.com/api/checkout/v2/checkoutForm/Merchant/{0}"" accept-charset=""utf-8"">", MerchantID)
-                .AppendFormat("<input type=""hidden"" name=""item_name_1"" value=""{0}""/>", Param_Name)
-                .AppendFormat("<input type=""hidden"" name=""item_description_1"" value=""{0}""/>", Param_Description)
+                .AppendFormat("<input type=""hidden"" name=""item_name_1"" value=""{0}""/>", HttpUtility.HtmlEncode(Param_Name))
+                .AppendFormat("<input type=""hidden"" name=""item_description_1"" value=""{0}""/>", HttpUtility.HtmlEncode(Param_Description))
                 .AppendFormat("<input type=""hidden"" name=""item_quantity_1"" value=""1""/>")
                 .AppendFormat("<input type=""hidden"" name=""item_price_1"" value=""{0}""/>", FinalPaymentPrice)
                 .AppendFormat("<input type=""hidden"" name=""item_currency_1"" value=""USD""/>")
