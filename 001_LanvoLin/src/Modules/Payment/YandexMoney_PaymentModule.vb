@@ -53,7 +53,11 @@ Public Class YandexMoney_PaymentModule
         Get
             ' The rate is a divisor. For example, 1234.567 / 2 = 617.2835 rounds to 617.28.
             ' Math.Round defaults to banker's rounding at exact midpoints.
-            Return PrepareFinalStringPaymentSum(Math.Round(Param_PriceInBaseCurrency / Me.CurrencyRate, 2))
+            Dim rate As Double = Me.CurrencyRate
+            If rate = 0 Then
+                Throw New System.InvalidOperationException("The currency rate setting is empty or zero.")
+            End If
+            Return PrepareFinalStringPaymentSum(Math.Round(Param_PriceInBaseCurrency / rate, 2))
         End Get
     End Property
 
