@@ -19,23 +19,26 @@ Public Class ProductCounter_original
         Dim r As New CategoryOffers
         Dim cn As New SqlConnection(LanvoLin.Connection.GetConnectionString)
         cn.Open()
-        Dim cm As New SqlCommand
-        With cm
-            .Connection = cn
-            .CommandText = "[Catalog].[sp_GetProductCountInCategory]"
-            .CommandType = CommandType.StoredProcedure
+        Try
+            Dim cm As New SqlCommand
+            With cm
+                .Connection = cn
+                .CommandText = "[Catalog].[sp_GetProductCountInCategory]"
+                .CommandType = CommandType.StoredProcedure
 
-            .Parameters.Clear()
-            .Parameters.AddWithValue("@CategoryID", CategoryID)
-            .Parameters.AddWithValue("@OfferType", "Продажа")
-            r.Sale = CInt(.ExecuteScalar)
+                .Parameters.Clear()
+                .Parameters.AddWithValue("@CategoryID", CategoryID)
+                .Parameters.AddWithValue("@OfferType", "Продажа")
+                r.Sale = CInt(.ExecuteScalar)
 
-            .Parameters.Clear()
-            .Parameters.AddWithValue("@CategoryID", CategoryID)
-            .Parameters.AddWithValue("@OfferType", "Аренда")
-            r.Rent = CInt(.ExecuteScalar)
-        End With
-        cn.Close()
+                .Parameters.Clear()
+                .Parameters.AddWithValue("@CategoryID", CategoryID)
+                .Parameters.AddWithValue("@OfferType", "Аренда")
+                r.Rent = CInt(.ExecuteScalar)
+            End With
+        Finally
+            cn.Close()
+        End Try
         Return r
     End Function
 
@@ -48,19 +51,23 @@ Public Class ProductCounter_original
     Private Sub GetCategoryParentIDs(ByVal CategoryID As String)
         Dim cn As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString)
         cn.Open()
-        Dim cm As New SqlCommand
-        With cm
-            .Connection = cn
-            .CommandText = "SELECT ID FROM Catalog.Category WHERE ParentCategory = @ParentCategory"
-            .Parameters.AddWithValue("@ParentCategory", CategoryID)
-            Dim dr As SqlDataReader = .ExecuteReader
-            While dr.Read
-                categoryIDs.Add(CStr(dr("ID")))
-                GetCategoryParentIDs(CStr(dr("ID")))
-            End While
-            dr.Close()
-        End With
-        cn.Close()
+        Try
+            Dim cm As New SqlCommand
+            With cm
+                .Connection = cn
+                .CommandText = "SELECT ID FROM Catalog.Category WHERE ParentCategory = @ParentCategory"
+                .Parameters.AddWithValue("@ParentCategory", CategoryID)
+                Using dr As SqlDataReader = .ExecuteReader
+                    While dr.Read
+                        categoryIDs.Add(CStr(dr("ID")))
+                        GetCategoryParentIDs(CStr(dr("ID")))
+                    End While
+                    dr.Close()
+                End Using
+            End With
+        Finally
+            cn.Close()
+        End Try
     End Sub
     Private Sub UpdateCategory(ByVal CategoryID As String, ByVal ProductCount As Integer)
         Dim cn As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString)
