@@ -15,17 +15,21 @@ Public Class SQLDataCustomize
 
         Dim myCommand As New SqlClient.SqlCommand
         Dim resDB As String
-        With myCommand
-            .Connection = myConnection
-            .CommandText = "[Catalog].[sp_GetRepairDescription]"
-            .CommandType = CommandType.StoredProcedure
+        Try
+            With myCommand
+                .Connection = myConnection
+                .CommandText = "[Catalog].[sp_GetRepairDescription]"
+                .CommandType = CommandType.StoredProcedure
 
-            .Parameters.AddWithValue("@ProductID", ProductID)
-            ' ExecuteScalar yields the first column of the first row, or Nothing when the
-            ' procedure returns no rows; CStr keeps Nothing as Nothing.
-            resDB = CStr(.ExecuteScalar)
-        End With
-        myConnection.Close()
+                .Parameters.AddWithValue("@ProductID", ProductID)
+                ' ExecuteScalar yields the first column of the first row, or Nothing when the
+                ' procedure returns no rows; CStr keeps Nothing as Nothing.
+                Dim scalar As Object = .ExecuteScalar
+                If Not IsDBNull(scalar) Then resDB = CStr(scalar)
+            End With
+        Finally
+            myConnection.Close()
+        End Try
         ' No row maps to an empty string, so callers never receive Nothing.
         If resDB Is Nothing Then
             GetRepairDescription = ""
@@ -40,15 +44,19 @@ Public Class SQLDataCustomize
 
         Dim myCommand As New SqlClient.SqlCommand
         Dim resDB As String
-        With myCommand
-            .Connection = myConnection
-            .CommandText = "[Catalog].[sp_GetLocationMap]"
-            .CommandType = CommandType.StoredProcedure
+        Try
+            With myCommand
+                .Connection = myConnection
+                .CommandText = "[Catalog].[sp_GetLocationMap]"
+                .CommandType = CommandType.StoredProcedure
 
-            .Parameters.AddWithValue("@ProductID", ProductID)
-            resDB = CStr(.ExecuteScalar)
-        End With
-        myConnection.Close()
+                .Parameters.AddWithValue("@ProductID", ProductID)
+                Dim scalar As Object = .ExecuteScalar
+                If Not IsDBNull(scalar) Then resDB = CStr(scalar)
+            End With
+        Finally
+            myConnection.Close()
+        End Try
         If resDB Is Nothing Then
             GetLocationMap = ""
         Else
@@ -62,15 +70,18 @@ Public Class SQLDataCustomize
 
         Dim myCommand As New SqlClient.SqlCommand
         Dim resDB As String
-        With myCommand
-            .Connection = myConnection
-            .CommandText = "[Catalog].[sp_GetPanoramPhotosCount]"
-            .CommandType = CommandType.StoredProcedure
+        Try
+            With myCommand
+                .Connection = myConnection
+                .CommandText = "[Catalog].[sp_GetPanoramPhotosCount]"
+                .CommandType = CommandType.StoredProcedure
 
-            .Parameters.AddWithValue("@ProductID", ProductID)
-            resDB = CStr(.ExecuteScalar)
-        End With
-        myConnection.Close()
+                .Parameters.AddWithValue("@ProductID", ProductID)
+                resDB = CStr(.ExecuteScalar)
+            End With
+        Finally
+            myConnection.Close()
+        End Try
         ' No row counts as zero panoramic photos.
         If resDB Is Nothing Then
             GetPanoramPhotosCount = 0
