@@ -349,13 +349,14 @@ Public Class SQLDataAccess
         Try
 
             ' SqlConnection accepts a new ConnectionString only while it is closed.
-            If useNonPooledConnection = True Then
+            If useNonPooledConnection = True AndAlso m_cn.State = ConnectionState.Closed Then
                 m_cn.ConnectionString = m_strSqlNonPooledConnection
             End If
             ' Open() on an already open connection throws, so an open connection is left as is.
             If m_cn.State <> ConnectionState.Open Then
                 m_cn.Open()
             End If
+            m_CurrentConnectionOpenTryNumberInt = 0
         Catch ex As Exception
             If m_enableExecuteLog = True Then
                 Log(String.Format("Err = '{0}')", ex.Message), "cnOpen")
@@ -432,6 +433,7 @@ Public Class SQLDataAccess
         Dim reader As SqlDataReader
         m_cmd.CommandText = cmdText
         m_cmd.CommandType = cmdType
+        If m_useTransaction Then m_cmd.Transaction = m_tran
         Try
             reader = m_cmd.ExecuteReader()
         Catch ex As Exception
@@ -442,10 +444,11 @@ Public Class SQLDataAccess
                 reader = ExecuteReaderFull(cmdText, cmdType, False)
             Else
                 LogError(ex)
+                m_CurrentExecuteTryNumberInt = 0
                 Throw ex
             End If
         End Try
-        ' Only the outermost call resets the counter, and only after a successful attempt.
+        ' After a success only the outermost call resets the counter; a final failure resets it before throwing.
         If resetNumTries = True Then
             m_CurrentExecuteTryNumberInt = 0
         End If
@@ -460,6 +463,7 @@ Public Class SQLDataAccess
     Public Function ExecuteReader() As IDataReader
 
         ' Runs the shared command as set up through CommandText, CommandType and Parameters.
+        If m_useTransaction Then m_cmd.Transaction = m_tran
         Return ExecuteReaderFull(m_cmd, True)
     End Function
 
@@ -494,6 +498,7 @@ Public Class SQLDataAccess
                 reader = CType(ExecuteReaderFull(cmd, False), SqlDataReader)
             Else
                 LogError(ex)
+                m_CurrentExecuteTryNumberInt = 0
                 Throw ex
             End If
         End Try
@@ -537,6 +542,7 @@ Public Class SQLDataAccess
                 objValue = ExecuteSeparateScalarFull(cmdText, cmdType, False)
             Else
                 LogError(ex)
+                m_CurrentExecuteTryNumberInt = 0
                 Throw ex
             End If
         End Try
@@ -560,6 +566,7 @@ Public Class SQLDataAccess
         ' Overwrites the shared command's text and type; parameters already on it are still sent.
         m_cmd.CommandText = cmdText
         m_cmd.CommandType = cmdType
+        If m_useTransaction Then m_cmd.Transaction = m_tran
         Try
             objValue = m_cmd.ExecuteScalar()
         Catch ex As Exception 'Just retry connection to the database for some errors
@@ -568,6 +575,7 @@ Public Class SQLDataAccess
                 objValue = ExecuteScalarFull(cmdText, cmdType, False)
             Else
                 LogError(ex)
+                m_CurrentExecuteTryNumberInt = 0
                 Throw ex
             End If
         End Try
@@ -606,6 +614,7 @@ Public Class SQLDataAccess
                 objValue = ExecuteScalarFull(False)
             Else
                 LogError(ex)
+                m_CurrentExecuteTryNumberInt = 0
                 Throw ex
             End If
         End Try
@@ -666,6 +675,7 @@ Public Class SQLDataAccess
                 cnt = DoExecuteNonQuery(command, False)
             Else
                 LogError(ex)
+                m_CurrentExecuteTryNumberInt = 0
                 Throw ex
             End If
         End Try
