@@ -11,48 +11,49 @@ Public Class SendMail
 
     Private Shared Function SendMailThread(ByVal strTo As String, ByVal strSubject As String, ByVal strText As String, ByVal IsBodyHtml As Boolean, ByVal smtpServer As String, ByVal login As String, ByVal password As String, ByVal port As Integer, ByVal emailFrom As String) As Boolean
         Try
-            Dim client As New SmtpClient(smtpServer)
-            client.UseDefaultCredentials = False
-            client.Credentials = New System.Net.NetworkCredential(login, password)
-            client.DeliveryMethod = SmtpDeliveryMethod.Network
-            client.Port = port
+            Using client As New SmtpClient(smtpServer)
+                client.UseDefaultCredentials = False
+                client.Credentials = New System.Net.NetworkCredential(login, password)
+                client.DeliveryMethod = SmtpDeliveryMethod.Network
+                client.Port = port
 
-            Dim SendTo As String = ""
-            Dim strColl() As String = (strTo.Split(";"c))
-            For Each strRecipient As String In strColl
-                strRecipient = strRecipient.Trim()
-                If strRecipient IsNot Nothing AndAlso Not String.IsNullOrEmpty(strRecipient) Then
-                    SendTo &= strRecipient & "; "
+                Dim SendTo As String = ""
+                Dim strColl() As String = (strTo.Split(";"c))
+                For Each strRecipient As String In strColl
+                    strRecipient = strRecipient.Trim()
+                    If strRecipient IsNot Nothing AndAlso Not String.IsNullOrEmpty(strRecipient) Then
+                        SendTo &= strRecipient & "; "
 
-                    If Helpers.Helper.IsValidEmail(strRecipient) Then
-                        Using message As New MailMessage(emailFrom, strRecipient, strSubject, strText)
+                        If Helpers.Helper.IsValidEmail(strRecipient) Then
+                            Using message As New MailMessage(emailFrom, strRecipient, strSubject, strText)
+                                message.IsBodyHtml = IsBodyHtml
+
+                                client.Send(message)
+                            End Using
+                        End If
+                    End If
+                Next
+
+                SendTo = SendTo.TrimEnd(" "c, ";"c)
+
+                Try
+                    Dim Settings As New AppSettingsReader()
+                    Dim DebugSRC As String = CType(Settings.GetValue("MailDebug", GetType(String)), String)
+
+                    If (DebugSRC.Trim() <> "") Then
+                        strText &= String.Format("<br/><br/>[Base adress: {0}] <br/> [Send to: {1}]", strTo, SendTo)
+                        Using message As New MailMessage(emailFrom, "maildebug@shop.example", String.Format("SiteDebug [{0}]: {1}", DebugSRC, strSubject), strText)
                             message.IsBodyHtml = IsBodyHtml
 
                             client.Send(message)
                         End Using
                     End If
-                End If
-            Next
-
-            SendTo.TrimEnd()
-
-            Try
-                Dim Settings As New AppSettingsReader()
-                Dim DebugSRC As String = CType(Settings.GetValue("MailDebug", GetType(String)), String)
-
-                If (DebugSRC.Trim() <> "") Then
-                    strText &= String.Format("<br/><br/>[Base adress: {0}] <br/> [Send to: {1}]", strTo, SendTo)
-                    Using message As New MailMessage(emailFrom, "maildebug@shop.example", String.Format("SiteDebug [{0}]: {1}", DebugSRC, strSubject), strText)
-                        message.IsBodyHtml = IsBodyHtml
-
-                        client.Send(message)
-                    End Using
-                End If
 
 
-            Catch ex As Exception
+                Catch ex As Exception
 
-            End Try
+                End Try
+            End Using
 
         Catch exSend As Exception
             Core.Debug.EnableMailNotification(Core.Debug.LogErrorType.Error404) = False
@@ -100,25 +101,25 @@ Public Class SendMail
         Dim MailBody As String = ""
 
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.MessageAboutEdo)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.MessageAboutEdo)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#MESSAGETEXT#", clsParam.MessageText)
             MailBody = MailBody.Replace("#NAME#", clsParam.Name)
         Catch exc As Exception
@@ -131,25 +132,25 @@ Public Class SendMail
         Dim MailBody As String = ""
 
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.Registration)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.Registration)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#FIRSTNAME#", clsParam.FirstName)
             MailBody = MailBody.Replace("#LASTNAME#", clsParam.LastName)
             MailBody = MailBody.Replace("#REGDATE#", clsParam.RegDate)
@@ -166,25 +167,25 @@ Public Class SendMail
         Dim MailBody As String = ""
 
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.ChangePassword)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.ChangePassword)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#LOGIN#", clsParam.Login)
             MailBody = MailBody.Replace("#RECOVERYCODE#", clsParam.RecoveryCode)
             MailBody = MailBody.Replace("#LINK#", clsParam.Link)
@@ -197,25 +198,25 @@ Public Class SendMail
         Dim MailBody As String = ""
 
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.NewOrder)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.NewOrder)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#CUSTOMERCONTACTS#", clsParam.CustomerContacts)
             MailBody = MailBody.Replace("#SHIPPINGMETHOD#", clsParam.ShippingMethod)
             MailBody = MailBody.Replace("#PAYMENTTYPE#", clsParam.PaymentType)
@@ -233,25 +234,25 @@ Public Class SendMail
     Public Shared Function BuildMail(ByVal clsParam As clsMailParam_OnChangeOrderStatus) As String
         Dim MailBody As String = ""
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.OrderStatus)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.OrderStatus)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#ORDERID#", clsParam.OrderID)
             MailBody = MailBody.Replace("#ORDERSTATUS#", clsParam.OrderStatus)
 
@@ -263,25 +264,25 @@ Public Class SendMail
     Public Shared Function BuildMail(ByVal clsParam As clsMailParam_OnSubscribeActivate) As String
         Dim MailBody As String = ""
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.ConfirmBoundEmail)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.ConfirmBoundEmail)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#LINK#", clsParam.Link)
         Catch exc As Exception
             Debug.LogError(exc, clsParam)
@@ -291,25 +292,25 @@ Public Class SendMail
     Public Shared Function BuildMail(ByVal clsParam As clsMailParam_OnSubscribeDeactivate) As String
         Dim MailBody As String = ""
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.ConfirmUnboundEmail)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.ConfirmUnboundEmail)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#LINK#", clsParam.Link)
         Catch exc As Exception
             Debug.LogError(exc, clsParam)
@@ -360,28 +361,28 @@ Public Class SendMail
     Public Shared Function BuildMail(ByVal clsParam As clsMailParam_OnSendFriend) As String
         Dim MailBody As String = ""
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.FromFriend)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.FromFriend)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
-            MailBody = MailBody.Replace("#FROM#", clsParam.From)
+            End Using
+            MailBody = MailBody.Replace("#FROM#", HtmlText(clsParam.From))
             MailBody = MailBody.Replace("#URL#", clsParam.Url)
-            MailBody = MailBody.Replace("#TO#", clsParam.To)
+            MailBody = MailBody.Replace("#TO#", HtmlText(clsParam.To))
         Catch exc As Exception
             Debug.LogError(exc, clsParam)
         End Try
@@ -390,25 +391,25 @@ Public Class SendMail
     Public Shared Function BuildMail(ByVal clsParam As clsMailParam_OnProductDiscuss) As String
         Dim MailBody As String = ""
         Try
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.Discuss)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.Discuss)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#PRODUCTNAME#", clsParam.ProductName)
             MailBody = MailBody.Replace("#PRODUCTLINK#", clsParam.ProductLink)
             MailBody = MailBody.Replace("#SKU#", clsParam.SKU)
@@ -426,25 +427,25 @@ Public Class SendMail
 
         Try
 
-            Dim Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Connection.Open()
-            Dim Command As New SqlClient.SqlCommand
+            Using Connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Connection.Open()
+                Dim Command As New SqlClient.SqlCommand
 
-            With Command
-                .Connection = Connection
-                .CommandText = "[Settings].[sp_GetMailFormatByID]"
-                .CommandType = CommandType.StoredProcedure
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.QuestionAboutProduct)
+                With Command
+                    .Connection = Connection
+                    .CommandText = "[Settings].[sp_GetMailFormatByID]"
+                    .CommandType = CommandType.StoredProcedure
+                    .Parameters.Clear()
+                    .Parameters.AddWithValue("@FormatType", MailFormatTypeEnum.QuestionAboutProduct)
 
-                If Not (.ExecuteScalar() Is DBNull.Value) Then
-                    MailBody = CType(.ExecuteScalar(), String)
-                Else
-                    MailBody = ""
-                End If
-            End With
+                    If Not (.ExecuteScalar() Is DBNull.Value) Then
+                        MailBody = CType(.ExecuteScalar(), String)
+                    Else
+                        MailBody = ""
+                    End If
+                End With
 
-            Connection.Close()
+            End Using
             MailBody = MailBody.Replace("#AUTHOR#", HtmlText(clsParam.Author))
             MailBody = MailBody.Replace("#DATE#", clsParam.DateString)
             MailBody = MailBody.Replace("#TEXT#", HtmlText(clsParam.Text))
