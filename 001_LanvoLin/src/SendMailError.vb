@@ -38,10 +38,13 @@ Public Class SendMailError
             "<br />" & _
             "<b>Params:</b><br />"
             For m = 0 To request.Params.Count - 1
-                st &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & request.Params.Keys(m) & ":</b> """ & request.Params(m) & """<br />"
+                Dim paramKey As String = request.Params.Keys(m)
+                Dim paramValue As String = request.Params(m)
+                If paramKey IsNot Nothing AndAlso (paramKey.IndexOf("password", StringComparison.OrdinalIgnoreCase) >= 0 OrElse request.Cookies.Get(paramKey) IsNot Nothing OrElse paramKey = "HTTP_COOKIE" OrElse paramKey = "ALL_HTTP" OrElse paramKey = "ALL_RAW") Then paramValue = "*****"
+                st &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & HttpUtility.HtmlEncode(paramKey) & ":</b> """ & HttpUtility.HtmlEncode(paramValue) & """<br />"
             Next
             st &= "<br /><br /><b>User:</b><br />" & _
-            "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>UserAgent:</b> """ & request.UserAgent & """<br />" & _
+            "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>UserAgent:</b> """ & HttpUtility.HtmlEncode(request.UserAgent) & """<br />" & _
             "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>UserHostAddress:</b> """ & request.UserHostAddress & """<br />" & _
             "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>UserHostName:</b> """ & request.UserHostName & """<br />" & _
             "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>UserLanguages:</b> <br />"
@@ -117,16 +120,19 @@ Public Class SendMailError
                 'Обьявляем MailMessage
                 Dim MsgMail As MailMessage
                 'Обьявляем SmtpClient
-                Dim SMTP As New SmtpClient(sessionPage("supportSMTPServer"))
-                SMTP.UseDefaultCredentials = False
-                SMTP.Credentials = New System.Net.NetworkCredential(CStr(sessionPage("supportLogin")), CStr(sessionPage("supportPassword")))
+                Using SMTP As New SmtpClient(sessionPage("supportSMTPServer"))
+                    SMTP.UseDefaultCredentials = False
+                    SMTP.Credentials = New System.Net.NetworkCredential(CStr(sessionPage("supportLogin")), CStr(sessionPage("supportPassword")))
 
-                SMTP.DeliveryMethod = SmtpDeliveryMethod.Network
+                    SMTP.DeliveryMethod = SmtpDeliveryMethod.Network
 
-                'Обьявляем отправщика,получателя,тему
-                MsgMail = New MailMessage(sessionPage("supportEmail"), StrTo, "Ошибка на сайте " & sessionPage("ShopURL"), st)
-                MsgMail.IsBodyHtml = True
-                SMTP.Send(MsgMail)
+                    'Обьявляем отправщика,получателя,тему
+                    MsgMail = New MailMessage(sessionPage("supportEmail"), StrTo, "Ошибка на сайте " & sessionPage("ShopURL"), st)
+                    Using MsgMail
+                        MsgMail.IsBodyHtml = True
+                        SMTP.Send(MsgMail)
+                    End Using
+                End Using
             Catch ex0 As Exception
             End Try
         Catch ex1 As Exception
