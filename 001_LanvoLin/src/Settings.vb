@@ -93,7 +93,7 @@ Public Class Settings
             Return SettingProvider.GetSqlSettingValue("QRUserID")
         Catch ex As Exception
             Debug.LogError(ex, {"Problem with QRUserID"})
-            Return True
+            Return ""
         End Try
     End Function
 
