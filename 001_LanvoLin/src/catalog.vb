@@ -430,14 +430,14 @@ Public Class Catalog
             Get
                 If Me._subItems Is Nothing Then
                     Me._subItems = New Dictionary(Of String, Catalog.CatalogItem)()
-                    Dim subCategories = Catalog.GetSubCategories(Me.ID)
+                    Dim subCategories = If(Catalog.GetSubCategories(Me.ID), New Catalog.Category() {})
                     For Each subCategory In subCategories
                         ' A category listed as its own child is left out.
                         If subCategory.ID <> Me.ID Then
                             Me._subItems.Add(subCategory.ID, subCategory)
                         End If
                     Next
-                    Dim subProducts = Catalog.GetSubProducts(Me.ID)
+                    Dim subProducts = If(Catalog.GetSubProducts(Me.ID), New Catalog.Product() {})
                     For Each subProduct In subProducts
                         Me._subItems.Add(subProduct.ID, subProduct)
                     Next
