@@ -122,6 +122,7 @@ Partial Class Admin_Country
         Catch exp As Exception
             msgErr(exp.Message)
             LanvoLin.Core.Debug.LogError(exp, sender, e)
+            e.Cancel = True
             Return
         End Try
 
@@ -381,6 +382,8 @@ Partial Class Admin_Country
                     End With
                 Catch exp As Exception
                     connection.Close()
+                    msgErr(exp.Message)
+                    LanvoLin.Core.Debug.LogError(exp, sender, e)
                 End Try
             End If
 
