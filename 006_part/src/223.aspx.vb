@@ -48,6 +48,8 @@ Partial Class linkactivate
                     Debug.LogError(ex, sender, e)
                     labelEnabelActivate.ForeColor = Drawing.Color.Red
                     labelEnabelActivate.Text = Resources.Resource.Client_LinkActivate_LinkNotDeleted
+                Finally
+                    If ((Not connection Is Nothing) AndAlso (connection.State = ConnectionState.Open)) Then connection.Close()
                 End Try
             Else
                 Try
@@ -69,13 +71,13 @@ Partial Class linkactivate
                         .Parameters.AddWithValue("ActivateCode", Request.Item("ActivateCode"))
                         .Connection.Open()
                         myReader = .ExecuteReader
-                        myReader.Read()
+                        Dim hasRow As Boolean = myReader.Read()
 
                         ' Mail is prepared only for a stored, non-empty code whose DateActivate is
                         ' still null. The row is read before sp_activateLink runs, so it shows the
                         ' state from before this request.
-                        If (Not (myReader.Item("ActivateCode") Is System.DBNull.Value)) AndAlso _
-                         (myReader.Item("ActivateCode") <> "") And _
+                        If hasRow AndAlso (Not (myReader.Item("ActivateCode") Is System.DBNull.Value)) AndAlso _
+                         (myReader.Item("ActivateCode") <> "") AndAlso _
                          (myReader.Item("DateActivate") Is System.DBNull.Value) Then
                             readyForSendMail = True
                             readyURLSite = CType(myReader.Item("URLSite"), System.String)
@@ -126,7 +128,7 @@ Partial Class linkactivate
                                         ' characters. The inner Catch then reports activation
                                         ' without a message.
                                         controlString = (Session("ShopURL").ToString().Substring(0, 7))
-                                        If (controlString = "http://") Or (controlString = "http:\\") Then
+                                        If (controlString = "http://") Or (controlString = "http:\\") Or (controlString = "https:/") Or (controlString = "https:\") Then
                                             leftPartOfAddress = ""
                                         Else
                                             leftPartOfAddress = "http://"
