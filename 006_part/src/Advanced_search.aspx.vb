@@ -292,7 +292,8 @@ Public Partial Class Default2
             ViewState.Add("TotalProductsInCategory", 0)
 
             If Not System.String.IsNullOrEmpty(Page.Request("Page")) Then
-                Dim currentPage As Integer = Integer.Parse(Request("Page"))
+                Dim currentPage As Integer
+                If Not Integer.TryParse(Request("Page"), currentPage) Then currentPage = 1
                 ' Turns a page number into the first row number, e.g. page 3 at 20 per page gives
                 ' row 41.
                 ViewState.Item("CurrenctProductNumber") = ((currentPage - 1) * Session("ProductsPerPage")) + 1
@@ -312,7 +313,9 @@ Public Partial Class Default2
             End If
 
             If Not System.String.IsNullOrEmpty(Page.Request("CategoryID")) Then
-                ddlCategory.SelectedValue = Page.Request("CategoryID")
+                If ddlCategory.Items.FindByValue(Page.Request("CategoryID")) IsNot Nothing Then
+                    ddlCategory.SelectedValue = Page.Request("CategoryID")
+                End If
                 needSearch = True
             End If
 
@@ -378,6 +381,18 @@ Public Partial Class Default2
     End Sub
 
     ''' <summary>
+    ''' Spaces are removed, the last dot or comma is the decimal separator and any other is a
+    ''' group separator, e.g. "1 234,50" and "1,234.50" both give 1234.50. Throws when no
+    ''' number is left.
+    ''' </summary>
+    Private Shared Function ParsePrice(ByVal text As String) As Decimal
+        Dim priceText As String = text.Replace(" ", String.Empty)
+        Dim sepIndex As Integer = Math.Max(priceText.LastIndexOf("."c), priceText.LastIndexOf(","c))
+        If sepIndex >= 0 Then priceText = priceText.Substring(0, sepIndex).Replace(".", String.Empty).Replace(",", String.Empty) & "." & priceText.Substring(sepIndex + 1)
+        Return Decimal.Parse(priceText, System.Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
     ''' The search is not run here. The filters go into the query string and the page reloads with
     ''' them, so Page_Load performs the search and the URL can be bookmarked.
     ''' </summary>
@@ -399,9 +414,7 @@ Public Partial Class Default2
         Dim exepprice As Decimal = -1
         If Not System.String.IsNullOrEmpty(txtPriceFrom.Text) Then
             Try
-                ' Spaces are removed and commas turned into dots before parsing, e.g. "1 234,50"
-                ' becomes "1234.50".
-                exepprice = Decimal.Parse(txtPriceFrom.Text.Replace(" ", String.Empty).Replace(","c, "."c))
+                exepprice = ParsePrice(txtPriceFrom.Text)
             Catch ex As Exception
             End Try
             If Not (exepprice = -1) Then
@@ -414,7 +427,7 @@ Public Partial Class Default2
         If Not System.String.IsNullOrEmpty(txtPriceTo.Text) Then
             Dim exepricet As Decimal = -1
             Try
-                exepricet = Decimal.Parse(txtPriceTo.Text.Replace(" ", String.Empty).Replace(","c, "."c))
+                exepricet = ParsePrice(txtPriceTo.Text)
             Catch ex As Exception
             End Try
             If Not (exepricet = -1) Then
