@@ -29,31 +29,32 @@ Partial Class DeleteMessage
     Protected Sub DelMessage(ByVal MessID As String)
         lblInfo.Visible = False
         Try
-            Dim myConnection As New SqlConnection(LanvoLin.Connection.GetConnectionString())
-            Dim myCommand As New SqlCommand
-            With myCommand
+            Using myConnection As New SqlConnection(LanvoLin.Connection.GetConnectionString())
+                Dim myCommand As New SqlCommand
+                With myCommand
 
-                .Connection = myConnection
-                myConnection.Open()
+                    .Connection = myConnection
+                    myConnection.Open()
 
-                .CommandType = CommandType.StoredProcedure
-                .CommandText = "[Catalog].[sp_GetCOUNTProductMessageByID]"
-                .Parameters.Clear()
-                .Parameters.AddWithValue("@IDCode", MessID)
-                If .ExecuteScalar() >= 1 Then
                     .CommandType = CommandType.StoredProcedure
-                    .CommandText = "[Catalog].[sp_DeleteProductDiscussionByCodeID]"
+                    .CommandText = "[Catalog].[sp_GetCOUNTProductMessageByID]"
                     .Parameters.Clear()
                     .Parameters.AddWithValue("@IDCode", MessID)
-                    .ExecuteNonQuery()
-                    lblInfo.Visible = True
-                    lblInfo.Text = Resources.Resource.Client_DeleteMessage_DeleteSuccess
-                Else
-                    lblInfo.Visible = True
-                    lblInfo.Text = Resources.Resource.Client_DeleteMessage_DeleteFaild
-                End If
-                myConnection.Close()
-            End With
+                    If .ExecuteScalar() >= 1 Then
+                        .CommandType = CommandType.StoredProcedure
+                        .CommandText = "[Catalog].[sp_DeleteProductDiscussionByCodeID]"
+                        .Parameters.Clear()
+                        .Parameters.AddWithValue("@IDCode", MessID)
+                        .ExecuteNonQuery()
+                        lblInfo.Visible = True
+                        lblInfo.Text = Resources.Resource.Client_DeleteMessage_DeleteSuccess
+                    Else
+                        lblInfo.Visible = True
+                        lblInfo.Text = Resources.Resource.Client_DeleteMessage_DeleteFaild
+                    End If
+                    myConnection.Close()
+                End With
+            End Using
         Catch exc As Exception
             lblMessage.Visible = True
             lblMessage.Text = exc.Message & " at DelMessage"
