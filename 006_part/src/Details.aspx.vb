@@ -322,6 +322,7 @@ Partial Public Class Details
                             tmpFirstHeight = bmp.Height
                             tmpFirstWidth = bmp.Width
                         End If
+                        bmp.Dispose()
                     Else
                         bmp = Nothing
                         productPhotoIDRow.Height = 0
@@ -339,6 +340,7 @@ Partial Public Class Details
                     tabPhoto.Visible = False
                 End If
 
+                If Not IsPostBack Then DataList1.DataBind()
                 tabReviews.HeaderText = Resources.Resource.Client_Details_Reviews & " <span style='font-size: 11px;'>(" + DataList1.Items.Count.ToString + ")</span>"
                 tabPhoto.HeaderText = Resources.Resource.Client_Details_Photo & " <span style='font-size: 11px;'>(" + DataListPhotos.Items.Count.ToString + ")</span>"
 
@@ -512,6 +514,7 @@ Partial Public Class Details
                 RatioConn.Close()
                 msgErr(ex.Message + " at RatioBD")
                 LanvoLin.Core.Debug.LogError(ex, sender, e)
+                Return
             End Try
 
             ThaiRating.ReadOnly = True
@@ -547,81 +550,85 @@ Partial Public Class Details
         offerConn.Open()
         Dim offerCmd = New SqlCommand()
         Dim countAmount As Integer
-        With offerCmd
-            .Connection = offerConn
-            .CommandText = "[Catalog].[sp_GetProductOfferByID]"
-            .CommandType = CommandType.StoredProcedure
-            .Parameters.Clear()
-            .Parameters.AddWithValue("@ProductID", Request("ProductID"))
-            .Parameters.AddWithValue("@OfferListID", Session("OfferListID"))
-            Dim drAmount As SqlDataReader = .ExecuteReader()
-            Dim currendcyValue As Decimal
-            Do While drAmount.Read()
-                If CInt(drAmount("Amount")) = 0 Then
-                    lblAvailiableAmount.Text = Resources.Resource.Client_Details_NotAvailable
-                    pnlAmount.Visible = True
-                    btnAddToBasket.Visible = False
-                Else
-                    lblAvailiableAmount.Text = Resources.Resource.Client_Details_Available
-                    pnlAmount.Visible = True
-                End If
-                countAmount += 1
-                For Each row As Currency.CurrencyRow In Session("Currency")
-                    If row.CurrencyISO3 = Session("CurrentCurrency") Then
-                        currendcyValue = row.CurrencyValue
+        Dim drAmount As SqlDataReader = Nothing
+        Try
+            With offerCmd
+                .Connection = offerConn
+                .CommandText = "[Catalog].[sp_GetProductOfferByID]"
+                .CommandType = CommandType.StoredProcedure
+                .Parameters.Clear()
+                .Parameters.AddWithValue("@ProductID", Request("ProductID"))
+                .Parameters.AddWithValue("@OfferListID", Session("OfferListID"))
+                drAmount = .ExecuteReader()
+                Dim currendcyValue As Decimal
+                Do While drAmount.Read()
+                    If CInt(drAmount("Amount")) = 0 Then
+                        lblAvailiableAmount.Text = Resources.Resource.Client_Details_NotAvailable
+                        pnlAmount.Visible = True
+                        btnAddToBasket.Visible = False
+                    Else
+                        lblAvailiableAmount.Text = Resources.Resource.Client_Details_Available
+                        pnlAmount.Visible = True
                     End If
-                Next
-                lblPrice.Text = ""
-                lblOldPrice.Text = ""
-                If drAmount("Price") = 0 Then
-                    lblPrice.Text = Resources.Resource.Client_Catalog_ContactWithUs
-                    pnlNormalPrice.Visible = True
-                    pnlPriceWithDiscount.Visible = False
-                    btnAddToBasket.Visible = False
-                Else
-                    Dim price As Decimal = CType(drAmount("Price"), Decimal)
-                    Dim additionalPrice As Decimal = 0
-
-                    If customOpt.SelectedOptions IsNot Nothing Then
-
-                        For Each selOption In customOpt.SelectedOptions
-                            If selOption IsNot Nothing Then
-                                If selOption.PriceType = LanvoLin.Data.OptionPriceType.Absolute Then
-                                    additionalPrice = additionalPrice + selOption.PriceBC
-                                Else
-                                    additionalPrice = additionalPrice + (selOption.PriceBC * price) / 100
-                                End If
-                            End If
-                        Next
-                    End If
-
-                    If CType(drAmount("Discount"), Decimal) = 0 Then
-                        'Òîâàð áåç ñêèäêè
-                        lblPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(Session("GroupDiscount"), Decimal)))
+                    countAmount += 1
+                    For Each row As Currency.CurrencyRow In Session("Currency")
+                        If row.CurrencyISO3 = Session("CurrentCurrency") Then
+                            currendcyValue = row.CurrencyValue
+                        End If
+                    Next
+                    lblPrice.Text = ""
+                    lblOldPrice.Text = ""
+                    If drAmount("Price") = 0 Then
+                        lblPrice.Text = Resources.Resource.Client_Catalog_ContactWithUs
                         pnlNormalPrice.Visible = True
                         pnlPriceWithDiscount.Visible = False
+                        btnAddToBasket.Visible = False
                     Else
-                        'Òîâàð ñî ñêèäêîé
-                        lblOldPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(Session("GroupDiscount"), Decimal)))
-                        lblPriceWithDiscount.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(drAmount("Discount"), Decimal)))
-                        lblDiscount.Text = Resources.Resource.Client_Details_Discount & " " & drAmount("Discount") & "%"
-                        pnlNormalPrice.Visible = False
-                        pnlPriceWithDiscount.Visible = True
-                    End If
-                End If
-            Loop
-            drAmount.Close()
-            If countAmount = 0 Then
-                btnAddToBasket.Enabled = False
-                lblPrice.Text = catalog.GetStringPrice(0.0R)
-                pnlNormalPrice.Visible = True
-                pnlPriceWithDiscount.Visible = False
-            Else
-                pnlTxtAmount.Visible = True
-            End If
-        End With
+                        Dim price As Decimal = CType(drAmount("Price"), Decimal)
+                        Dim additionalPrice As Decimal = 0
 
-        offerConn.Close()
+                        If customOpt.SelectedOptions IsNot Nothing Then
+
+                            For Each selOption In customOpt.SelectedOptions
+                                If selOption IsNot Nothing Then
+                                    If selOption.PriceType = LanvoLin.Data.OptionPriceType.Absolute Then
+                                        additionalPrice = additionalPrice + selOption.PriceBC
+                                    Else
+                                        additionalPrice = additionalPrice + (selOption.PriceBC * price) / 100
+                                    End If
+                                End If
+                            Next
+                        End If
+
+                        If CType(drAmount("Discount"), Decimal) = 0 Then
+                            'Òîâàð áåç ñêèäêè
+                            lblPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(Session("GroupDiscount"), Decimal)))
+                            pnlNormalPrice.Visible = True
+                            pnlPriceWithDiscount.Visible = False
+                        Else
+                            'Òîâàð ñî ñêèäêîé
+                            lblOldPrice.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(Session("GroupDiscount"), Decimal)))
+                            lblPriceWithDiscount.Text = catalog.GetStringPrice(CDbl(drAmount("Price")) + CDbl(additionalPrice), CDbl(CDec(currendcyValue)), CStr(Session("CurrentCurrencyCode")), CDbl(CType(drAmount("Discount"), Decimal)))
+                            lblDiscount.Text = Resources.Resource.Client_Details_Discount & " " & drAmount("Discount") & "%"
+                            pnlNormalPrice.Visible = False
+                            pnlPriceWithDiscount.Visible = True
+                        End If
+                    End If
+                Loop
+                drAmount.Close()
+                If countAmount = 0 Then
+                    btnAddToBasket.Enabled = False
+                    lblPrice.Text = catalog.GetStringPrice(0.0R)
+                    pnlNormalPrice.Visible = True
+                    pnlPriceWithDiscount.Visible = False
+                Else
+                    pnlTxtAmount.Visible = True
+                End If
+            End With
+        Finally
+            If drAmount IsNot Nothing Then drAmount.Close()
+            offerConn.Close()
+        End Try
     End Sub
 
     Private Sub OnCurrencyChanged(sender As Object, e As EventArgs)
