@@ -312,21 +312,21 @@ Public Class MyAccount
         Dim item As ListItem
         For Each contactRow In Session("CustomerContacts")
             item = New ListItem()
-            item.Text = Resources.Resource.Client_MyAccount_ContactPerson & contactRow.Name
+            item.Text = Resources.Resource.Client_MyAccount_ContactPerson & Server.HtmlEncode(contactRow.Name)
             If contactRow.ID = CType(Session("Customer"), Customer.CustomerRow).BaseContact Then
                 item.Text &= Resources.Resource.Client_MyAccount_Default2
                 item.Selected = True
             End If
             item.Text &= "<br />"
-            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Country & "</b>&nbsp;" & contactRow.Country & "<br />"
-            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_City & "</b>&nbsp;" & contactRow.City & "<br />"
-            If contactRow.Zone.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Region & "</b>&nbsp;" & contactRow.Zone & "<br />"
-            If contactRow.Zip.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Postcode & "</b>&nbsp;" & contactRow.Zip & "<br />"
-            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Address & "</b>&nbsp;" & contactRow.Address & "<br />"
-            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Phone & "</b>&nbsp;" & contactRow.Phone & "<br />"
-            If contactRow.Fax.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Fax & "</b>&nbsp;" & contactRow.Fax & "<br />"
-            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>E-mail:</b>&nbsp;" & contactRow.Email & "<br />"
-            If contactRow.ICQ.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>ICQ:</b>&nbsp;" & contactRow.ICQ
+            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Country & "</b>&nbsp;" & Server.HtmlEncode(contactRow.Country) & "<br />"
+            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_City & "</b>&nbsp;" & Server.HtmlEncode(contactRow.City) & "<br />"
+            If contactRow.Zone.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Region & "</b>&nbsp;" & Server.HtmlEncode(contactRow.Zone) & "<br />"
+            If contactRow.Zip.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Postcode & "</b>&nbsp;" & Server.HtmlEncode(contactRow.Zip) & "<br />"
+            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Address & "</b>&nbsp;" & Server.HtmlEncode(contactRow.Address) & "<br />"
+            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Phone & "</b>&nbsp;" & Server.HtmlEncode(contactRow.Phone) & "<br />"
+            If contactRow.Fax.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Fax & "</b>&nbsp;" & Server.HtmlEncode(contactRow.Fax) & "<br />"
+            item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>E-mail:</b>&nbsp;" & Server.HtmlEncode(contactRow.Email) & "<br />"
+            If contactRow.ICQ.Trim <> "" Then item.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>ICQ:</b>&nbsp;" & Server.HtmlEncode(contactRow.ICQ)
             item.Value = contactRow.ID
 
             CustomerContacts.Items.Add(item)
@@ -348,8 +348,9 @@ Public Class MyAccount
 
 
     Protected Sub btnChangeCommonInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChangeCommonInfo.Click
+        Dim connection As SqlClient.SqlConnection = Nothing
         Try
-            Dim connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
+            connection = New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
             connection.Open()
 
             Dim command As New SqlClient.SqlCommand()
@@ -380,7 +381,9 @@ Public Class MyAccount
             End With
         Catch exc As Exception
             LanvoLin.Core.Debug.LogError(exc, New Object() {sender, e})
-
+            msgErr(exc.Message)
+        Finally
+            If connection IsNot Nothing Then connection.Close()
         End Try
     End Sub
 
@@ -421,7 +424,7 @@ Public Class MyAccount
         Dim isDeletingDefaultContact As Boolean
         Dim contactRow As CustomerContact.CustomerContactRow
         For Each contactRow In Session("CustomerContacts")
-            If contactRow.ID = DirectCast(Session("Customer"), Customer.CustomerRow).BaseContact Then isDeletingDefaultContact = True
+            If contactRow.ID = CustomerContacts.SelectedValue AndAlso contactRow.ID = DirectCast(Session("Customer"), Customer.CustomerRow).BaseContact Then isDeletingDefaultContact = True
             If contactRow.ID = CustomerContacts.SelectedValue Then
                 contactRow.Delete()
                 CustomerContacts.Items.Remove(CustomerContacts.SelectedItem)
@@ -450,32 +453,34 @@ Public Class MyAccount
         Dim connection As New SqlClient.SqlConnection(LanvoLin.Connection.GetConnectionString())
         connection.Open()
 
-        Dim command As New SqlClient.SqlCommand()
-        With command
-            .Connection = connection
-            Select Case CStr(ViewState("AddOrEdit"))
-                Case "Add"
-                    .CommandText = "[Customers].[sp_InsertCustomerContact]"
-                    .Parameters.AddWithValue("@CustomerGuid", DirectCast(Session("Customer"), Customer.CustomerRow).ID)
-                Case "Edit"
-                    .CommandText = "[Customers].[sp_UpdateCustomerContact]"
-                    .Parameters.AddWithValue("@ContactID", CustomerContacts.SelectedValue)
-            End Select
-            .CommandType = CommandType.StoredProcedure
-            .Parameters.AddWithValue("@Name", txtContactName.Text)
-            .Parameters.AddWithValue("@Country", cboCountry.SelectedItem.Text)
-            .Parameters.AddWithValue("@City", txtContactCity.Text)
-            .Parameters.AddWithValue("@Zone", txtContactZone.Text)
-            .Parameters.AddWithValue("@Address", txtContactAddress.Text)
-            .Parameters.AddWithValue("@Zip", txtContactZip.Text)
-            .Parameters.AddWithValue("@Telephone", txtContactPhone.Text)
-            .Parameters.AddWithValue("@Fax", txtContactFax.Text)
-            .Parameters.AddWithValue("@Email", txtContactEmail.Text)
-            .Parameters.AddWithValue("@ICQ", txtContactICQ.Text)
-            .ExecuteNonQuery()
-        End With
-
-        connection.Close()
+        Try
+            Dim command As New SqlClient.SqlCommand()
+            With command
+                .Connection = connection
+                Select Case CStr(ViewState("AddOrEdit"))
+                    Case "Add"
+                        .CommandText = "[Customers].[sp_InsertCustomerContact]"
+                        .Parameters.AddWithValue("@CustomerGuid", DirectCast(Session("Customer"), Customer.CustomerRow).ID)
+                    Case "Edit"
+                        .CommandText = "[Customers].[sp_UpdateCustomerContact]"
+                        .Parameters.AddWithValue("@ContactID", CustomerContacts.SelectedValue)
+                End Select
+                .CommandType = CommandType.StoredProcedure
+                .Parameters.AddWithValue("@Name", txtContactName.Text)
+                .Parameters.AddWithValue("@Country", cboCountry.SelectedItem.Text)
+                .Parameters.AddWithValue("@City", txtContactCity.Text)
+                .Parameters.AddWithValue("@Zone", txtContactZone.Text)
+                .Parameters.AddWithValue("@Address", txtContactAddress.Text)
+                .Parameters.AddWithValue("@Zip", txtContactZip.Text)
+                .Parameters.AddWithValue("@Telephone", txtContactPhone.Text)
+                .Parameters.AddWithValue("@Fax", txtContactFax.Text)
+                .Parameters.AddWithValue("@Email", txtContactEmail.Text)
+                .Parameters.AddWithValue("@ICQ", txtContactICQ.Text)
+                .ExecuteNonQuery()
+            End With
+        Finally
+            connection.Close()
+        End Try
 
         Session("CustomerContacts") = SQLData.GetCustomerContacts(DirectCast(Session("Customer"), Customer.CustomerRow).ID)
 
@@ -667,7 +672,7 @@ Public Class MyAccount
                 If order.CustomerComment Is Nothing Then
                     lblUserComments.Visible = False
                 Else
-                    lblUserComments.Text = Resources.Resource.Client_MyAccount_YourComment & " <br />&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;" & order.CustomerComment
+                    lblUserComments.Text = Resources.Resource.Client_MyAccount_YourComment & " <br />&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;" & Server.HtmlEncode(order.CustomerComment)
                     lblUserComments.Visible = True
                 End If
 
