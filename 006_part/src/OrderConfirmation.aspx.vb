@@ -454,52 +454,52 @@ Partial Class OrderConfirmation
                     Return 0
                 Case "2"    'Fixed
 
-                    Dim conn = New SqlConnection(Connection.GetConnectionString)
-                    conn.Open()
-                    Dim command = New SqlCommand
-                    With command
-                        .Connection = conn
-                        .CommandText = "[Settings].[sp_GetShippingModuleSettings]"
-                        .CommandType = CommandType.StoredProcedure
-                        .Parameters.AddWithValue("@ModuleID", 2)
-                        Dim dataReader As SqlDataReader = .ExecuteReader
-                        While dataReader.Read = True
+                    Using conn As New SqlConnection(Connection.GetConnectionString)
+                        conn.Open()
+                        Dim command = New SqlCommand
+                        With command
+                            .Connection = conn
+                            .CommandText = "[Settings].[sp_GetShippingModuleSettings]"
+                            .CommandType = CommandType.StoredProcedure
+                            .Parameters.AddWithValue("@ModuleID", 2)
+                            Dim dataReader As SqlDataReader = .ExecuteReader
+                            While dataReader.Read = True
 
-                            Dim Name = CType(dataReader.Item("SettingName"), String)
-                            Select Case Name
-                                Case "Стоимость доставки"
-                                    GetShippingPrice = CType(dataReader.Item("SettingValue"), Decimal)
-                            End Select
-                        End While
-                        dataReader.Close()
+                                Dim Name = CType(dataReader.Item("SettingName"), String)
+                                Select Case Name
+                                    Case "Стоимость доставки"
+                                        GetShippingPrice = CType(dataReader.Item("SettingValue"), Decimal)
+                                End Select
+                            End While
+                            dataReader.Close()
 
-                    End With
-                    conn.Close()
+                        End With
+                    End Using
 
 
                 Case "3"    'On Weight
 
-                    Dim conn = New SqlConnection(Connection.GetConnectionString)
-                    conn.Open()
-                    Dim command = New SqlCommand
-                    With command
-                        .Connection = conn
-                        .CommandText = "[Settings].[sp_GetShippingModuleSettings]"
-                        .CommandType = CommandType.StoredProcedure
-                        .Parameters.AddWithValue("@ModuleID", 3)
-                        Dim dataReader As SqlDataReader = .ExecuteReader
-                        While dataReader.Read = True
+                    Using conn As New SqlConnection(Connection.GetConnectionString)
+                        conn.Open()
+                        Dim command = New SqlCommand
+                        With command
+                            .Connection = conn
+                            .CommandText = "[Settings].[sp_GetShippingModuleSettings]"
+                            .CommandType = CommandType.StoredProcedure
+                            .Parameters.AddWithValue("@ModuleID", 3)
+                            Dim dataReader As SqlDataReader = .ExecuteReader
+                            While dataReader.Read = True
 
-                            Dim Name = CType(dataReader.Item("SettingName"), String)
-                            Select Case Name
-                                Case "Стоимость доставки 1 кг."
-                                    GetShippingPrice = (totalWeight * CType(dataReader.Item("SettingValue"), Decimal))
-                            End Select
-                        End While
-                        dataReader.Close()
+                                Dim Name = CType(dataReader.Item("SettingName"), String)
+                                Select Case Name
+                                    Case "Стоимость доставки 1 кг."
+                                        GetShippingPrice = (totalWeight * CType(dataReader.Item("SettingValue"), Decimal))
+                                End Select
+                            End While
+                            dataReader.Close()
 
-                    End With
-                    conn.Close()
+                        End With
+                    End Using
 
                 Case "4"    'On Total Value
 
@@ -514,6 +514,7 @@ Partial Class OrderConfirmation
         Catch ex As Exception
             Core.Debug.LogError(ex, moduleId)
             Trace_writeTraceInfo(String.Format("Exception at GetShippingPrice(ByVal ModuleName As String = '{0}')  - Ex: {1}", moduleId, ex.Message), True)
+            Throw
         End Try
 
     End Function
@@ -662,10 +663,10 @@ Partial Class OrderConfirmation
                     Exit Sub
                 End If
 
-                custGuid = SQLData.InsertNewCustomer(1, Me.txtLogin.Text, ViewState("UserPass"), Me.txtFirstName.Text, Me.txtLastName.Text, "", Me.txtPhone.Text, False, Me.txtEmail.Text)
+                custGuid = SQLData.InsertNewCustomer(1, Me.txtLogin.Text, Session("UserPass"), Me.txtFirstName.Text, Me.txtLastName.Text, "", Me.txtPhone.Text, False, Me.txtEmail.Text)
 
                 'AUTHORIZATION------------------------------------------------------------------------ 
-                Master.AuthorizeTheUser(Me.txtLogin.Text, ViewState("UserPass"), False, False)
+                Master.AuthorizeTheUser(Me.txtLogin.Text, Session("UserPass"), False, False)
                 'AUTHORIZATION------------------------------------------------------------------------ 
 
 
@@ -720,7 +721,7 @@ Partial Class OrderConfirmation
             myMsg = SendMail.BuildMail(clsMail_Param_OnRegistration)
 
             If Session("isDebug") = True Then
-                MsgBox(Resources.Resource.Client_Registration_Whom & Me.txtEmail.Text & vbCr & Resources.Resource.Client_Registration_Text & myMsg)
+                Trace_writeTraceInfo(Resources.Resource.Client_Registration_Whom & Me.txtEmail.Text & vbCr & Resources.Resource.Client_Registration_Text & myMsg, True)
             Else
                 SendMail.SendMail(Me.txtEmail.Text, Session("ShopURL") & " - " & Resources.Resource.Client_Registration_RegSuccessful, myMsg, True)
                 SendMail.SendMail(Session("MailRegReport"), Session("ShopURL") & " - " & Resources.Resource.Client_Registration_RegSuccessful, myMsg, True)
@@ -930,7 +931,7 @@ Partial Class OrderConfirmation
         Else
             Me.ulNonRegistredUserValidation.Visible = False
 
-            ViewState("UserPass") = Me.txtPassword.Text
+            Session("UserPass") = Me.txtPassword.Text
 
             Session.Remove("isRegNewUser")
 
@@ -1586,8 +1587,8 @@ Partial Class OrderConfirmation
                                             With assistPaymentModule
                                                 Dim nameParts As String() = row.Name.Split(" "c)
                                                 If nameParts.Length >= 2 Then
-                                                    .Param_FirstName = nameParts(1)
-                                                    .Param_LastName = nameParts(0)
+                                                    .Param_FirstName = nameParts(0)
+                                                    .Param_LastName = nameParts(1)
                                                 Else
                                                     .Param_FirstName = row.Name
                                                     .Param_LastName = ""
