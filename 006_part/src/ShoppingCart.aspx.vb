@@ -295,8 +295,8 @@ Partial Public Class ShoppingCart
                 If Session("Customer") IsNot Nothing Then
                     cart.UpdateCustomerTempShopingCart(CType(Session("Customer"), Customer.CustomerRow).ID, item.ProductID, item.Amount, item.SelectedOptions)
                 End If
-                UpdateBasket()
             Next
+            UpdateBasket()
 
             ' A second pass blocks the redirect if any amount is empty or has 9+ characters. It is
             ' also blocked if the amount exceeds the Amount of the product's first offer. The
