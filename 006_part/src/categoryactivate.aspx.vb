@@ -41,6 +41,10 @@ Partial Public Class categoryactivate
                     labelEnabelActivate.ForeColor = System.Drawing.Color.Red
                     labelEnabelActivate.Text = Resources.Resource.Client_CategoryActivate_CategoryNotDeleted
                     Debug.LogError(ex, sender, e)
+                Finally
+                    If (Not mySqlConnection Is Nothing) AndAlso (mySqlConnection.State = ConnectionState.Open) Then
+                        mySqlConnection.Close()
+                    End If
                 End Try
             Else
                 Try
