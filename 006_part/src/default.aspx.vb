@@ -28,7 +28,7 @@ Partial Class _Default
         Dim strOutString As String = ""
 
         If (strPhoto.Contains("http")) Then
-            strPictureTag = "<a href=""Details.aspx?ProductID={0}"" title=""{1}""><img border=""0"" src=""{2}"" alt=""{2}"" /></a><br/>"
+            strPictureTag = "<a href=""Details.aspx?ProductID={0}"" title=""{1}""><img border=""0"" src=""{2}"" alt=""{1}"" /></a><br/>"
             strOutString = String.Format(strPictureTag, strProductID, strName, strPhoto)
         ElseIf String.IsNullOrEmpty(strPhoto) Then
             strOutString = ""
