@@ -95,6 +95,10 @@ Partial Public Class links
             'Мена страницы
         Catch ex As Exception
             Debug.LogError(ex, True)
+        Finally
+            If mySqlConnection IsNot Nothing Then
+                mySqlConnection.Close()
+            End If
         End Try
 
     End Sub
@@ -237,7 +241,7 @@ Partial Public Class links
                         .Connection.Open()
                         .ExecuteNonQuery()
                         .Connection.Close()
-                        DataList1.DataBind()
+                        DataBindLinks()
 
                     End With
 
@@ -245,6 +249,10 @@ Partial Public Class links
                     ErrorHead.Visible = True
                     ErrorHead.Text = Resources.Resource.Client_Links_LinkNotDeleted
                     Debug.LogError(ex, source, e)
+                Finally
+                    If mySqlConnection IsNot Nothing Then
+                        mySqlConnection.Close()
+                    End If
                 End Try
         End Select
     End Sub
