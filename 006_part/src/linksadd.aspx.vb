@@ -179,6 +179,8 @@ Partial Class linksadd
                     End If
                     Dim NewID As Integer
 
+                    Dim tranAddCategory As SqlTransaction = .Connection.BeginTransaction(IsolationLevel.Serializable)
+                    .Transaction = tranAddCategory
                     .CommandType = CommandType.Text
                     .CommandText = "SELECT MAX(PsyID) + 10 AS NewID FROM [SEO].[CategoryLinks]"
                     Dim obj As Object = .ExecuteScalar
@@ -201,6 +203,8 @@ Partial Class linksadd
 
                     .Parameters.AddWithValue("ActivateCode", ActivateCodeCategory)
                     IDCategory = .ExecuteScalar
+                    tranAddCategory.Commit()
+                    .Transaction = Nothing
                 End If
 
                 Dim IsValidCategoryLevel2 As Integer
@@ -242,7 +246,7 @@ Partial Class linksadd
                                 s = ""
                             End If
                             Dim sProtocol As String = Session("ShopURL").ToString.Substring(0, 7)
-                            If sProtocol = "http://" Or sProtocol = "http:\\" Then
+                            If sProtocol = "http://" Or sProtocol = "http:\\" Or Session("ShopURL").ToString.StartsWith("https://") Then
                                 Protocol = ""
                             Else
                                 Protocol = "http://"
@@ -273,15 +277,15 @@ Partial Class linksadd
                         "<br />" & _
                         "<br />"
 
-                            body = body & Resources.Resource.Client_LinksAdd_LinkAddedToSection & Me.txtNameNewCategory.Text.Trim & """"
+                            body = body & Resources.Resource.Client_LinksAdd_LinkAddedToSection & HttpUtility.HtmlEncode(Me.txtNameNewCategory.Text.Trim) & """"
                         Else
                             body = Resources.Resource.Client_LinksAdd_LinkAddedToSection & Me.DropDownList1.SelectedItem.Text & """"
                         End If
 
                         body = body & Resources.Resource.Client_LinksAdd_AtSite & Session("ShopURL") & "<br />" & _
-                            Resources.Resource.Client_LinksAdd_SiteURL + "<a href=""http://" & Me.txtURLSite.Text & """ target=""_blank"">" & Me.txtURLSite.Text & "</a><br />" & _
-                        Resources.Resource.Client_LinksAdd_PageURL + " <a href=""http://" & Me.txtURLPage.Text & """ target=""_blank"">" & Me.txtURLPage.Text & "</a><br />" & _
-                        Resources.Resource.Client_LinksAdd_Email + "<a href=""mailto:" & Me.txtEmail.Text & """>" & Me.txtEmail.Text & "</a>." & "<br />" & _
+                            Resources.Resource.Client_LinksAdd_SiteURL + "<a href=""http://" & HttpUtility.HtmlEncode(Me.txtURLSite.Text) & """ target=""_blank"">" & HttpUtility.HtmlEncode(Me.txtURLSite.Text) & "</a><br />" & _
+                        Resources.Resource.Client_LinksAdd_PageURL + " <a href=""http://" & HttpUtility.HtmlEncode(Me.txtURLPage.Text) & """ target=""_blank"">" & HttpUtility.HtmlEncode(Me.txtURLPage.Text) & "</a><br />" & _
+                        Resources.Resource.Client_LinksAdd_Email + "<a href=""mailto:" & HttpUtility.HtmlEncode(Me.txtEmail.Text) & """>" & HttpUtility.HtmlEncode(Me.txtEmail.Text) & "</a>." & "<br />" & _
                         Resources.Resource.Client_LinksAdd_CommentsToLink + "" & "<br />" & _
                         HttpUtility.HtmlEncode(Me.txtURLDescription.Text) & "<br />" & "<br />" & _
                         "<a href=""" & Protocol & Session("ShopURL") & s & "linkactivate.aspx?ActivateCode=" & ActivateCode & """ target=""_blank"">" + Resources.Resource.Client_LinksAdd_ActivateLink & "</a><br />" + _
