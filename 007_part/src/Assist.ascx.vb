@@ -393,6 +393,7 @@ Partial Class Admin_PaymentMethods_Assist
             ' typed MasterPageAdmin from the designer file.
             Me.Master.LoadPaymentMethods()
         Catch ex As Exception
+            result = False
             LanvoLin.Core.Debug.LogError(ex, True)
         Finally
             sqlConnection.Close()
