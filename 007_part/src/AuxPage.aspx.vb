@@ -39,6 +39,8 @@ Partial Class AuxPage
 
     Public strGNewID As String = ""
 
+    Private blnFromButton As Boolean = False
+
     Private Function SplitPath(ByVal strPath As String) As String
 
         Dim strPathChanged As String
@@ -70,6 +72,7 @@ Partial Class AuxPage
             ' goes back to the all-item and the grid shows only the page whose PsyID equals the ID
             ' query value.
             If Session("_FromButton") = True Then
+                blnFromButton = True
                 Session("_FromButton") = False
                 Session("_DropDLIndex") = 0
                 DropDownList1.SelectedIndex = 0
@@ -229,7 +232,7 @@ Partial Class AuxPage
 
     Protected Sub DetailsView1_DataBound(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailsView1.DataBound
         If DetailsView1.DataItemCount = 0 Then
-            If Session("_FromButton") = True Then
+            If blnFromButton Then
                 spAuxFoundNotification.InnerHtml = Resources.Resource.Client_AuxView_AuxNotFound
 
             End If
@@ -238,6 +241,13 @@ Partial Class AuxPage
 
     End Sub
     Protected Sub DetailsView1_ItemInserted(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertedEventArgs) Handles DetailsView1.ItemInserted
+        If e.Exception IsNot Nothing Then
+            msgErr(e.Exception.Message + " at Insert")
+            LanvoLin.Core.Debug.LogError(e.Exception, sender, e)
+            e.ExceptionHandled = True
+            e.KeepInInsertMode = True
+            Exit Sub
+        End If
         ' After a successful insert the page reopens the empty add form, which generates a fresh
         ' PsyID.
         Page.Response.Redirect("AuxPage.aspx?cmd=addnew")
