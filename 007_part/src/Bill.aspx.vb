@@ -453,6 +453,7 @@ Partial Class Admin_PaymentMethods_Bill
 
         Catch ex As Exception
             LanvoLin.Core.Debug.LogError(ex, True)
+            allResults = False
         Finally
             sqlCn.Close()
         End Try
