@@ -432,9 +432,9 @@ Public Class Admin_PaymentMethods_Bill2
     End Sub
 
     ''' <summary>
-    ''' Writes the enabled flag and every setting for the module. It returns True on every path,
-    ''' including after an exception has been caught and logged. The caller therefore shows the
-    ''' success message even when a write failed.
+    ''' Writes the enabled flag and every setting for the module. It returns False after an
+    ''' exception has been caught and logged, and True otherwise. The caller therefore shows the
+    ''' success message only when every write completed.
     ''' </summary>
     Private Function SaveFormData() As Boolean
 
@@ -666,6 +666,7 @@ Public Class Admin_PaymentMethods_Bill2
             Master.LoadPaymentMethods()
         Catch ex As Exception
             Debug.LogError(ex, True)
+            res = False
         Finally
             myConnection.Close()
         End Try
