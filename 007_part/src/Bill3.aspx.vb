@@ -794,6 +794,7 @@ Partial Class Admin_PaymentMethods_Bill3
 
             ' The exception is logged and swallowed here; nothing is rethrown to btnSave_Click.
             LanvoLin.Core.Debug.LogError(ex, True)
+            blnResult = False
 
         Finally
 
