@@ -141,19 +141,19 @@ Partial Class Admin_BugTrackerDetails
             dTable &= String.Format("<div id=""div_1"" class=""firstVTabPanelFreeHeight"">{0}</div>", tabGeneral)
         Else
             ' The resource text becomes part of the format string, so it must contain no braces.
-            dTable &= String.Format("<div id=""div_4"" class=""vTabPanelFreeHeight""><div style='height:90px;'><b>" & Resources.Resource.Admin_MasterPageAdmin_BugTracker_NoInfo.ToString() & "</b></div></div>", tabGeneral)
+            dTable &= String.Format("<div id=""div_1"" class=""firstVTabPanelFreeHeight""><div style='height:90px;'><b>" & Resources.Resource.Admin_MasterPageAdmin_BugTracker_NoInfo.ToString() & "</b></div></div>", tabGeneral)
         End If
 
         If tabRequest <> "" Then
             dTable &= String.Format("<div id=""div_2"" class=""vTabPanelFreeHeight"">{0}</div>", tabRequest)
         Else
-            dTable &= String.Format("<div id=""div_4"" class=""vTabPanelFreeHeight""><div style='height:90px;'><b>" & Resources.Resource.Admin_MasterPageAdmin_BugTracker_NoInfo.ToString() & "</b></div></div>", tabRequest)
+            dTable &= String.Format("<div id=""div_2"" class=""vTabPanelFreeHeight""><div style='height:90px;'><b>" & Resources.Resource.Admin_MasterPageAdmin_BugTracker_NoInfo.ToString() & "</b></div></div>", tabRequest)
         End If
 
         If tabClientInfo <> "" Then
             dTable &= String.Format("<div id=""div_3"" class=""vTabPanelFreeHeight"">{0}</div>", tabClientInfo)
         Else
-            dTable &= String.Format("<div id=""div_4"" class=""vTabPanelFreeHeight""><div style='height:90px;'><b>" & Resources.Resource.Admin_MasterPageAdmin_BugTracker_NoInfo.ToString() & "</b></div></div>", tabClientInfo)
+            dTable &= String.Format("<div id=""div_3"" class=""vTabPanelFreeHeight""><div style='height:90px;'><b>" & Resources.Resource.Admin_MasterPageAdmin_BugTracker_NoInfo.ToString() & "</b></div></div>", tabClientInfo)
         End If
 
         If tabSessionInfo <> "" Then
