@@ -56,26 +56,29 @@ Partial Public Class Admin_BugTrackerError404
 
             'If file exists, create DataTable
             Dim fileForRead = System.IO.File.OpenText(Server.MapPath("~") & "\App_Data\errlog\Log_Err404.log")
-            ' An empty file gives zero rows, so an empty list is shown without the notice.
-            While fileForRead.Peek() <> -1
-                temp = fileForRead.ReadLine()
+            Try
+                ' An empty file gives zero rows, so an empty list is shown without the notice.
+                While fileForRead.Peek() <> -1
+                    temp = fileForRead.ReadLine()
 
-                Dim dr As DataRow = Ds.Tables("results").NewRow
+                    Dim dr As DataRow = Ds.Tables("results").NewRow
 
-                ' Every log line must be at least 19 characters long, because Substring(0, 19)
-                ' throws on anything shorter, including a blank line.
-                dr("Date") = temp.Substring(0, 19)
-                ' The greedy .* runs to the last "SiteName:" on the line, and the label text is
-                ' stripped afterwards. For example, "Type: 404 SiteName:" yields " 404 ", keeping
-                ' the spaces. With no match the field is empty.
-                dr("Type") = Regex.Match(temp, "(Type: .*)SiteName:").ToString().Replace("Type:", "").Replace("SiteName:", "")
-                dr("SiteName") = Regex.Match(temp, "(SiteName: .*)Url:").ToString().Replace("Url:", "").Replace("SiteName:", "")
-                dr("Url") = Regex.Match(temp, "(Url: .*)UrlReferrer:").ToString().Replace("UrlReferrer:", "").Replace("Url:", "")
-                dr("UrlReferrer") = Regex.Match(temp, "(UrlReferrer: .*)").ToString().Replace("UrlReferrer:", "")
-                Ds.Tables("results").Rows.Add(dr)
-            End While
+                    ' Every log line must be at least 19 characters long, because Substring(0, 19)
+                    ' throws on anything shorter, including a blank line.
+                    dr("Date") = temp.Substring(0, 19)
+                    ' The greedy .* runs to the last "SiteName:" on the line, and the label text is
+                    ' stripped afterwards. For example, "Type: 404 SiteName:" yields " 404 ", keeping
+                    ' the spaces. With no match the field is empty.
+                    dr("Type") = Regex.Match(temp, "(Type: .*)SiteName:").ToString().Replace("Type:", "").Replace("SiteName:", "")
+                    dr("SiteName") = Regex.Match(temp, "(SiteName: .*)Url:").ToString().Replace("Url:", "").Replace("SiteName:", "")
+                    dr("Url") = Regex.Match(temp, "(Url: .*)UrlReferrer:").ToString().Replace("UrlReferrer:", "").Replace("Url:", "")
+                    dr("UrlReferrer") = Regex.Match(temp, "(UrlReferrer: .*)").ToString().Replace("UrlReferrer:", "")
+                    Ds.Tables("results").Rows.Add(dr)
+                End While
 
-            fileForRead.Close()
+            Finally
+                fileForRead.Close()
+            End Try
 
             Dim dv As DataView = New DataView(Ds.Tables("results"))
             ' Date is a string column, so this sorts as text. The list comes out newest first only
