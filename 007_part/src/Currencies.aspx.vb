@@ -159,6 +159,8 @@ Partial Class Currencies
             End With
         Catch ex As Exception
             myConnection.Close()
+            msgErr(ex.Message)
+            LanvoLin.Core.Debug.LogError(ex, New Object() {})
         End Try
     End Sub
 
@@ -170,6 +172,7 @@ Partial Class Currencies
     Protected Sub DetailsView1_ItemUpdated(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdatedEventArgs) Handles DetailsView1.ItemUpdated
         GridView2.DataBind()
         DetailsView1.ChangeMode(DetailsViewMode.ReadOnly)
+        UpdateCurrencyInSession()
         Try
             If e.NewValues("CurrencyIso3") = Session("CurrentCurrency") Then
                 Session("CurrentCurrencyCode") = CStr(e.NewValues("Code"))
