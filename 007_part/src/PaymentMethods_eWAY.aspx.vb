@@ -271,6 +271,7 @@ Partial Class Admin_PaymentMethods_eWAY
 
         Catch ex As Exception
             LanvoLin.Core.Debug.LogError(ex, True)
+            _r = False
         Finally
             conn.Close()
         End Try
