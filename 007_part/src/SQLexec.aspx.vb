@@ -32,17 +32,18 @@ Partial Class Admin_SQLexec
             End Try
         Else
             Try
-                Dim sqlCn As New SqlConnection(LanvoLin.Connection.GetConnectionString)
-                Dim sqlCmd As New SqlCommand
+                Using sqlCn As New SqlConnection(LanvoLin.Connection.GetConnectionString)
+                    Dim sqlCmd As New SqlCommand
 
-                With sqlCmd
-                    .Connection = sqlCn
-                    .CommandType = CommandType.Text
-                    .CommandText = TextBox1.Text
-                    sqlCn.Open()
-                    .ExecuteNonQuery()
-                    sqlCn.Close()
-                End With
+                    With sqlCmd
+                        .Connection = sqlCn
+                        .CommandType = CommandType.Text
+                        .CommandText = TextBox1.Text
+                        sqlCn.Open()
+                        .ExecuteNonQuery()
+                        sqlCn.Close()
+                    End With
+                End Using
 
             Catch ex As Exception
                 lblError.Visible = True
