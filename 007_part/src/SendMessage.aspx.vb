@@ -89,7 +89,7 @@ Partial Class Admin_SendMessage
                         ' A debug session shows each recipient and the built body instead of
                         ' sending.
                         If Session("isDebug") = True Then
-                            MsgBox(Resources.Resource.Admin_SendMessage_Whom & readerRegistred("Email") & vbCr & Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessagRegistred)
+                            lblInfo.Text &= HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Whom & readerRegistred("Email")) & "<br/>" & HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessagRegistred) & "<br/><br/>"
                         Else
                             SendMail.SendMail(readerRegistred("Email"), txtTitle.Text, sHTMLbodyMessagRegistred, True)
                         End If
@@ -112,7 +112,7 @@ Partial Class Admin_SendMessage
 
 
                         If Session("isDebug") = True Then
-                            MsgBox(Resources.Resource.Admin_SendMessage_Whom & readerUnRegistred("Email") & vbCr & Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessageUnRegistred)
+                            lblInfo.Text &= HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Whom & readerUnRegistred("Email")) & "<br/>" & HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessageUnRegistred) & "<br/><br/>"
                         Else
                             SendMail.SendMail(readerUnRegistred("Email"), txtTitle.Text, sHTMLbodyMessageUnRegistred, True)
                         End If
@@ -132,7 +132,7 @@ Partial Class Admin_SendMessage
 
 
                         If Session("isDebug") = True Then
-                            MsgBox(Resources.Resource.Admin_SendMessage_Whom & readerRegistred("Email") & vbCr & Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessagRegistred)
+                            lblInfo.Text &= HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Whom & readerRegistred("Email")) & "<br/>" & HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessagRegistred) & "<br/><br/>"
                         Else
                             SendMail.SendMail(readerRegistred("Email"), txtTitle.Text, sHTMLbodyMessagRegistred, True)
                         End If
@@ -152,7 +152,7 @@ Partial Class Admin_SendMessage
                         Dim sHTMLbodyMessageUnRegistred As String = SendMail.BuildMail(SendMailParam)
 
                         If Session("isDebug") = True Then
-                            MsgBox(Resources.Resource.Admin_SendMessage_Whom & readerUnRegistred("Email") & vbCr & Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessageUnRegistred)
+                            lblInfo.Text &= HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Whom & readerUnRegistred("Email")) & "<br/>" & HttpUtility.HtmlEncode(Resources.Resource.Admin_SendMessage_Text1 & sHTMLbodyMessageUnRegistred) & "<br/><br/>"
                         Else
                             SendMail.SendMail(readerUnRegistred("Email"), txtTitle.Text, sHTMLbodyMessageUnRegistred, True)
                         End If
@@ -163,7 +163,7 @@ Partial Class Admin_SendMessage
                 ' This is reached only after every selected recipient was processed. On an
                 ' exception, mails already sent to earlier rows stay sent and this text is not
                 ' shown.
-                lblInfo.Text = "<br/>" & Resources.Resource.Admin_SendMessage_SendSuccess & "<br/><br/>"
+                lblInfo.Text &= "<br/>" & Resources.Resource.Admin_SendMessage_SendSuccess & "<br/><br/>"
 
 
                 mySQLConnection.Close()
