@@ -72,7 +72,9 @@ Partial Public Class Admin_ShippingMethod_PerKG
                 End With
                 myConnection.Close()
             Catch exc As Exception
-                ' Load errors are only logged; the page shows no message.
+                ' Load errors are logged and shown; saving is turned off so blank fields are not stored.
+                btnSave.Enabled = False
+                msgErr(exc.Message & " atPage_Load")
                 Debug.LogError(exc, sender, e)
             Finally
                 myConnection.Close()
