@@ -73,7 +73,7 @@ Partial Class Admin_SiteMapping
         ' Each heading and list is written only when its table has rows, so no empty list appears.
         If dt_aux.Rows.Count > 0 Then htmlBl.Append("<b>" & Resources.Resource.Client_Sitemap_StaticPages & " </b> <ul>" & vbCrLf)
         For Each row3 As DataRow In dt_aux.Rows
-            htmlBl.Append("<li><a href='AuxView.aspx?ID=" & row3("PsyID") & "' >" & row3("PageName") & "</a></li>" & vbCrLf)
+            htmlBl.Append("<li><a href='AuxView.aspx?ID=" & row3("PsyID") & "' >" & Server.HtmlEncode(row3("PageName").ToString()) & "</a></li>" & vbCrLf)
         Next
         If dt_aux.Rows.Count > 0 Then htmlBl.Append("</ul>" & vbCrLf)
         If dt_cat.Rows.Count > 0 Then htmlBl.Append("<b>" & Resources.Resource.Client_Sitemap_Catalog & "</b> <ul>" & vbCrLf)
@@ -82,7 +82,7 @@ Partial Class Admin_SiteMapping
                 ' Only top-level rows (parent "0") start a branch. A row with ID "0" is skipped
                 ' because expanding it would list every top-level category again beneath it.
                 If row("ParentCategory").ToString.Trim() = "0" AndAlso Not row("ID").ToString.Trim().Equals("0") Then
-                    htmlBl.Append("<a href='Catalog.aspx?CategoryID=" & row("ID") & "'>" & row("Name") & "</a><ul>" & vbCrLf)
+                    htmlBl.Append("<a href='Catalog.aspx?CategoryID=" & row("ID") & "'>" & Server.HtmlEncode(row("Name").ToString()) & "</a><ul>" & vbCrLf)
                     GetSubs(CStr(row("ID")))
                     htmlBl.Append(GetProducts(CStr(row("ID"))))
                     htmlBl.Append("</ul>" & vbCrLf)
@@ -92,7 +92,7 @@ Partial Class Admin_SiteMapping
         If dt_cat.Rows.Count > 0 Then htmlBl.Append("</ul>" & vbCrLf)
         If dt_news.Rows.Count > 0 Then htmlBl.Append("<b>" & Resources.Resource.Client_Sitemap_News & " </b> <ul>" & vbCrLf)
         For Each row4 As DataRow In dt_news.Rows
-            htmlBl.Append("<li><a href='NewsView.aspx?ID=" & row4("NewsID") & "' >" & row4("AddDate") & " :: " & row4("Title") & "</a></li>" & vbCrLf)
+            htmlBl.Append("<li><a href='NewsView.aspx?ID=" & row4("NewsID") & "' >" & row4("AddDate") & " :: " & Server.HtmlEncode(row4("Title").ToString()) & "</a></li>" & vbCrLf)
         Next
         If dt_news.Rows.Count > 0 Then htmlBl.Append("</ul>" & vbCrLf)
         htmlBl.Append("</div></body></html>")
@@ -119,7 +119,7 @@ Partial Class Admin_SiteMapping
                 If hasChild Then
                     If row("ParentCategory").ToString.Trim() = CategoryID.Trim() Then
                         htmlBl.Append("<li>" & vbCrLf)
-                        htmlBl.Append("<a href=Catalog.aspx?CategoryID=" & row("ID") & ">" & row("Name") & "</a><ul>" & vbCrLf)
+                        htmlBl.Append("<a href=Catalog.aspx?CategoryID=" & row("ID") & ">" & Server.HtmlEncode(row("Name").ToString()) & "</a><ul>" & vbCrLf)
                         GetSubs(CStr(row("ID")))
                         htmlBl.Append(GetProducts(CStr(row("ID"))))
                         htmlBl.Append("</ul>" & vbCrLf)
@@ -127,7 +127,7 @@ Partial Class Admin_SiteMapping
                     End If
                 Else
                     If row("ParentCategory").ToString.Trim() = CategoryID.Trim() Then
-                        htmlBl.Append("<a href=Catalog.aspx?CategoryID=" & row("ID") & ">" & row("Name") & "</a><ul>" & vbCrLf)
+                        htmlBl.Append("<a href=Catalog.aspx?CategoryID=" & row("ID") & ">" & Server.HtmlEncode(row("Name").ToString()) & "</a><ul>" & vbCrLf)
                         GetSubs(CStr(row("ID")))
                         htmlBl.Append(GetProducts(CStr(row("ID"))))
                         htmlBl.Append("</ul>" & vbCrLf)
@@ -168,7 +168,7 @@ Partial Class Admin_SiteMapping
     End Function
 
     ''' <summary>
-    ''' Returns Nothing on any failure. Fill opens and closes the connection itself.
+    ''' Rethrows any failure. Fill opens and closes the connection itself.
     ''' </summary>
     Public Function GetCategories() As DataTable
         Try
@@ -180,7 +180,7 @@ Partial Class Admin_SiteMapping
 
             Return dt
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
     Public Function GetNews() As DataTable
@@ -219,7 +219,7 @@ Partial Class Admin_SiteMapping
             SQLcom.Fill(dt)
             Return dt
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
@@ -231,7 +231,7 @@ Partial Class Admin_SiteMapping
         Dim result As String = ""
         For Each row As DataRow In dt_pro.Rows
             If row("ParentCategory") = CategoryID Then
-                result &= "<li><a href='details.aspx?ProductID=" & row("ID") & "'>" & row("Name") & "</a></li>" & vbCrLf
+                result &= "<li><a href='details.aspx?ProductID=" & row("ID") & "'>" & Server.HtmlEncode(row("Name").ToString()) & "</a></li>" & vbCrLf
             End If
         Next
         Return result
