@@ -53,25 +53,27 @@ Partial Class Admin_ViewCustomer
             Response.Redirect("default.aspx")
         End If
 
-        'set current country from local ip
-        Dim arIpCountry As List(Of Integer) = LanvoLin.Core.RegionService.GetCountryIdByIP(Request.UserHostAddress)
-        ' This runs on every request, postbacks included, before any click handler. The country
-        ' and region view are reset to the IP-based or default country each time. Only a single IP
-        ' match is used; zero or several matches fall back to the resource default.
-        If arIpCountry.Count = 1 Then
-            CascadingDropDownCountry.SelectedValue = arIpCountry.Item(0).ToString()
-        Else
-            CascadingDropDownCountry.SelectedValue = Resource.Admin_Default_Country
-        End If
+        If Not Page.IsPostBack Then
+            'set current country from local ip
+            Dim arIpCountry As List(Of Integer) = LanvoLin.Core.RegionService.GetCountryIdByIP(Request.UserHostAddress)
+            ' This runs on the first request only. The country and region view are set to the
+            ' IP-based or default country; postbacks keep the current selection. Only a single IP
+            ' match is used; zero or several matches fall back to the resource default.
+            If arIpCountry.Count = 1 Then
+                CascadingDropDownCountry.SelectedValue = arIpCountry.Item(0).ToString()
+            Else
+                CascadingDropDownCountry.SelectedValue = Resource.Admin_Default_Country
+            End If
 
-        Dim objReg = New Regions()
-        ' Region view 0 is the region list and view 1 is the free-text zone box.
-        ' btnAddChangeContact_Click relies on this order when it copies the region name into
-        ' txtContactZone.
-        If objReg.GetRegionsCount(CascadingDropDownCountry.SelectedValue) > 0 Then
-            MultiViewRegion.ActiveViewIndex = 0
-        Else
-            MultiViewRegion.ActiveViewIndex = 1
+            Dim objReg = New Regions()
+            ' Region view 0 is the region list and view 1 is the free-text zone box.
+            ' btnAddChangeContact_Click relies on this order when it copies the region name into
+            ' txtContactZone.
+            If objReg.GetRegionsCount(CascadingDropDownCountry.SelectedValue) > 0 Then
+                MultiViewRegion.ActiveViewIndex = 0
+            Else
+                MultiViewRegion.ActiveViewIndex = 1
+            End If
         End If
 
         ' The customer and the contacts are read only on the first request. Postbacks work from
@@ -127,10 +129,12 @@ Partial Class Admin_ViewCustomer
                     End While
                     reader.Close()
 
-                    ' Both keys are session-wide. Every later postback edits whatever customer
-                    ' they hold, and opening another customer in the same session replaces them.
+                    ' Both keys are session-wide. Copies keyed by the customer ID are kept too, and
+                    ' each postback restores both keys for the customer in the query string.
                     Session("EditCurrentCustomer") = objRow
                     Session("EditCustomerContacts") = SQLData.GetCustomerContacts(objRow.ID)
+                    Session("EditCurrentCustomer" & Request.Item("CustomerID")) = objRow
+                    Session("EditCustomerContacts" & Request.Item("CustomerID")) = Session("EditCustomerContacts")
 
                     With objRow
                         lblLogin.Text = .Login
@@ -164,6 +168,9 @@ Partial Class Admin_ViewCustomer
             Finally
                 sqlConnection.Close()
             End Try
+        Else
+            Session("EditCurrentCustomer") = Session("EditCurrentCustomer" & Request.Item("CustomerID"))
+            Session("EditCustomerContacts") = Session("EditCustomerContacts" & Request.Item("CustomerID"))
         End If
     End Sub 'Page_Load
 
@@ -249,9 +256,8 @@ Partial Class Admin_ViewCustomer
                 .CommandType = CommandType.StoredProcedure
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@CustomerID", DirectCast(Session("EditCurrentCustomer"), Customer.CustomerRow).ID)
-                ' Every save also sets the customer's group to 1, whatever CustomerGroupID was
-                ' loaded.
-                .Parameters.AddWithValue("@CustomerGroupID", 1)
+                ' Every save also writes back the CustomerGroupID that was loaded.
+                .Parameters.AddWithValue("@CustomerGroupID", DirectCast(Session("EditCurrentCustomer"), Customer.CustomerRow).CustomerGroupID)
                 .ExecuteNonQuery()
 
             End With
@@ -328,7 +334,7 @@ Partial Class Admin_ViewCustomer
         SQLData.DeleteContact(CustomerContacts.SelectedValue)
         Dim changeBaseContact As Boolean = False
         For Each objRow As CustomerContact.CustomerContactRow In DirectCast(Session("EditCustomerContacts"), CustomerContact.CustomerContactDataTable)
-            If objRow.ID = DirectCast(Session("EditCurrentCustomer"), Customer.CustomerRow).BaseContact Then
+            If objRow.ID = CustomerContacts.SelectedValue AndAlso objRow.ID = DirectCast(Session("EditCurrentCustomer"), Customer.CustomerRow).BaseContact Then
                 changeBaseContact = True
             End If
             If objRow.ID = CustomerContacts.SelectedValue Then
@@ -403,13 +409,15 @@ Partial Class Admin_ViewCustomer
             sqlConnection.Close()
         Catch ex As Exception
 
-            ' Failures are only logged here and no message is shown. The contact list below is
-            ' reloaded from the database either way, so it reflects what was actually stored.
+            ' Failures are logged and shown, and the form stays open with the entered data.
+            msgErr(ex.Message & " at btnAddChangeContact_Click")
             LanvoLin.Core.Debug.LogError(ex, sender, e)
+            Return
         Finally
             sqlConnection.Close()
         End Try
         Session("EditCustomerContacts") = SQLData.GetCustomerContacts(DirectCast(Session("EditCurrentCustomer"), Customer.CustomerRow).ID)
+        Session("EditCustomerContacts" & Request.Item("CustomerID")) = Session("EditCustomerContacts")
         ' When the customer has exactly one contact after the save, that contact is made the
         ' default in the database and in the session row.
         If DirectCast(Session("EditCustomerContacts"), CustomerContact.CustomerContactDataTable).Rows.Count = 1 Then
@@ -757,9 +765,9 @@ Partial Class Admin_ViewCustomer
 
     Sub ShowNext(ByVal s As Object, ByVal e As EventArgs)
         Try
-            ' Example at size 10 with 25 records: offset 0 moves to 10 (11 < 25), and 10 moves to
-            ' 20 (21 < 25).
-            If CInt(intCurrIndex.Text) + CInt(intPageSize.Text) + 1 < CInt(intRecordCount.Text) Then
+            ' Example at size 10 with 25 records: offset 0 moves to 10 (10 < 25), and 10 moves to
+            ' 20 (20 < 25).
+            If CInt(intCurrIndex.Text) + CInt(intPageSize.Text) < CInt(intRecordCount.Text) Then
                 intCurrIndex.Text = CInt(intCurrIndex.Text) + CInt(intPageSize.Text)
             End If
             DtDataBind()
