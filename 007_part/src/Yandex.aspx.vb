@@ -378,6 +378,7 @@ Partial Class Admin_PaymentMethods_Yandex
             Master.LoadPaymentMethods()
         Catch ex As Exception
             Debug.LogError(ex, True)
+            SaveFormData = False
         Finally
             connection.Close()
         End Try
