@@ -196,7 +196,7 @@ Partial Class Admin_Product
                     lParentCategory.Text = CategoryService.GetCategory(_Product.ParentCategory).Name
                 Else
                     Dim cc As Category = CategoryService.GetFirstCategory
-                    _Product.ParentCategory = cc.Name
+                    _Product.ParentCategory = cc.Id
                     If tree.Nodes.Count > 0 Then tree.Nodes(0).Select()
                 End If
                 UpdateCategoryContentPanel()
@@ -428,7 +428,8 @@ Partial Class Admin_Product
                     UpdateCategoryContentPanel()
                     sn.BuildNavigation2(Me.ViewState("ParentCategory"))
                 Catch ex As Exception
-
+                    Msg(ex.Message & " at Save")
+                    Debug.LogError(ex, sender, e)
                 End Try
 
             End If
@@ -515,6 +516,16 @@ Partial Class Admin_Product
             Return
         End If
 
+        Dim ofImage As System.Drawing.Image
+
+        Try
+            ofImage = System.Drawing.Image.FromStream(fuPhoto.FileContent)
+        Catch ex As Exception
+            Msg(ex.Message & " at Uploadimage")
+            Debug.LogError(ex, sender, e)
+            Return
+        End Try
+
         Dim strPriceName As String = ""
 
         Dim cn As New SqlClient.SqlConnection(Connection.GetConnectionString)
@@ -561,15 +572,6 @@ Partial Class Admin_Product
 
         Dim strPath As String = LanvoLin.Core.FilePath.Images.GetImageProductPathAbsolut()
         Dim fileName As String = ""
-        Dim ofImage As System.Drawing.Image
-
-        Try
-            ofImage = System.Drawing.Image.FromStream(fuPhoto.FileContent)
-        Catch ex As Exception
-            Msg(ex.Message & " at Uploadimage")
-            Debug.LogError(ex, sender, e)
-            Return
-        End Try
 
         nnWidth = ofImage.Width
         nnHeight = ofImage.Height
@@ -580,19 +582,22 @@ Partial Class Admin_Product
         fileName = strPriceName & "_big.jpg"
         Try
 
-            Dim newImage As New Bitmap(nnMWidth, nnMHeight)
-            newImage.MakeTransparent()
-            Dim gr As Graphics = Graphics.FromImage(newImage)
+            Using newImage As New Bitmap(nnMWidth, nnMHeight)
+                newImage.MakeTransparent()
+                Using gr As Graphics = Graphics.FromImage(newImage)
 
-            gr.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-            gr.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
+                    gr.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+                    gr.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
 
-            gr.Flush()
+                    gr.Flush()
 
-            ' SAVE NEW IMAGE
-            Dim newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
-            newImage.Save(newFile, ofImage.RawFormat)
-            newFile.Close()
+                    ' SAVE NEW IMAGE
+                    Using newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
+                        newImage.Save(newFile, ofImage.RawFormat)
+                        newFile.Close()
+                    End Using
+                End Using
+            End Using
         Catch ex As Exception
             Msg(ex.Message & " at _big")
             Debug.LogError(ex, sender, e)
@@ -617,20 +622,23 @@ Partial Class Admin_Product
             nnMWidth = nnSWidth
         End If
         Try
-            Dim newImageM As New Bitmap(nnMWidth, nnMHeight)
+            Using newImageM As New Bitmap(nnMWidth, nnMHeight)
 
-            newImageM.MakeTransparent()
-            Dim grM As Graphics = Graphics.FromImage(newImageM)
+                newImageM.MakeTransparent()
+                Using grM As Graphics = Graphics.FromImage(newImageM)
 
-            grM.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-            grM.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
+                    grM.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+                    grM.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
 
-            grM.Flush()
+                    grM.Flush()
 
-            ' SAVE NEW IMAGE
-            Dim newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
-            newImageM.Save(newFile, ofImage.RawFormat)
-            newFile.Close()
+                    ' SAVE NEW IMAGE
+                    Using newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
+                        newImageM.Save(newFile, ofImage.RawFormat)
+                        newFile.Close()
+                    End Using
+                End Using
+            End Using
 
 
         Catch ex As Exception
@@ -654,20 +662,23 @@ Partial Class Admin_Product
             nnMWidth = nnSWidth
         End If
         Try
-            Dim newImageS As New Bitmap(nnMWidth, nnMHeight)
+            Using newImageS As New Bitmap(nnMWidth, nnMHeight)
 
-            newImageS.MakeTransparent()
-            Dim grS As Graphics = Graphics.FromImage(newImageS)
+                newImageS.MakeTransparent()
+                Using grS As Graphics = Graphics.FromImage(newImageS)
 
-            grS.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-            grS.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
+                    grS.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+                    grS.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
 
-            grS.Flush()
+                    grS.Flush()
 
-            ' SAVE NEW IMAGE
-            Dim newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
-            newImageS.Save(newFile, ofImage.RawFormat)
-            newFile.Close()
+                    ' SAVE NEW IMAGE
+                    Using newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
+                        newImageS.Save(newFile, ofImage.RawFormat)
+                        newFile.Close()
+                    End Using
+                End Using
+            End Using
 
         Catch ex As Exception
             Msg(ex.Message & " at _small")
@@ -693,25 +704,29 @@ Partial Class Admin_Product
             nnMWidth = nnSWidth
         End If
         Try
-            Dim newImageS As New Bitmap(nnMWidth, nnMHeight)
+            Using newImageS As New Bitmap(nnMWidth, nnMHeight)
 
-            newImageS.MakeTransparent()
-            Dim grS As Graphics = Graphics.FromImage(newImageS)
+                newImageS.MakeTransparent()
+                Using grS As Graphics = Graphics.FromImage(newImageS)
 
-            grS.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
-            grS.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
+                    grS.InterpolationMode = Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
+                    grS.DrawImage(ofImage, 0, 0, nnMWidth, nnMHeight)
 
-            grS.Flush()
+                    grS.Flush()
 
-            ' SAVE NEW IMAGE
-            Dim newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
-            newImageS.Save(newFile, ofImage.RawFormat)
-            newFile.Close()
+                    ' SAVE NEW IMAGE
+                    Using newFile As FileStream = New FileStream(strPath & fileName, FileMode.Create)
+                        newImageS.Save(newFile, ofImage.RawFormat)
+                        newFile.Close()
+                    End Using
+                End Using
+            End Using
 
         Catch ex As Exception
             Msg(ex.Message & " at _xsmall")
             Debug.LogError(ex, sender, e)
         End Try
+        ofImage.Dispose()
         txtPhotoDescription.Text = ""
         If gvPhotos.Rows.Count < 1 Then
             _ProductPhoto = ProductService.GetProductById(Request("productid"), CType(Session("OfferListID"), Integer)).Photo
