@@ -73,11 +73,9 @@ Public Class Admin_Country
         ' through the declared source.
         GridViewCountry.AllowPaging = False
         GridViewCountry.DataBind()
-        ' This only ever shows the label. Each search arrives as a fresh redirected request, so
-        ' the label starts hidden again.
-        If GridViewCountry.Rows.Count = 0 Then
-            lblNotFound.Visible = True
-        End If
+        ' The label is shown or hidden on every bind, because its visibility persists in view
+        ' state across postbacks.
+        lblNotFound.Visible = (GridViewCountry.Rows.Count = 0)
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -107,7 +105,7 @@ Public Class Admin_Country
                 End If
             End If
         Catch ex As Exception
-            msgErr(ex.Message & " at Load")
+            msgErr(Server.HtmlEncode(ex.Message) & " at Load")
             LanvoLin.Core.Debug.LogError(ex, sender, e)
         End Try
     End Sub
@@ -288,15 +286,15 @@ Public Class Admin_Country
         Dim url As String = "Country.aspx?"
         Dim firstParam As Boolean = False
         If tbSearchInName.Text <> String.Empty Then
-            url = String.Format("{0}Name={1}", url, tbSearchInName.Text)
+            url = String.Format("{0}Name={1}", url, Server.UrlEncode(tbSearchInName.Text))
             firstParam = True
         End If
         If tbSearchInISO2.Text <> String.Empty Then
-            url = String.Format("{0}{1}ISO2={2}", url, If(firstParam, "&", ""), tbSearchInISO2.Text)
+            url = String.Format("{0}{1}ISO2={2}", url, If(firstParam, "&", ""), Server.UrlEncode(tbSearchInISO2.Text))
             firstParam = True
         End If
         If tbSearchInISO3.Text <> String.Empty Then
-            url = String.Format("{0}{1}ISO3={2}", url, If(firstParam, "&", ""), tbSearchInISO3.Text)
+            url = String.Format("{0}{1}ISO3={2}", url, If(firstParam, "&", ""), Server.UrlEncode(tbSearchInISO3.Text))
         End If
         Response.Redirect(url)
     End Sub
