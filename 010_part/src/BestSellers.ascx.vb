@@ -64,7 +64,7 @@ Public Class UserControls_BestSellers
             sql = "SELECT [ProductId], [Name] FROM [Catalog].[Product] Join (SELECT TOP 6 ProductId FROM [Catalog].[FakeBestSellers]) AS fbs ON Product.ID = fbs.ProductId WHERE ([Enabled] = 1) ORDER BY SortOrder"
         Else
             ' Same order of TOP then filter; only this branch returns QuantitySolded.
-            sql = "SELECT [stat].[ProductID], [Name], [QuantitySolded] FROM [Catalog].[Product] Join (SELECT TOP 6 ProductID, SUM(Quantity) as QuantitySolded FROM [Order].[OrderedCart] GROUP BY ProductID ORDER BY QuantitySolded DESC) AS stat ON Product.ID = stat.ProductID WHERE ([Enabled] = 1)"
+            sql = "SELECT [stat].[ProductID], [Name], [QuantitySolded] FROM [Catalog].[Product] Join (SELECT TOP 6 ProductID, SUM(Quantity) as QuantitySolded FROM [Order].[OrderedCart] GROUP BY ProductID ORDER BY QuantitySolded DESC) AS stat ON Product.ID = stat.ProductID WHERE ([Enabled] = 1) ORDER BY [QuantitySolded] DESC"
         End If
 
         Dim sda As SqlDataAdapter = New SqlDataAdapter(sql, connectionString)
