@@ -72,16 +72,16 @@ Partial Public Class SubscribeDeactivate
                 Dim body As String = SendMail.BuildMail(param)
 
 
-                ' When the session flag is true, the mail is shown in a message box instead of
+                ' When the session flag is true, the mail is shown on the page instead of
                 ' being sent.
                 If Session("isDebug") = True Then
-                    MsgBox("Кому:" & txtEmailAdress.Text & Chr(13) & "Текст:" & body)
+                    lblDeactivateReason.Text = Server.HtmlEncode("Кому:" & txtEmailAdress.Text & Chr(13) & "Текст:" & body) & "<br/>"
                 Else
                     SendMail.SendMail(txtEmailAdress.Text, Resources.Resource.Client_SubscribeDeactivate_DeactivateNews, body, True)
                 End If
             End With
             lblDeactivateReason.Visible = True
-            lblDeactivateReason.Text = Resources.Resource.Client_SubscribeDeactivate_EmailSent
+            lblDeactivateReason.Text &= Resources.Resource.Client_SubscribeDeactivate_EmailSent
             lblDeactivateReason.ForeColor = Drawing.Color.Black
             ' The form is hidden so only the sent message remains.
             pnlPanelMain.Visible = False

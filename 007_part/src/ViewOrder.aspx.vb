@@ -253,8 +253,8 @@ Partial Class Admin_ViewOrder
                 'Send Mail
                 mailBody = SendMail.BuildMail(param)
                 If Session("isDebug") = True Then
-                    MsgBox(Resources.Resource.Admin_ViewOrder_Whom & ViewState("Email") & vbCr & _
-                           Resources.Resource.Admin_ViewOrder_Text & mailBody)
+                    lblInfo.Text = Server.HtmlEncode(Resources.Resource.Admin_ViewOrder_Whom & ViewState("Email") & vbCr & _
+                           Resources.Resource.Admin_ViewOrder_Text & mailBody) & "<br/><br/>"
                 Else
                     SendMail.SendMail(ViewState("Email"), Resources.Resource.Admin_ViewOrder_OrderhasbeenChanged, mailBody, True)
                 End If
@@ -262,7 +262,7 @@ Partial Class Admin_ViewOrder
 
             lblOrderStatus.Text = "(" & cboOrderStatus.SelectedItem.Text & ")"
 
-            lblInfo.Text = String.Format(Resources.Resource.Admin_ViewOrder_StausChanged & " '{0}'. at {1}", cboOrderStatus.SelectedItem.Text, Now.ToString("yyyy-MM-dd HH:mm"))
+            lblInfo.Text &= String.Format(Resources.Resource.Admin_ViewOrder_StausChanged & " '{0}'. at {1}", cboOrderStatus.SelectedItem.Text, Now.ToString("yyyy-MM-dd HH:mm"))
 
             If chkSendConfirmation.Checked Then lblInfo.Text &= String.Format("<br/><br/>" & Resources.Resource.Admin_ViewOrder_ToEmail & " '{0}' " & Resources.Resource.Admin_ViewOrder_NotifySent, Server.HtmlEncode(CStr(ViewState("Email"))))
 
