@@ -43,6 +43,11 @@ Public Class CatalogTests
         Assert.Contains("Книга рецептов", html)
         Assert.DoesNotContain("Наушники", html)
         Assert.Contains("Ничего не найдено", Center(browser.Open("Advanced_search.aspx?Name=нет-такого")))
+        Assert.Contains("ProductID=1"">Наушники", Center(browser.Open("Advanced_search.aspx?Name=Наушники&Page=x")))
+        browser.Open("Advanced_search.aspx")
+        html = Center(browser.Submit("", "ctl00$cphMain$ddlCategory", "All", "ctl00$cphMain$txtPriceFrom", "500", "ctl00$cphMain$txtPriceTo", "1 000,50", "ctl00$cphMain$btnFind", "x"))
+        Assert.Contains("Книга рецептов", html)
+        Assert.DoesNotContain("Наушники", html)
 
         Scalar("UPDATE [Settings].[Settings] SET Value = '1' WHERE Name = 'ProductsPerPage'")
         Try
@@ -120,6 +125,7 @@ Public Class CatalogTests
             InsertReview("1", name, "Тихий звук", Guid.NewGuid().ToString("N"))
             Dim browser As New Browser()
             Assert.DoesNotContain("lbDeletePost", browser.Open("Details.aspx?ProductID=1"))
+            Assert.Contains("Отзывы <span style='font-size: 11px;'>(1)</span>", browser.Html)
             browser.PostBack("ctl00$lbLoginAsAdmin")
             html = browser.Open("Details.aspx?ProductID=1")
             html = Center(browser.PostBack(Regex.Match(html, "<b>" & name & "</b>.*?__doPostBack\(&#39;([^&]+)&#39;", RegexOptions.Singleline).Groups(1).Value))

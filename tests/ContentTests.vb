@@ -101,6 +101,7 @@ Public Class ContentTests
             Assert.Equal(2, links1.Count)
             Assert.Equal(4, links2.Count)
 
+            Assert.Contains("Неверный код активации", Center(browser.Open("linkactivate.aspx?ActivateCode=" & tag)))
             Assert.Contains("Ссылка активирована", Center(browser.Open(links1(0))))
             Assert.NotNull(WaitForMail("To: owner@" & site1, site1))
             Assert.Contains("Раздел активирован", Center(browser.Open(links2(0))))

@@ -21,7 +21,7 @@ Public Class CustomerOrderAdminTests
 
     <Fact>
     Public Sub CustomerIsFoundEditedGivenAPasswordThatLogsInAndDeleted()
-        Dim login = NewCustomer(False)
+        Dim login = NewCustomer(False), other = NewCustomer(False)
         Try
             Dim browser = AdminBrowser()
             browser.Open("Admin/CustomerSearch.aspx")
@@ -32,9 +32,15 @@ Public Class CustomerOrderAdminTests
             Assert.Contains("ViewCustomer.aspx?CustomerID=", browser.Url.ToString())
             Assert.Contains(">" & login & "<", browser.Html)
 
+            ' Another customer opened in a second tab of the same session; the first tab saves.
+            Dim firstTab = (browser.Html, browser.Url)
+            browser.Open("Admin/ViewCustomer.aspx?CustomerID=" & CustomerId(other))
+            browser.Html = firstTab.Item1
+            browser.Url = firstTab.Item2
             html = browser.Submit("", Main & "txtFirstName", "Пётр", Main & "txtWWW", "http://pp.example", Main & "chkSubscribed4News", "on", Main & "btnChangeCommonInfo", "x")
             Assert.Contains("успешно сохранена", html)
             Assert.Equal("Пётр http://pp.example 1", CStr(Scalar("SELECT CONCAT(FirstName, ' ', WWW, ' ', Subscribed4News) FROM [Customers].[Customer] WHERE Login = @p0", login)))
+            Assert.Equal("Иван", CStr(Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE Login = @p0", other)))
 
             browser.PostBack(Main & "llbChangePassword")
             browser.PostBack("", Main & "txtNewPassword", "secret2", Main & "txtNewPasswordConfirm", "secret2", Main & "btnChangePassword", "x")
@@ -50,6 +56,7 @@ Public Class CustomerOrderAdminTests
             Assert.Null(CustomerId(login))
         Finally
             DeleteCustomer(login)
+            DeleteCustomer(other)
         End Try
     End Sub
 
