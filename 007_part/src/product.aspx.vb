@@ -557,6 +557,7 @@ Partial Class Admin_Product
             cn.Close()
             Msg(ex.Message & " at FirstStepImage")
             Debug.LogError(ex, sender, e)
+            ofImage.Dispose()
             Return
         End Try
 
