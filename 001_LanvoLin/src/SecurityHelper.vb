@@ -10,7 +10,9 @@ Public Module SecurityHelper
 
     Private ReadOnly Property SymmetricKey() As Byte()
         Get
-            Return Encoding.UTF8.GetBytes("YOUR_16_BYTE_KEY")
+            ' The key is the appSettings SymmetricKey (16, 24 or 32 bytes as UTF-8). While it is
+            ' empty, encrypting and decrypting throw.
+            Return Encoding.UTF8.GetBytes(System.Configuration.ConfigurationManager.AppSettings("SymmetricKey"))
         End Get
     End Property
 
