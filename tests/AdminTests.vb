@@ -178,6 +178,11 @@ Public Class AdminTests
         html = browser.Open("Admin/" & WebUtility.HtmlDecode(link.Groups(1).Value))
         Assert.Contains(token, html)
         Assert.Contains("Country.aspx?country=" & token, html)
+
+        ' A blank line in the 404 log is passed over.
+        browser.Open(token & ".aspx")
+        File.AppendAllText(Path.Combine(Root, "www", "App_Data", "errlog", "Log_Err404.log"), Environment.NewLine)
+        Assert.Contains(token & ".aspx", browser.Open("Admin/BugTrackerError404.aspx"))
     End Sub
 
     <Fact>

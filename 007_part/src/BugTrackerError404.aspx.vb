@@ -60,11 +60,11 @@ Partial Public Class Admin_BugTrackerError404
                 ' An empty file gives zero rows, so an empty list is shown without the notice.
                 While fileForRead.Peek() <> -1
                     temp = fileForRead.ReadLine()
+                    ' A blank or cut-off line shorter than the 19-character date is no entry.
+                    If temp.Length < 19 Then Continue While
 
                     Dim dr As DataRow = Ds.Tables("results").NewRow
 
-                    ' Every log line must be at least 19 characters long, because Substring(0, 19)
-                    ' throws on anything shorter, including a blank line.
                     dr("Date") = temp.Substring(0, 19)
                     ' The greedy .* runs to the last "SiteName:" on the line, and the label text is
                     ' stripped afterwards. For example, "Type: 404 SiteName:" yields " 404 ", keeping
