@@ -56,7 +56,8 @@ Public Class CatalogAdminTests
                     Assert.Contains(part, file)
                 Next
 
-                browser.Open("Admin/ExportFeed.aspx?ModuleId=" & m)
+                ' The saved currency shows as chosen when the settings open again.
+                Assert.Contains("<option selected=""selected"" value=""RUB"">", browser.Open("Admin/ExportFeed.aspx?ModuleId=" & m))
                 html = browser.PostBack(Main & "HistoryLink")
                 Assert.Contains(">" & link & "</a>", html)
                 Assert.Equal(file, browser.PostBack(Main & "HistoryDataGrid", "__EVENTARGUMENT", "download$0"))
@@ -114,6 +115,12 @@ Public Class CatalogAdminTests
         Try
             Dim html = browser.Open("Admin/SpecialOffers.aspx")
             Assert.Contains("id=""ctl00_cphMain_lblFound"">2<", html)
+            ' With no row ticked, "not selected" finds every offer, "selected" none, and deleting the selection deletes nothing.
+            Assert.Contains("id=""ctl00_cphMain_lblFound"">2<", browser.Submit("", Main & "ddSelect", "2", Main & "btnFilter", "Фильтр"))
+            Assert.Contains("id=""ctl00_cphMain_lblFound"">0<", browser.Submit("", Main & "ddSelect", "1", Main & "btnFilter", "Фильтр"))
+            browser.PostBack(Main & "lbDeleteSelected")
+            Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM [Catalog].[SpecialOffer]")))
+            browser.Open("Admin/SpecialOffers.aspx")
             html = browser.Submit("", Main & "txtName", "Книга", Main & "btnFilter", "Фильтр")
             Assert.Contains("id=""ctl00_cphMain_lblFound"">1<", html)
             Assert.Contains("<td>BK-001</td>", html)

@@ -191,7 +191,8 @@ Partial Class Admin_ExportFeed
             End If
 
             Dim selectedCurrency As String = ExportFeed.GetModuleSetting(moduleName, "Currency")
-            If selectedCurrency IsNot Nothing Then
+            ' A stored currency that has since been deleted is not in the list and is not chosen.
+            If selectedCurrency IsNot Nothing AndAlso CType(Session("Currency"), Currency.CurrencyDataTable).Any(Function(c) c.CurrencyISO3 = selectedCurrency) Then
                 CurrencyListBox.SelectedValue = ExportFeed.GetModuleSetting(moduleName, "Currency")
             End If
 
@@ -308,7 +309,6 @@ Partial Class Admin_ExportFeed
 
     Protected Overrides Sub OnPreRender(ByVal e As System.EventArgs)
         MyBase.OnPreRender(e)
-        CurrencyListBox.SelectedValue = CType(Nothing, String)
 
         ' The stored selection is pushed into the tree on every render. An empty or failed load
         ' leaves the tree's current selection as it is.

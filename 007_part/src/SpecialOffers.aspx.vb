@@ -170,6 +170,9 @@ Partial Class Admin_SpecialOffers
     Protected Sub btnFilter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFilter.Click
 
         If Not ddSelect.SelectedIndex = 0 Then
+            ' With no row ticked nothing is posted: the selection is then the one empty value, which
+            ' no product ID matches.
+            If _SelectionFilter Is Nothing Then _SelectionFilter = New InSetFieldFilter With {.IncludeValues = True, .Values = {Nothing}}
             If ddSelect.SelectedIndex = 2 Then
                 ' Index 2 flips IncludeValues so the posted selection is inverted. Index 1 uses it
                 ' as posted, and index 0 removes the ID filter.
@@ -461,6 +464,8 @@ Partial Class Admin_SpecialOffers
 
 
     Protected Sub lbDeleteSelected_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbDeleteSelected.Click
+        ' With no row ticked nothing is posted and nothing is deleted.
+        If _SelectionFilter Is Nothing Then Return
         If Not _InverseSelection Then
             Dim id As Integer
             For Each id In _SelectionFilter.Values
