@@ -195,6 +195,10 @@ Public Class CheckoutTests
                 Assert.Contains("7701000001", text)
                 Assert.Contains("ПАО Сбербанк", text)
             Next
+            ' No paper for an order number that has no order.
+            Dim none As New Browser()
+            none.Open("Bill.aspx?orderid=" & ((orderId + 1000) Xor 8367))
+            Assert.Equal("/default.aspx", none.Url.AbsolutePath)
             ' The modules build their forms under the shop's culture, as on the checkout page.
             Globalization.CultureInfo.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("ru-RU")
             Dim forms As New Dictionary(Of String, String) From {

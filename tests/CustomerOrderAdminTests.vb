@@ -81,6 +81,9 @@ Public Class CustomerOrderAdminTests
             Assert.Contains(">" & orderId & "</a>", browser.PostBack("", Main & "CheckBoxList1$0", "1", Main & "btnSearchByStatus", "Поиск"))
             Assert.DoesNotContain(">" & orderId & "</a>", browser.PostBack("", Main & "CheckBoxList1$3", "4", Main & "btnSearchByStatus", "Поиск"))
 
+            ' An order number with no order leads back to the admin start page.
+            browser.Open("Admin/ViewOrder.aspx?OrderID=" & (orderId + 1000))
+            Assert.Equal("/Admin/default.aspx", browser.Url.AbsolutePath)
             html = browser.Open("Admin/ViewOrder.aspx?OrderID=" & orderId)
             Assert.Contains("Наушники | 2 990,00руб. | 2 | 5 980,00руб.", Shown(html))
             Assert.Contains("10.1.2.3", html)

@@ -15,5 +15,6 @@ Public Class PaymentPaper
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         OrderId = CInt(Request("orderid")) Xor 8367
         Order = LanvoLin.Core.ProductService.GetOrderById(OrderId)
+        If Order Is Nothing Then Response.Redirect("default.aspx")
     End Sub
 End Class

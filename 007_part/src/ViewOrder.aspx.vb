@@ -41,6 +41,7 @@ Partial Class Admin_ViewOrder
         If Not IsPostBack Then
 
             Dim ord As Order = ProductService.GetOrderById(CType(Request("OrderID"), Integer))
+            If ord Is Nothing Then Response.Redirect("default.aspx")
 
             Dim statuses As List(Of String) = OrderService.GetOrderStatuses()
             Select Case ord.StatusName

@@ -1541,9 +1541,8 @@ Namespace Core
         End Function
 
         Public Shared Function GetOrderById(id As Integer) As Data.Order
-            ' The order object is created up front and is returned even on error. Callers
-            ' therefore get a partly filled Order, never Nothing, and cannot test for Nothing to
-            ' detect a failure.
+            ' The order object is created up front and is returned even on error, partly filled.
+            ' An order ID with no order gives Nothing.
             Dim order As New Data.Order()
 
             Try
@@ -1557,7 +1556,7 @@ Namespace Core
                         .Parameters.AddWithValue("@OrderID", id)
                         dbDA.cnOpen()
                         Dim reader As SqlDataReader = .ExecuteReader()
-                        reader.Read()
+                        If Not reader.Read() Then Return Nothing
                         order.StatusName = SQLDataHelper.GetString(reader, "StatusName")
                         order.ShippingName = SQLDataHelper.GetString(reader, "ShippingName")
                         order.ShippingCountry = SQLDataHelper.GetString(reader, "ShippingCountry")
