@@ -3,6 +3,7 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>Search, the product page, rating, reviews, question, link to a friend, options in the cart, currency, trial.</summary>
 Public Class CatalogTests
+    Inherits SiteTest
 
     ''' <summary>The page's own content, without the master's blocks.</summary>
     Private Shared Function Center(html As String) As String
@@ -67,12 +68,12 @@ Public Class CatalogTests
     Public Sub DetailsShowPhotosPropertiesPriceStockOptionsAndRelatedProducts()
         Dim browser As New Browser()
         Dim html = Center(browser.Open("Details.aspx?ProductID=1"))
-        For Each shown In {"Электроника", "Наушники", "EL-001", "990,00руб.", "есть на складе", "Закрытые наушники, кабель 1,5 м",
+        For Each shown As String In {"Электроника", "Наушники", "EL-001", "990,00руб.", "есть на складе", "Закрытые наушники, кабель 1,5 м",
                            "Тип: закрытые", "Длина кабеля: 1,5 м", "products_pictures/1_small.jpg", "products_pictures/2_xsmall.jpg", "Книга рецептов"}
             Assert.Contains(shown, html)
         Next
         html = Center(browser.Open("Details.aspx?ProductID=2"))
-        For Each shown In {"590,00руб.", "560,50руб.", "Скидка 5%", "Переплёт", "Подарочный (+300,00руб.)", "Надпись на форзаце", "Наушники"}
+        For Each shown As String In {"590,00руб.", "560,50руб.", "Скидка 5%", "Переплёт", "Подарочный (+300,00руб.)", "Надпись на форзаце", "Наушники"}
             Assert.Contains(shown, html)
         Next
         browser.Open("Details.aspx?ProductID=no-such")
@@ -177,7 +178,7 @@ Public Class CatalogTests
         Dim cart = Center(browser.PostBack("", "ctl00$cphMain$customOpt$opt0", "2", "ctl00$cphMain$customOpt$opt1", "Маше", "ctl00$cphMain$txtAmount", "2",
                                            "ctl00$cphMain$btnAddToBasket", "В корзину"))
         Assert.EndsWith("/ShoppingCart.aspx", browser.Url.AbsolutePath)
-        For Each shown In {"Книга рецептов", "Подарочный", "Маше", "010,50руб."}
+        For Each shown As String In {"Книга рецептов", "Подарочный", "Маше", "010,50руб."}
             Assert.Contains(shown, cart)
         Next
         browser.Open(Regex.Match(cart, "href=""(Details\.aspx\?ProductID=2&amp;EditItem=0)""").Groups(1).Value.Replace("&amp;", "&"))

@@ -3,6 +3,7 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>News, information pages, unsubscribe, link exchange.</summary>
 Public Class ContentTests
+    Inherits SiteTest
 
     ''' <summary>The page's own content, without the master's blocks.</summary>
     Private Shared Function Center(html As String) As String

@@ -5,6 +5,7 @@ Imports LanvoLin.Data
 
 ''' <summary>The library's own calls against the started database (tools/start.sh).</summary>
 Public Class DatabaseTests
+    Inherits SiteTest
 
     Private Shared Function Execute(sql As String) As Integer
         Using cn As New SqlConnection(Connection.GetConnectionString())

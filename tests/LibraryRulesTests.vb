@@ -1,11 +1,7 @@
 Imports LanvoLin.Data
 
 Public Class LibraryRulesTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        EndSession()
-    End Sub
+    Inherits SiteTest
 
     <Fact>
     Public Sub FieldFiltersBuildTheirSqlConditions()

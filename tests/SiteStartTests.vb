@@ -2,6 +2,7 @@ Imports System.Diagnostics
 
 ''' <summary>The started site, its home page, its error pages and its error log.</summary>
 Public Class SiteStartTests
+    Inherits SiteTest
 
     <Fact>
     Public Sub HomePageShowsSpecialOffersInTheSessionCurrency()

@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' Base of the test classes that drive the started site. Library calls that touch System.Web swap the config
+''' Base of every test class. Library calls that touch System.Web swap the config
 ''' system, so each test starts and ends with the test config put back.
 ''' </summary>
 Public MustInherit Class SiteTest

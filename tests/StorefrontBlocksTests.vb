@@ -2,11 +2,12 @@ Imports System.Data.SqlClient
 
 ''' <summary>The master page's blocks on the started site.</summary>
 Public Class StorefrontBlocksTests
+    Inherits SiteTest
 
     <Fact>
     Public Sub MasterBlocksShowTheShopAndFollowTheirSettings()
         Dim html = New Browser().Open("")
-        For Each shown In {"Электроника", "Книги", "Новые книги в каталоге", "Как вы узнали о нашем магазине?", "Доллар США", "Версия"}
+        For Each shown As String In {"Электроника", "Книги", "Новые книги в каталоге", "Как вы узнали о нашем магазине?", "Доллар США", "Версия"}
             Assert.Contains(shown, html)
         Next
         Scalar("UPDATE [Settings].[Settings] SET Value = 'False' WHERE Name IN ('ShowNewsOnMainPage', 'ShowVotingOnMainPage')")

@@ -18,7 +18,7 @@ Public Module TestSite
     Private ReadOnly ConfigSystem As Reflection.FieldInfo = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
     Private ReadOnly AppConfig As Object = ConfigSystem.GetValue(Nothing)
 
-    ''' <summary>System.Web swaps in its own config system when it first starts: it starts here, before any test.</summary>
+    ''' <summary>System.Web swaps in its own config system when it first starts: it starts here, before any test, as every test class is a SiteTest.</summary>
     Sub New()
         Dim started = HttpRuntime.AppDomainAppPath
         EndSession()
